@@ -1,0 +1,55 @@
+Partial Class frmBIN
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panRawTilt As System.Windows.Forms.Panel
+    Friend WithEvents chkRawTilt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblRawTiltRefBp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltRefBp As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltRefAm As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltRefAm As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltRefAp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltRefAp As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltBm As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltBm As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltBp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltBp As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltAm As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltAm As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltAp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltAp As System.Windows.Forms.Label
+    Friend WithEvents lblRawTiltRefBm As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawTiltRefBm As System.Windows.Forms.Label
+    Friend WithEvents panRawMag As System.Windows.Forms.Panel
+    Friend WithEvents chkRawMag As System.Windows.Forms.CheckBox
+    Friend WithEvents lblRawMagBridgeVoltage As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagBridgeVoltage As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagSumC As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagSumC As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagSumB As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagSumB As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagSumA As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagSumA As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagC As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagC As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagB As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagB As System.Windows.Forms.Label
+    Friend WithEvents lblRawMagA As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawMagA As System.Windows.Forms.Label
+    Friend WithEvents panRawGyro As System.Windows.Forms.Panel
+    Friend WithEvents chkRawGyro As System.Windows.Forms.CheckBox
+    Friend WithEvents lblRawGyroBtemp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroBtemp As System.Windows.Forms.Label
+    Friend WithEvents lblRawGyroAtemp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroAtemp As System.Windows.Forms.Label
+    Friend WithEvents lblRawGyroBvref As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroBvref As System.Windows.Forms.Label
+    Friend WithEvents lblRawGyroAvref As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroAvref As System.Windows.Forms.Label
+    Friend WithEvents lblRawGyroB As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroB As System.Windows.Forms.Label
+    Friend WithEvents lblRawGyroA As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRawGyroA As System.Windows.Forms.Label
+    Friend WithEvents panNormTilt As System.Windows.Forms.Panel
+    Friend WithEvents chkNormTilt As System.Windows.Forms.CheckBox
+    Friend WithEvents lblNormTiltBridgeMeas As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmBNR
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents lblQueryCount As System.Windows.Forms.Label
+	Friend WithEvents lblRawGyroBridge As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawGyroBridge As System.Windows.Forms.Label
+	Friend WithEvents lblLabelIMUeTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblIMUeTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelIMUeTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblIMUeTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelNormTilteTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblNormTilteTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelNormTilteTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblNormTilteTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltRefBp As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltRefBp As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltRefBm As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltRefBm As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltRefAm As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltRefAm As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltRefAp As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltRefAp As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltBridge As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltBridge As System.Windows.Forms.Label
+	Friend WithEvents lblLabelRawTiltTempGain As System.Windows.Forms.Label
+	Friend WithEvents lblRawTiltTempGain As System.Windows.Forms.Label
+	Friend WithEvents panMixData As System.Windows.Forms.Panel
+	Friend WithEvents lblMixDataGyroZNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataGyroZNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataAccelZ As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAccelT As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataAccelY As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataAngleR As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAngleR As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAccelY As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataAngleRNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAngleRNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataeTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataGyroR As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataGyroR As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataeTiltYNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataGyroYNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataGyroYNow As System.Windows.Forms.Label
+	Friend WithEvents chkMixData As System.Windows.Forms.CheckBox
+	Friend WithEvents lblMixDataAnglePNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataeTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAccelX As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataAnglePNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataAccelX As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataeTiltXNow As System.Windows.Forms.Label
+	Friend WithEvents lblMixDataGyroP As System.Windows.Forms.Label
+	Friend WithEvents lblLabelMixDataGyroXNow As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmExternal
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents panModeFrame As System.Windows.Forms.Panel
+	Friend WithEvents lblGeometryOptions As System.Windows.Forms.Label
+	Friend WithEvents lblLabelOptions As System.Windows.Forms.Label
+	Friend WithEvents panGeo As System.Windows.Forms.Panel
+	Friend WithEvents optGeo2DFile As System.Windows.Forms.RadioButton
+	Friend WithEvents optGeo3DFile As System.Windows.Forms.RadioButton
+	Friend WithEvents optGeo2DVRef As System.Windows.Forms.RadioButton
+	Friend WithEvents optGeo2D As System.Windows.Forms.RadioButton
+	Friend WithEvents optGeo3D As System.Windows.Forms.RadioButton
+	Friend WithEvents panCol As System.Windows.Forms.Panel
+	Friend WithEvents optColContinuousTime As System.Windows.Forms.RadioButton
+	Friend WithEvents lblCollectionOptions As System.Windows.Forms.Label
+	Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+	Friend WithEvents txtTimeSkip As System.Windows.Forms.TextBox
+	Friend WithEvents lblTimeReadings As System.Windows.Forms.Label
+	Friend WithEvents txtTimeReadings As System.Windows.Forms.TextBox
+	Friend WithEvents lblTimeSkip As System.Windows.Forms.Label
+	Friend WithEvents optColContinuousAngle As System.Windows.Forms.RadioButton
+	Friend WithEvents lblAngleRevolutions As System.Windows.Forms.Label
+	Friend WithEvents txtAngleRevolutions As System.Windows.Forms.TextBox
+	Friend WithEvents lblAngleDegrees As System.Windows.Forms.Label
+	Friend WithEvents txtAngleDegrees As System.Windows.Forms.TextBox
+	Friend WithEvents lblStepReadings As System.Windows.Forms.Label
+	Friend WithEvents txtStepReadings As System.Windows.Forms.TextBox
+	Friend WithEvents optColMultiStep As System.Windows.Forms.RadioButton
+	Friend WithEvents panResultsFrame As System.Windows.Forms.Panel
+	Friend WithEvents lblLabelResults As System.Windows.Forms.Label
+	Friend WithEvents lblOffsetX As System.Windows.Forms.Label
+	Friend WithEvents lblOld As System.Windows.Forms.Label
+	Friend WithEvents lblOldOffsetX As System.Windows.Forms.Label
+	Friend WithEvents lblNew As System.Windows.Forms.Label
+	Friend WithEvents lblNewOffsetX As System.Windows.Forms.Label
+	Friend WithEvents lblNewOffsetY As System.Windows.Forms.Label
+	Friend WithEvents lblOldOffsetY As System.Windows.Forms.Label
+	Friend WithEvents lblOffsetY As System.Windows.Forms.Label
+	Friend WithEvents lblNewOffsetZ As System.Windows.Forms.Label
+	Friend WithEvents lblOldOffsetZ As System.Windows.Forms.Label
+	Friend WithEvents lblOffsetZ As System.Windows.Forms.Label
+	Friend WithEvents lblUseZOffset As System.Windows.Forms.Label
+	Friend WithEvents chkUseZOffset As System.Windows.Forms.CheckBox
+	Friend WithEvents lblUseSoftIron As System.Windows.Forms.Label
+	Friend WithEvents chkUseSoftIron As System.Windows.Forms.CheckBox
+	Friend WithEvents lblNewVariation As System.Windows.Forms.Label
+	Friend WithEvents lblOldVariation As System.Windows.Forms.Label
+	Friend WithEvents lblLabelVariation As System.Windows.Forms.Label
+	Friend WithEvents lblOldVariationPercent As System.Windows.Forms.Label
+	Friend WithEvents btnUseNew As System.Windows.Forms.Button
+	Friend WithEvents btnUseOld As System.Windows.Forms.Button
+	Friend WithEvents lblEllipsePercent As System.Windows.Forms.Label
+End Class

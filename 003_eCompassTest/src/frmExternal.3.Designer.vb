@@ -1,0 +1,64 @@
+Partial Class frmExternal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblEllipse As System.Windows.Forms.Label
+    Friend WithEvents lblLabelEllipse As System.Windows.Forms.Label
+    Friend WithEvents lblNewVariationPercent As System.Windows.Forms.Label
+    Friend WithEvents lblRollDegree As System.Windows.Forms.Label
+    Friend WithEvents lblRoll As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRoll As System.Windows.Forms.Label
+    Friend WithEvents lblPitchDegree As System.Windows.Forms.Label
+    Friend WithEvents lblPitch As System.Windows.Forms.Label
+    Friend WithEvents lblLabelPitch As System.Windows.Forms.Label
+    Friend WithEvents lblResults As System.Windows.Forms.Label
+    Friend WithEvents lblDiscardedMag As System.Windows.Forms.Label
+    Friend WithEvents lblLabelDiscardedMag As System.Windows.Forms.Label
+    Friend WithEvents btnRestart As System.Windows.Forms.Button
+    Friend WithEvents lblTimedOutResults As System.Windows.Forms.Label
+    Friend WithEvents lblDiscardedTilt As System.Windows.Forms.Label
+    Friend WithEvents lblLabelDiscardedTilt As System.Windows.Forms.Label
+    Friend WithEvents panFile As System.Windows.Forms.Panel
+    Friend WithEvents lblFileOptions As System.Windows.Forms.Label
+    Friend WithEvents lblLabelFile As System.Windows.Forms.Label
+    Friend WithEvents btnRead As System.Windows.Forms.Button
+    Friend WithEvents btnBrowse As System.Windows.Forms.Button
+    Friend WithEvents txtFile As System.Windows.Forms.TextBox
+    Friend WithEvents lblTiltOutOfRange As System.Windows.Forms.Label
+    Friend WithEvents lblMagOutOfRange As System.Windows.Forms.Label
+    Friend WithEvents btnClose As System.Windows.Forms.Button
+    Friend WithEvents panStatusFrame As System.Windows.Forms.Panel
+    Friend WithEvents pan3DHidden As System.Windows.Forms.Panel
+    Friend WithEvents lblX As System.Windows.Forms.Label
+    Friend WithEvents lblSaved As System.Windows.Forms.Label
+    Friend WithEvents lblLabelSaved As System.Windows.Forms.Label
+    Friend WithEvents lblZ As System.Windows.Forms.Label
+    Friend WithEvents lblY As System.Windows.Forms.Label
+    Friend WithEvents btnFinish As System.Windows.Forms.Button
+    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents btnSample As System.Windows.Forms.Button
+    Friend WithEvents btnStart As System.Windows.Forms.Button
+    Friend WithEvents lblDiscarded As System.Windows.Forms.Label
+    Friend WithEvents lblLabelDiscarded As System.Windows.Forms.Label
+    Friend WithEvents lblTimedOutStatus As System.Windows.Forms.Label
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents pan2DHidden As System.Windows.Forms.Panel
+    Friend WithEvents lblS As System.Windows.Forms.Label
+    Friend WithEvents lblE As System.Windows.Forms.Label
+    Friend WithEvents lblW As System.Windows.Forms.Label
+    Friend WithEvents lblN As System.Windows.Forms.Label
+    Friend WithEvents lblLabelStatus As System.Windows.Forms.Label
+    Friend WithEvents lbl2DPaused As System.Windows.Forms.Label
+    Friend WithEvents lbl3DPaused As System.Windows.Forms.Label
+    Friend WithEvents zed2DGraph As ZedGraph.ZedGraphControl
+    Friend WithEvents panHidden As System.Windows.Forms.Panel
+    Friend WithEvents timResize As System.Windows.Forms.Timer
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents NetResize As Softgroup.NetResize.NetResize
+    Friend WithEvents grph3DMagX As ZedGraph.ZedGraphControl
+    Friend WithEvents grph3DMagZ As ZedGraph.ZedGraphControl
+    Friend WithEvents grph3DMagY As ZedGraph.ZedGraphControl
+    Friend WithEvents btnSwitch As System.Windows.Forms.Button
+    Friend WithEvents HelpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents lblOldEllipsePercent As System.Windows.Forms.Label
+
+End Class

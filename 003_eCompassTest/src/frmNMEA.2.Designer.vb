@@ -1,0 +1,57 @@
+Partial Class frmNMEA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panHDG As System.Windows.Forms.Panel
+    Friend WithEvents lblHDGUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblHDGHeading As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGHeading As System.Windows.Forms.Label
+    Friend WithEvents btnHDG As System.Windows.Forms.Button
+    Friend WithEvents lblHDGVarDirection As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGVarDirection As System.Windows.Forms.Label
+    Friend WithEvents lblHDGVariation As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGVariation As System.Windows.Forms.Label
+    Friend WithEvents lblHDGDevDirection As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGDevDirection As System.Windows.Forms.Label
+    Friend WithEvents lblHDGDeviation As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDGDeviation As System.Windows.Forms.Label
+    Friend WithEvents panXDR As System.Windows.Forms.Panel
+    Friend WithEvents btnXDR As System.Windows.Forms.Button
+    Friend WithEvents lblXDRMagZ As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRMagZ As System.Windows.Forms.Label
+    Friend WithEvents lblXDRMagY As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRMagY As System.Windows.Forms.Label
+    Friend WithEvents lblXDRMagX As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRMagX As System.Windows.Forms.Label
+    Friend WithEvents lblXDRRoll As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRRoll As System.Windows.Forms.Label
+    Friend WithEvents lblXDRPitch As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRPitch As System.Windows.Forms.Label
+    Friend WithEvents lblXDRUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelXDRUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents panRCD As System.Windows.Forms.Panel
+    Friend WithEvents btnRCD As System.Windows.Forms.Button
+    Friend WithEvents lblRCDMagC As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDMagC As System.Windows.Forms.Label
+    Friend WithEvents lblRCDMagB As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDMagB As System.Windows.Forms.Label
+    Friend WithEvents lblRCDMagA As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDMagA As System.Windows.Forms.Label
+    Friend WithEvents lblRCDTiltAm As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDTiltAm As System.Windows.Forms.Label
+    Friend WithEvents lblRCDTiltAp As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDTiltAp As System.Windows.Forms.Label
+    Friend WithEvents lblRCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelRCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents panHDT As System.Windows.Forms.Panel
+    Friend WithEvents btnHDT As System.Windows.Forms.Button
+    Friend WithEvents lblHDTHeading As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDTHeading As System.Windows.Forms.Label
+    Friend WithEvents lblHDTUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHDTUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents panHTM As System.Windows.Forms.Panel
+    Friend WithEvents lblHTMMagH As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMMagH As System.Windows.Forms.Label
+    Friend WithEvents lblHTMDip As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMDip As System.Windows.Forms.Label
+End Class

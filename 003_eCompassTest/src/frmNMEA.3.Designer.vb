@@ -1,0 +1,56 @@
+Partial Class frmNMEA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblHTMRollStatus As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMRollStatus As System.Windows.Forms.Label
+    Friend WithEvents btnHTM As System.Windows.Forms.Button
+    Friend WithEvents lblHTMRoll As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMRoll As System.Windows.Forms.Label
+    Friend WithEvents lblHTMPitchStatus As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMPitchStatus As System.Windows.Forms.Label
+    Friend WithEvents lblHTMPitch As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMPitch As System.Windows.Forms.Label
+    Friend WithEvents lblHTMHeadStatus As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMHeadStatus As System.Windows.Forms.Label
+    Friend WithEvents lblHTMHeading As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMHeading As System.Windows.Forms.Label
+    Friend WithEvents lblHTMUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelHTMUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents panCCD As System.Windows.Forms.Panel
+    Friend WithEvents lblCCDHeading As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDHeading As System.Windows.Forms.Label
+    Friend WithEvents lblCCDMagTotal As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDMagTotal As System.Windows.Forms.Label
+    Friend WithEvents btnCCD As System.Windows.Forms.Button
+    Friend WithEvents lblCCDMagZ As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDMagZ As System.Windows.Forms.Label
+    Friend WithEvents lblCCDMagY As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDMagY As System.Windows.Forms.Label
+    Friend WithEvents lblCCDMagX As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDMagX As System.Windows.Forms.Label
+    Friend WithEvents lblCCDTanR As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDTanR As System.Windows.Forms.Label
+    Friend WithEvents lblCCDTanP As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDTanP As System.Windows.Forms.Label
+    Friend WithEvents lblCCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelCCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents panNCD As System.Windows.Forms.Panel
+    Friend WithEvents lblNCDHeading As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDHeading As System.Windows.Forms.Label
+    Friend WithEvents lblNCDMagV As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDMagV As System.Windows.Forms.Label
+    Friend WithEvents btnNCD As System.Windows.Forms.Button
+    Friend WithEvents lblNCDMagH As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDMagH As System.Windows.Forms.Label
+    Friend WithEvents lblNCDMagE As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDMagE As System.Windows.Forms.Label
+    Friend WithEvents lblNCDMagN As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDMagN As System.Windows.Forms.Label
+    Friend WithEvents lblNCDTanR As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDTanR As System.Windows.Forms.Label
+    Friend WithEvents lblNCDTanP As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDTanP As System.Windows.Forms.Label
+    Friend WithEvents lblNCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblLabelNCDUpdateRate As System.Windows.Forms.Label
+    Friend WithEvents lblRCDMagCsr As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmSettings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtRecHDGReadings As System.Windows.Forms.TextBox
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents lblHiddenGyroTCIrrelevant As System.Windows.Forms.Label
+    Friend WithEvents btnGainUp As System.Windows.Forms.Button
+    Friend WithEvents btnGainDown As System.Windows.Forms.Button
+    Friend WithEvents lblGain As System.Windows.Forms.Label
+    Friend WithEvents panOuterRecord As System.Windows.Forms.Panel
+    Friend WithEvents lblDisabled As System.Windows.Forms.Label
+    Friend WithEvents timDelayLoad As System.Windows.Forms.Timer
+    Friend WithEvents timDelaySwitch As System.Windows.Forms.Timer
+    Friend WithEvents HelpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents btnRecord As System.Windows.Forms.Button
+    Friend WithEvents timResize As System.Windows.Forms.Timer
+    Friend WithEvents panHidden As System.Windows.Forms.Panel
+    Friend WithEvents chkVerticalMount As System.Windows.Forms.CheckBox
+    Friend WithEvents lblTrkSample As System.Windows.Forms.Label
+    Friend WithEvents NetResize As Softgroup.NetResize.NetResize
+    Friend WithEvents cboBNRRate As System.Windows.Forms.ComboBox
+    Friend WithEvents lblBNRRate As System.Windows.Forms.Label
+    Friend WithEvents panRecBNRHidden As System.Windows.Forms.Panel
+    Friend WithEvents optRecBNRNo As System.Windows.Forms.RadioButton
+    Friend WithEvents optRecBNRYes As System.Windows.Forms.RadioButton
+    Friend WithEvents txtRecBNRReadings As System.Windows.Forms.TextBox
+    Friend WithEvents lblRecBNR As System.Windows.Forms.Label
+    Friend WithEvents chkPRGyrosEnabled As System.Windows.Forms.CheckBox
+    Friend WithEvents txtGyroRTC As System.Windows.Forms.TextBox
+    Friend WithEvents lblGyroRTCMax As System.Windows.Forms.Label
+    Friend WithEvents lblGyroRTCMin As System.Windows.Forms.Label
+    Friend WithEvents trkGyroRTC As System.Windows.Forms.TrackBar
+    Friend WithEvents lblGyroRTC As System.Windows.Forms.Label
+    Friend WithEvents txtGyroPTC As System.Windows.Forms.TextBox
+    Friend WithEvents lblGyroPTCMax As System.Windows.Forms.Label
+    Friend WithEvents lblGyroPTCMin As System.Windows.Forms.Label
+    Friend WithEvents trkGyroPTC As System.Windows.Forms.TrackBar
+    Friend WithEvents lblGyroPTC As System.Windows.Forms.Label
+    Friend WithEvents panAVSensor As System.Windows.Forms.Panel
+    Friend WithEvents optAVAccel As System.Windows.Forms.RadioButton
+    Friend WithEvents lblAVSelectSensor As System.Windows.Forms.Label
+    Friend WithEvents optAVeTilt As System.Windows.Forms.RadioButton
+    Friend WithEvents chkHGyroEnabled As System.Windows.Forms.CheckBox
+    Friend WithEvents lblGyroHTCMax As System.Windows.Forms.Label
+    Friend WithEvents lblGyroHTCMin As System.Windows.Forms.Label
+    Friend WithEvents txtGyroHTC As System.Windows.Forms.TextBox
+    Friend WithEvents trkGyroHTC As System.Windows.Forms.TrackBar
+    Friend WithEvents lblGyroHTC As System.Windows.Forms.Label
+End Class
