@@ -17,7 +17,7 @@ namespace AxAIRLib {
     [DefaultEvent("Change")]
     [AxHost.Clsid("{902703a3-6587-11cf-bc8b-207402c10627}")]
     [DefaultProperty("_DisplayMode")]
-    public class AxAir : AxHost {
+    public class AxAir : AirHost {
 
         /// <summary>
         /// Null until AttachInterfaces succeeds. Every member either checks it or falls back to

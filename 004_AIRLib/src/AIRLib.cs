@@ -13,7 +13,7 @@ namespace AIRLib
     [System.Reflection.DefaultMemberAttribute("_DisplayMode")]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4112)))]
     [System.Runtime.InteropServices.GuidAttribute("902703A1-6587-11CF-BC8B-207402C10627")]
-    public interface _DAir
+    public partial interface _DAir
     {
         /// <summary>
         /// DispIdAttribute values are the keys the control's dispatch interface dispatches on;
@@ -51,7 +51,7 @@ namespace AIRLib
     [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(38)))]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(((short)(0)))]
     [System.Runtime.InteropServices.ComSourceInterfacesAttribute("AIRLib._DAirEvents\0\0")]
-    public class AirClass : _DAir, Air, _DAirEvents_Event
+    public partial class AirClass : _DAir, Air, _DAirEvents_Event
     {
         /// <summary>
         /// Each DispId here must match the one on _DAir, since both describe the same call on the

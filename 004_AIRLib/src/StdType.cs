@@ -1,0 +1,24 @@
+#pragma warning disable CS1591
+
+namespace StdType
+{
+    /// <summary>
+    /// OLE picture (IPictureDisp) as the Air control's picture properties take it.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("7BF80981-BF32-101A-8BBB-00AA00300CAB")]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    public interface StdPicture
+    {
+    }
+    
+    /// <summary>
+    /// OLE font (IFontDisp) as the Air control's Font property takes it.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("BEF6E003-A874-101A-8BBA-00AA00300CAB")]
+    [System.Runtime.InteropServices.InterfaceTypeAttribute(((short)(2)))]
+    public interface StdFont
+    {
+    }
+}
