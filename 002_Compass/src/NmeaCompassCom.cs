@@ -55,6 +55,14 @@ namespace Compass
         CAL_MODE_3D_FROM_FILE
     };
 
+    public enum eMagCalTypes
+    {
+        COMPASS_CAL,
+        YAW_CAL_YZ,
+        ROLL_CAL_XZ,
+        MODULE_CAL
+    };
+
     public enum eCalibrateCmd
     {
         CAL_NO_CMD,
@@ -75,6 +83,7 @@ namespace Compass
         CAL_BAD_COMMAND,
         CAL_DESTROYING_OBJECT,
         CAL_COMMAND_ASSERTED,
+        CAL_FAIL,
         CAL_NO_IO_OBJECT         = 13,
         CAL_THREAD_EXIT_ERROR    = 31,
         CAL_PORT_ACCESS_DENIED,
@@ -106,6 +115,7 @@ namespace Compass
     {
         NMEA_READY,
         NMEA_BUSY,
+        NMEA_THREAD_INITING,
         NMEA_TERMINATED,
         NMEA_PORT_SETUP_ERROR,
         NMEA_PORT_ACCESS_DENIED,

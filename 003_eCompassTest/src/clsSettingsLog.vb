@@ -116,7 +116,7 @@ Public Class clsSettingsLog
         Try
             LogFile = New StreamReader(FileName)
         Catch ex As Exception
-            mainReportError("Error reading Settings Log file:  " & FileName, "Error:  " & ex.Message, eMsgBoxType.ePromptUser)
+            mainReportError("Error reading Settings Log file:  " & FileName, "Error:  " & ex.Message, REPORT_ERROR)
             Exit Sub
         End Try
         MyGraphics = frmSettingsLog.lstLog.CreateGraphics()
@@ -250,7 +250,7 @@ Public Class clsSettingsLog
         Try
             LogFile.WriteLine(LogString)
         Catch ex As Exception
-            mainReportError("An error occurred while writing to the settings log file:  " & LogFileStream.Name, "Error:  " & ex.Message, eMsgBoxType.ePromptUser)
+            mainReportError("An error occurred while writing to the settings log file:  " & LogFileStream.Name, "Error:  " & ex.Message, REPORT_ERROR)
             Exit Sub
         End Try
         ' Flushing after each row keeps the file current if the program ends unexpectedly.

@@ -12,6 +12,9 @@ Imports System.Threading
 ''' </summary>
 Public Class frmAVTiltSettings
     Dim frmConsecErrCount As Integer = 0
+    Private Enum eTNTRes
+        TNT_ERCS_Cancelled = 15
+    End Enum
 
     Private Sub frmAVTiltSettings_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Stops a tick that has not fired yet from reading the device after the form closes.
@@ -237,7 +240,7 @@ NowTest:
                 NewValue = txtInitialAccelBiasErrX.Text
 
                 ' Initial bias errors are raw values in 0..65535 with no scaling (code 0).
-                pubLongRes = ValidateTextBox(txtInitialAccelBiasErrX, "Initial Accel Bias Error X", 0, 65535, eTNT_ID.TNT_eInitialAccelBiasErrX, "Error writing Initial Accel Bias Error X", 0)
+                pubLongRes = ValidateTextBox(txtInitialAccelBiasErrX, "Initial Accel Bias Error X", 0, 65535, eTNT_ID.ID_wAccelBiasErrorInit_X, "Error writing Initial Accel Bias Error X", 0)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("InitAccelBiasErrX", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                     txtInitialAccelBiasErrX.Tag = txtInitialAccelBiasErrX.Text
@@ -260,7 +263,7 @@ NowTest:
                 OldValue = txtInitialAccelBiasErrY.Tag
                 NewValue = txtInitialAccelBiasErrY.Text
 
-                pubLongRes = ValidateTextBox(txtInitialAccelBiasErrY, "Initial Accel Bias Error Y", 0, 65535, eTNT_ID.TNT_eInitialAccelBiasErrY, "Error writing Initial Accel Bias Error Y", 0)
+                pubLongRes = ValidateTextBox(txtInitialAccelBiasErrY, "Initial Accel Bias Error Y", 0, 65535, eTNT_ID.ID_wAccelBiasErrorInit_Y, "Error writing Initial Accel Bias Error Y", 0)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("InitAccelBiasErrY", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                     txtInitialAccelBiasErrY.Tag = txtInitialAccelBiasErrY.Text
@@ -285,7 +288,7 @@ NowTest:
             NewValue = txtMaxeTiltInc.Text
 
             ' Range is 0 to 45 degrees, converted to 1/65536 of a turn by code 6.
-            pubLongRes = ValidateTextBox(txtMaxeTiltInc, "eTilt Inc", 0, 45, eTNT_ID.TNT_eMaxeTiltInc, "Error writing eTilt Inc", 6)
+            pubLongRes = ValidateTextBox(txtMaxeTiltInc, "eTilt Inc", 0, 45, eTNT_ID.ID_wBubbleMaxForBias, "Error writing eTilt Inc", 6)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("eTilt Inc", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                 txtMaxeTiltInc.Tag = txtMaxeTiltInc.Text
@@ -309,7 +312,7 @@ NowTest:
             NewValue = txtMaxeTiltVar.Text
 
             ' Range is 0 to 5 degrees, with the same conversion under code 7.
-            pubLongRes = ValidateTextBox(txtMaxeTiltVar, "eTilt Var", 0, 5, eTNT_ID.TNT_eMaxeTiltVar, "Error writing eTilt Var", 7)
+            pubLongRes = ValidateTextBox(txtMaxeTiltVar, "eTilt Var", 0, 5, eTNT_ID.ID_wBubbleVarMaxForBias, "Error writing eTilt Var", 7)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("eTilt Var", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                 txtMaxeTiltVar.Tag = txtMaxeTiltVar.Text
@@ -333,7 +336,7 @@ NowTest:
             NewValue = txteTiltSettleCount.Text
 
             ' Range is 0 to 10167 as displayed, scaled by 6.4453125 under code 8.
-            pubLongRes = ValidateTextBox(txteTiltSettleCount, "eTilt Settle Count", 0, 10167, eTNT_ID.TNT_eTiltSettleCount, "Error writing eTilt Settle Count", 8)
+            pubLongRes = ValidateTextBox(txteTiltSettleCount, "eTilt Settle Count", 0, 10167, eTNT_ID.ID_wBubbleSettleCount, "Error writing eTilt Settle Count", 8)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("eTilt Settle Count", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                 txteTiltSettleCount.Tag = txteTiltSettleCount.Text
@@ -357,7 +360,7 @@ NowTest:
             NewValue = txtBiasCaptureTimerCount.Text
 
             ' Range is 0 to 39 minutes, scaled by 1650 under code 9.
-            pubLongRes = ValidateTextBox(txtBiasCaptureTimerCount, "Bias Capture Timer Count", 0, 39, eTNT_ID.TNT_BiasCaptureTimerCount, "Error writing Bias Capture Timer Count", 9)
+            pubLongRes = ValidateTextBox(txtBiasCaptureTimerCount, "Bias Capture Timer Count", 0, 39, eTNT_ID.ID_wBiasCaptureTimerCount, "Error writing Bias Capture Timer Count", 9)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Bias Capture Timer Count", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsNow)
                 txtBiasCaptureTimerCount.Tag = txtBiasCaptureTimerCount.Text
@@ -486,11 +489,11 @@ DoneApply:
         DoUpdateButton()
 
         If pubUnits.Rev > 725 Then
-            If comReadParam(eTNT_ID.TNT_eInitialAccelBiasErrX, "Error reading Initial Accel Bias Error X", RetVal) Then
+            If comReadParam(eTNT_ID.ID_wAccelBiasErrorInit_X, "Error reading Initial Accel Bias Error X", RetVal) Then
                 txtInitialAccelBiasErrX.Tag = FormatNumber(Math.Round(utilCSng(CStr(RetVal))), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
                 txtInitialAccelBiasErrX.Text = txtInitialAccelBiasErrX.Tag
             End If
-            If comReadParam(eTNT_ID.TNT_eInitialAccelBiasErrY, "Error reading Initial Accel Bias Error Y", RetVal) Then
+            If comReadParam(eTNT_ID.ID_wAccelBiasErrorInit_Y, "Error reading Initial Accel Bias Error Y", RetVal) Then
                 txtInitialAccelBiasErrY.Tag = FormatNumber(Math.Round(utilCSng(CStr(RetVal))), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
                 txtInitialAccelBiasErrY.Text = txtInitialAccelBiasErrY.Tag
             End If
@@ -498,22 +501,22 @@ DoneApply:
 
         ' Device units go back to degrees at one decimal: 8192 * 360 / 65536 gives "45.0". This is
         ' the same format the LostFocus handler produces.
-        If comReadParam(eTNT_ID.TNT_eMaxeTiltInc, "Error reading Max eTilt Inc", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wBubbleMaxForBias, "Error reading Max eTilt Inc", RetVal) Then
             txtMaxeTiltInc.Tag = FormatNumber(Math.Round(utilCSng(CStr(RetVal)) * 360.0 / 65536, 1), 1, TriState.UseDefault, TriState.UseDefault, TriState.False)
             txtMaxeTiltInc.Text = txtMaxeTiltInc.Tag
         End If
-        If comReadParam(eTNT_ID.TNT_eMaxeTiltVar, "Error reading Max eTilt Var", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wBubbleVarMaxForBias, "Error reading Max eTilt Var", RetVal) Then
             txtMaxeTiltVar.Tag = FormatNumber(Math.Round(utilCSng(CStr(RetVal)) * 360.0 / 65536, 1), 1, TriState.UseDefault, TriState.UseDefault, TriState.False)
             txtMaxeTiltVar.Text = txtMaxeTiltVar.Tag
         End If
         ' Counts go to display units: 3867 / 6.4453125 = 599.97, shown as "600". Writing 600 back
         ' gives 3867.19, rounded to 3867, so the value survives a round trip.
-        If comReadParam(eTNT_ID.TNT_eTiltSettleCount, "Error reading eTilt Settle Count", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wBubbleSettleCount, "Error reading eTilt Settle Count", RetVal) Then
             txteTiltSettleCount.Tag = FormatNumber(Math.Round(RetVal / 6.4453125, 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
             txteTiltSettleCount.Text = txteTiltSettleCount.Tag
         End If
         ' Counts go to minutes: 16500 / 1650 = 10.
-        If comReadParam(eTNT_ID.TNT_BiasCaptureTimerCount, "Error reading Bias Capture Timer Count", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wBiasCaptureTimerCount, "Error reading Bias Capture Timer Count", RetVal) Then
             txtBiasCaptureTimerCount.Tag = FormatNumber(Math.Round(RetVal / 1650, 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
             txtBiasCaptureTimerCount.Text = txtBiasCaptureTimerCount.Tag
         End If
@@ -661,10 +664,10 @@ DoneApply:
         Dim Rtl As Compass.eReqStatus
         Dim RetCount As Integer = 0
 
-        If comReadParam(eTNT_ID.TNT_eAccelBiasErrX, "Error reading Accel Bias Error X", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wAccelBiasError_X, "Error reading Accel Bias Error X", RetVal) Then
             lblAccelBiasErrX.Text = CStr(RetVal)
         End If
-        If comReadParam(eTNT_ID.TNT_eAccelBiasErrY, "Error reading Accel Bias Error Y", RetVal) Then
+        If comReadParam(eTNT_ID.ID_wAccelBiasError_Y, "Error reading Accel Bias Error Y", RetVal) Then
             lblAccelBiasErrY.Text = CStr(RetVal)
         End If
 
@@ -673,7 +676,7 @@ DoRtnStat:
         RetStr = ""
         Rtl = pubCompass.PutNmeaText("@F23.2?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.ccSuccess Then
+        If Rtl = eReqStatus.TUNE_SUCCESS Then
             GoTo RtnStat
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
@@ -715,7 +718,7 @@ RtnType:
         RetStr = ""
         Rtl = pubCompass.PutNmeaText("@F23.3?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.ccSuccess Then
+        If Rtl = eReqStatus.TUNE_SUCCESS Then
             GoTo RetType
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
@@ -749,7 +752,7 @@ RtnAccelError:
         RetStr = ""
         Rtl = pubCompass.PutNmeaText("@F23.4?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.ccSuccess Then
+        If Rtl = eReqStatus.TUNE_SUCCESS Then
             GoTo RtnAccelError2
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then

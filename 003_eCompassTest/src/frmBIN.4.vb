@@ -13,13 +13,9 @@ Partial Public Class frmBIN
     ''' The signature must match ShowAngle exactly, because ShowAngle re-queues itself through this
     ''' delegate when it is called off the UI thread.
     ''' </summary>
-    Delegate Sub AngleDelegate(ByVal Heading As Long, ByVal Pitch As Long, ByVal Roll As Long, ByVal Dip As Long, ByVal MagH As Long, ByVal AccelTotal As Long, ByVal InputMv As Long, ByVal AmbientTemp As Long, ByVal TimeRcvd As Date)
     ''' <summary>
     ''' The signature must match ShowNormMag for the same reason.
     ''' </summary>
-    Delegate Sub NormMagDelegate(ByVal TiltX As Long, ByVal TiltY As Long, ByVal MagX As Long, _
-    ByVal MagY As Long, ByVal MagZ As Long, ByVal MagN As Long, ByVal MagE As Long, _
-    ByVal MagV As Long, ByVal TimeRcvd As Date)
 
     ''' <summary>
     ''' Writes every BIN flag whose checkbox differs from its Tag. The Tag holds the value last
@@ -44,7 +40,7 @@ Partial Public Class frmBIN
         ' happens.
         If pubSendTiltRef = False Then
             pubLongRes = 0
-            If comWriteParam(eTNT_ID.eSendTiltRef, "Error setting SendTiltRef", 1) = False Then Exit Sub
+            If comWriteParam(eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) = False Then Exit Sub
             pubSendTiltRef = True
             pubLongRes = -1
         Else
@@ -66,7 +62,7 @@ Partial Public Class frmBIN
             NewSetting = chkRawTilt.Checked   'make sure to use the local var - to match the log
             ' The cached BINFlag bit and the Tag are updated only after the device accepts the
             ' write. This keeps both in step with the device.
-            If comWriteParam(eTNT_ID.eBINRawTilt, "Error writing BIN Raw Tilt Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasRawTilt, "Error writing BIN Raw Tilt Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Tilt", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkRawTilt.Tag = CBool(chkRawTilt.Checked)
                 ' Bit masks used in this method: raw tilt 2, raw mag 4, raw gyro 16, normalized
@@ -93,7 +89,7 @@ Partial Public Class frmBIN
             End If
             Setting = CStr(chkRawMag.Tag)
             NewSetting = chkRawMag.Checked
-            If comWriteParam(eTNT_ID.eBINRawMag, "Error writing BIN Raw Magnetic Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasRawMag, "Error writing BIN Raw Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Magnetic", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkRawMag.Tag = CBool(chkRawMag.Checked)
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 4 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 4
@@ -114,7 +110,7 @@ Partial Public Class frmBIN
             End If
             Setting = CStr(chkRawGyro.Tag)
             NewSetting = chkRawGyro.Checked
-            If comWriteParam(eTNT_ID.eBINRawGyro, "Error writing BIN Raw Gyroscope Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasGyro, "Error writing BIN Raw Gyroscope Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Gyro", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkRawGyro.Tag = CBool(chkRawGyro.Checked)
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 16 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 16
@@ -135,7 +131,7 @@ Partial Public Class frmBIN
             End If
             Setting = CStr(chkNormTilt.Tag)
             NewSetting = chkNormTilt.Checked
-            If comWriteParam(eTNT_ID.eBINNorTilt, "Error writing BIN Normalized Tilt Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasNormTilt, "Error writing BIN Normalized Tilt Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Tilt", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkNormTilt.Tag = CBool(chkNormTilt.Checked)
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 32 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 32
@@ -156,7 +152,7 @@ Partial Public Class frmBIN
             End If
             Setting = CStr(chkNormMag.Tag)
             NewSetting = chkNormMag.Checked
-            If comWriteParam(eTNT_ID.eBINNorMag, "Error writing BIN Normalized Magnetic Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasNormMag, "Error writing BIN Normalized Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Mag", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkNormMag.Tag = CBool(chkNormMag.Checked)
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 64 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 64
@@ -177,7 +173,7 @@ Partial Public Class frmBIN
             End If
             Setting = CStr(chkAngle.Tag)
             NewSetting = chkAngle.Checked
-            If comWriteParam(eTNT_ID.eBINAngle, "Error writing BIN Angle Flag", NewVal) Then
+            If comWriteParam(eTNT_ID.ID_fBINhasAngle, "Error writing BIN Angle Flag", NewVal) Then
                 pubSettingsLog.LogIt("Angle", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkAngle.Tag = CBool(chkAngle.Checked)
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 128 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 128
@@ -194,7 +190,7 @@ GotAll:
         ' The closing write of 0 always runs while SendTiltRef is set. This includes the case
         ' where it was already set before this Apply.
         If pubSendTiltRef = True Then
-            pubRes = comWriteParam(eTNT_ID.eSendTiltRef, "Error setting SendTiltRef", 0)
+            pubRes = comWriteParam(eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0)
             If pubRes <> 0 Then
                 pubSendTiltRef = False
             End If

@@ -161,7 +161,7 @@ Partial Public Class frmBNR
         ' Each output flag is read from the unit in turn. A box is checked only when the value is
         ' exactly 1; any other value unchecks it and clears its bit. When a read fails, the box,
         ' its Tag and its bit in pubUnits.BNRFlag all keep their earlier values.
-        If comReadParam(eTNT_ID.TNT_ID_BNR_Compass_RP, "Error writing BNR Compass Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasCompass, "Error writing BNR Compass Flag", BNRFlag) Then
             chkCompass.Checked = (BNRFlag = 1)
             ' Tag holds the state as read from the unit.
             chkCompass.Tag = chkCompass.Checked
@@ -174,7 +174,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 128L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_IMU_RP, "Error writing BNR IMU Data Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasIMUdata, "Error writing BNR IMU Data Flag", BNRFlag) Then
             chkIMU.Checked = (BNRFlag = 1)
             chkIMU.Tag = chkIMU.Checked
             If BNRFlag = 1 Then
@@ -183,7 +183,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 64L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_NORM_MAG_PHR, "Error writing BNR Norm Mag Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasNormMag, "Error writing BNR Norm Mag Flag", BNRFlag) Then
             chkNormMag.Checked = (BNRFlag = 1)
             chkNormMag.Tag = chkNormMag.Checked
             If BNRFlag = 1 Then
@@ -192,7 +192,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 32L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_TILT_PR_HT, "Error writing BNR Norm Tilt Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasNormTilt, "Error writing BNR Norm Tilt Flag", BNRFlag) Then
             chkNormTilt.Checked = (BNRFlag = 1)
             chkNormTilt.Tag = chkNormTilt.Checked
             If BNRFlag = 1 Then
@@ -201,7 +201,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 16L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_Mag_MxMy_Temp, "Error writing BNR Raw Magnetic Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasRawMag, "Error writing BNR Raw Magnetic Flag", BNRFlag) Then
             chkRawMag.Checked = (BNRFlag = 1)
             chkRawMag.Tag = chkRawMag.Checked
             If BNRFlag = 1 Then
@@ -211,7 +211,7 @@ Partial Public Class frmBNR
             End If
         End If
         pubSkipClick = False
-        If comReadParam(eTNT_ID.TNT_ID_BNR_TILT_A_A_T, "Error writing BNR Raw Tilt Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasRawAccel, "Error writing BNR Raw Tilt Flag", BNRFlag) Then
             chkRawTilt.Checked = (BNRFlag = 1)
             chkRawTilt.Tag = chkRawTilt.Checked
             If BNRFlag = 1 Then
@@ -220,7 +220,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 4L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_GYRO_X_Y_Z_T, "Error writing BNR Raw Gyro Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasRawGyro, "Error writing BNR Raw Gyro Flag", BNRFlag) Then
             chkRawGyro.Checked = (BNRFlag = 1)
             chkRawGyro.Tag = chkRawGyro.Checked
             If BNRFlag = 1 Then
@@ -229,7 +229,7 @@ Partial Public Class frmBNR
                 pubUnits.BNRFlag = pubUnits.BNRFlag And Not 2L
             End If
         End If
-        If comReadParam(eTNT_ID.TNT_ID_BNR_Mix_Data, "Error writing BNR Mix Data Flag", BNRFlag) Then
+        If comReadParam(eTNT_ID.ID_fBNRhasMixData, "Error writing BNR Mix Data Flag", BNRFlag) Then
             chkMixData.Checked = (BNRFlag = 1)
             chkMixData.Tag = chkMixData.Checked
             If BNRFlag = 1 Then

@@ -231,7 +231,7 @@ Partial Public Class frmBNR
         ' Skip1. If setting it fails, nothing is written and every box keeps its pending state.
         If pubSendTiltRef = False Then
             pubLongRes = Nothing
-            If (comWriteParam(Compass.eTNT_ID.PARAM_SET_TILT_SENSOR_REF, "Error setting SendTiltRef", 1)) = False Then
+            If (comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)) = False Then
                 Return
             End If
             pubSendTiltRef = True
@@ -266,7 +266,7 @@ Partial Public Class frmBNR
             ' such as "False" and "True".
             strPrevValue = CStr(chkNormTilt.Tag)
             strNewValue = CStr(chkNormTilt.Checked)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_NORM_TILT_MAG_VECT, "Error writing BNR Normalized Tilt Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasNormTilt, "Error writing BNR Normalized Tilt Flag", intF) = True Then
                 pubSettingsLog.LogIt("Normalized Tilt", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 ' Tag becomes the Boolean now on the device, and both the next Apply and IsDirty
@@ -276,9 +276,9 @@ Partial Public Class frmBNR
                 ' or clears this option's bit in the BNRFlag copy, so that copy follows only
                 ' successful writes.
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_NORM_TILT_MAG_VECT
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_NORMTILT
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_NORM_TILT_MAG_VECT)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_NORMTILT)
                 End If
             Else
                 ' On failure the log entry is marked "FAILED" and the box is flipped back to its
@@ -320,14 +320,14 @@ Partial Public Class frmBNR
 
             strPrevValue = CStr(chkIMU.Tag)
             strNewValue = CStr(chkIMU.Checked)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_IMU_DATA_MASK, "Error writing BNR IMU Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasIMUdata, "Error writing BNR IMU Flag", intF) = True Then
                 pubSettingsLog.LogIt("IMU", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkIMU.Tag = chkIMU.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_IMU_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_IMU
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_IMU_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_IMU)
                 End If
             Else
                 pubSettingsLog.LogIt("IMU", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -364,14 +364,14 @@ Partial Public Class frmBNR
 
             strPrevValue = chkCompass.Tag
             strNewValue = CType(chkCompass.Checked, String)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_COMPASS_DATA_MASK, "Error writing BNR Compass Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasCompass, "Error writing BNR Compass Flag", intF) = True Then
                 pubSettingsLog.LogIt("Compass", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkCompass.Tag = chkCompass.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_COMPASS_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_COMPASS
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_COMPASS_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_COMPASS)
                 End If
             Else
                 pubSettingsLog.LogIt("Compass", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -408,14 +408,14 @@ Partial Public Class frmBNR
 
             strPrevValue = chkRawTilt.Tag
             strNewValue = CType(chkRawTilt.Checked, String)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_RAW_TILT_DATA_MASK, "Error writing BNR Raw Tilt Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasRawAccel, "Error writing BNR Raw Tilt Flag", intF) = True Then
                 pubSettingsLog.LogIt("Raw Tilt", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkRawTilt.Tag = chkRawTilt.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_RAW_TILT_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWTILT
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_RAW_TILT_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_RAWTILT)
                 End If
             Else
                 pubSettingsLog.LogIt("Raw Tilt", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -452,14 +452,14 @@ Partial Public Class frmBNR
 
             strPrevValue = CStr(chkMixData.Tag)
             strNewValue = CStr(chkMixData.Checked)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_MIX_DATA_MASK, "Error writing BNR Mix Data Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasMixData, "Error writing BNR Mix Data Flag", intF) = True Then
                 pubSettingsLog.LogIt("Mix Data", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkMixData.Tag = chkMixData.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_MIX_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_MIXDATA
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_MIX_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_MIXDATA)
                 End If
             Else
                 pubSettingsLog.LogIt("Mix Data", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -496,14 +496,14 @@ Partial Public Class frmBNR
 
             strPrevValue = chkNormMag.Tag
             strNewValue = CType(chkNormMag.Checked, String)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_NORM_MAG_DATA_MASK, "Error writing BNR Normalized Magnetic Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasNormMag, "Error writing BNR Normalized Magnetic Flag", intF) = True Then
                 pubSettingsLog.LogIt("Norm Mag", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkNormMag.Tag = chkNormMag.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_NORM_MAG_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_NORMMAG
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_NORM_MAG_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_NORMMAG)
                 End If
             Else
                 pubSettingsLog.LogIt("Norm Mag", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -540,14 +540,14 @@ Partial Public Class frmBNR
 
             strPrevValue = chkRawMag.Tag
             strNewValue = CType(chkRawMag.Checked, String)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_RAW_MAG_DATA_MASK, "Error writing BNR Raw Magnetic Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasRawMag, "Error writing BNR Raw Magnetic Flag", intF) = True Then
                 pubSettingsLog.LogIt("Raw Mag", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkRawMag.Tag = chkRawMag.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_RAW_MAG_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWMAG
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_RAW_MAG_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_RAWMAG)
                 End If
             Else
                 pubSettingsLog.LogIt("Raw Mag", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -584,14 +584,14 @@ Partial Public Class frmBNR
 
             strPrevValue = chkRawGyro.Tag
             strNewValue = CType(chkRawGyro.Checked, String)
-            If comWriteParam(Compass.eTNT_ID.PARAM_SET_RAW_GYR_DATA_MASK, "Error writing BNR Raw Gyro Flag", intF) = True Then
+            If comWriteParam(Compass.eTNT_ID.ID_fBNRhasRawGyro, "Error writing BNR Raw Gyro Flag", intF) = True Then
                 pubSettingsLog.LogIt("Raw Gyro", strPrevValue, strNewValue, CStr(Now), "", pubUnits.SerialNum, bRes)
 
                 chkRawGyro.Tag = chkRawGyro.Checked
                 If strNewValue Then
-                    pubUnits.BNRFlag = pubUnits.BNRFlag Or eBNRFlag.U42_BNR_FLAG_RAW_GYR_DATA
+                    pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWGYRO
                 Else
-                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not eBNRFlag.U42_BNR_FLAG_RAW_GYR_DATA)
+                    pubUnits.BNRFlag = pubUnits.BNRFlag And (Not BNR_RAWGYRO)
                 End If
             Else
                 pubSettingsLog.LogIt("Raw Gyro", strPrevValue, strNewValue, CStr(Now), "FAILED", pubUnits.SerialNum, bRes)
@@ -612,7 +612,7 @@ Skip1:
         ' The tilt sensor reference goes back to 0 once the options have been written. If that
         ' write fails, pubSendTiltRef stays True, so the next Apply skips setting it to 1 again.
         If pubSendTiltRef = True Then
-            pubRes = comWriteParam(Compass.eTNT_ID.PARAM_SET_TILT_SENSOR_REF, "Error setting SendTiltRef", 0)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0)
             If pubRes Then
                 pubSendTiltRef = False
             End If

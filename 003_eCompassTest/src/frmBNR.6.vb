@@ -14,13 +14,12 @@ Partial Public Class frmBNR
     ''' argument array to it by position. A mismatch throws, On Error Resume Next hides it, and the
     ''' raw gyro labels just stop updating.
     ''' </summary>
-    Private Delegate Sub RawGyroDelegate(ByVal A As Long, ByVal B As Long, ByVal C As Long, ByVal ATemp As Long, ByVal BTemp As Long, ByVal CTemp As Long, ByVal ANow As Long, ByVal BNow As Long, ByVal CNow As Long, ByVal Bridge As Long, ByVal TimeRcvd As DateTime)
 
     ''' <summary>
     ''' Declared as Object and assigned to Me.Text in timResize_Tick, which relies on Option Strict
     ''' Off for the implicit conversion to String.
     ''' </summary>
-    Private FORM_CAPTION As Object = "AV Binary Data"
+    Public FORM_CAPTION As Object = "AV Binary Data"
 
     ''' <summary>
     ''' Updates the normalized tilt labels. It may be called from any thread: off the UI thread it

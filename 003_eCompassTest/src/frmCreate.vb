@@ -203,6 +203,59 @@ Public Class frmCreate
         Me.Close()
     End Sub
 
+    ' Sends the message of the selected tab. A standard query is answered by the queried sentence,
+    ' an interactive or free-form command by a reply line, which is shown in the status line.
+    Sub SendButton()
+        Dim cmd As String
+        Dim reply As String = ""
+        Dim res As Compass.eReqStatus
+
+        mdiMain.SetMessage(False, "")
+        lblStatus.Text = ""
+        Cursor.Current = Cursors.WaitCursor
+
+        If TabCreate.SelectedTab Is tabStandard Then
+            Select Case cboStdMessage.SelectedIndex
+                Case 0 : res = pubCompass.GetHDG()
+                Case 1 : res = pubCompass.GetHDT()
+                Case 2 : res = pubCompass.GetXDR()
+                Case 3 : res = pubCompass.GetHTM()
+                Case 4 : res = pubCompass.GetRCD()
+                Case 5 : res = pubCompass.GetCCD()
+                Case 6 : res = pubCompass.GetNCD()
+                Case 7
+                    If pubUnits.IsGyro Then res = pubCompass.GetBIN() Else res = pubCompass.GetBNR()
+            End Select
+            frmLog.comGetLog(True)
+            If res = Compass.eReqStatus.TUNE_SUCCESS Then
+                lblStatus.Text = "Sent " & lblStdPreview.Text
+            Else
+                lblStatus.Text = "No reply to " & lblStdPreview.Text & " (" & res.ToString & ")"
+            End If
+        Else
+            If TabCreate.SelectedTab Is tabInteractive Then
+                cmd = cboIntType.Text
+                If txtIntAddress.Visible Then cmd &= txtIntAddress.Text
+                If txtIntFlag.Visible Then cmd &= lblIntFlagSep.Text & txtIntFlag.Text
+                If cboIntDH.Visible Then cmd &= cboIntDH.Text
+                cmd &= cboIntReadWrite.Text
+                If txtIntData.Visible Then cmd &= txtIntData.Text
+                lblIntChecksum.Text = comGetChecksum(cmd)
+                cmd = lblIntCommand.Text & cmd
+            Else
+                cmd = Trim(txtFreeMessage.Text)
+                lblFreeChecksum.Text = comGetChecksum(Mid(cmd, 2))
+            End If
+            If comWriteNMEAText(cmd, "Error sending " & cmd, reply) Then
+                lblStatus.Text = "Reply:  " & reply
+            Else
+                lblStatus.Text = "No reply to " & cmd
+            End If
+        End If
+
+        Cursor.Current = Cursors.Default
+    End Sub
+
     Private Sub txtFreeMessage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles txtFreeMessage.Click
         mdiMain.SetMessage(False, "")
         Me.Focus()

@@ -229,29 +229,29 @@ Public Class frmCustom
             pubCustomSettings(i).OriginalValue = cvtValue
             'Convert
             Select Case pubCustomSettings(i).Code
-                Case SettingCode.Angles
+                Case CUSTOM_X10
                     ' Tenths are sent only when the unit uses tenths, decimal radix and Angles =
                     ' 0. In that case 12.3 becomes 123.
-                    If pubUnits.AnglesX10 And (pubUnits.Radix = Compass.eRadix.Decimal) And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = 0) Then
                         cvtValue = CInt(CDbl(pubCustomSettings(i).Value) * 10)
                     Else
                         cvtValue = CInt(pubCustomSettings(i).Value)
                     End If
-                Case SettingCode.DegPerSec
+                Case CUSTOM_SEC
                     ' Dividing by 4/55 means 1.0 gives 13.75, which CInt rounds to 14.
                     cvtValue = CInt(CDbl(pubCustomSettings(i).Value) / 0.07272727272727272)
-                Case SettingCode.Meters
+                Case CUSTOM_SCALE
                     ' Scaled by 16384, so 0.5 becomes 8192.
                     cvtValue = CInt(CDbl(pubCustomSettings(i).Value) * 16384)
-                Case SettingCode.inGauss
+                Case CUSTOM_ALM
                     ' Scaled by 655.4, so 0.5 gives 327.7, which is stored as 328.
                     cvtValue = CInt(CDbl(pubCustomSettings(i).Value) * 655.4)
-                Case SettingCode.OpMode
+                Case CUSTOM_BAUD
                     cvtValue = CInt(pubCustomSettings(i).Value)
                     ' The OpMode value is also taken as the new baud entry, and it forces a unit
                     ' reset after the loop.
                     NewBaud = cvtValue : NewBaudFound = True : OldRate = True
-                Case SettingCode.CtrlMode
+                Case CUSTOM_MODE
                     cvtValue = CInt(pubCustomSettings(i).Value)
                     OpModeFound = True
                 Case Else
@@ -309,9 +309,9 @@ Public Class frmCustom
                 pubSkipResetMsg = True
                 ' SendTiltRef is read at the new rate and written back. pubSendTiltRef follows
                 ' whichever of these calls last succeeded.
-                pubRes = CInt(comReadParam(Compass.eTNT_ID.SendTiltRef, 0, pubLongRes))
+                pubRes = CInt(comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, 0, pubLongRes))
                 If pubRes Then pubSendTiltRef = (pubLongRes = 1)
-                pubRes = CInt(comWriteParam(Compass.eTNT_ID.SendTiltRef, 0, pubLongRes))
+                pubRes = CInt(comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, 0, pubLongRes))
                 If pubRes Then pubSendTiltRef = (pubLongRes = 1)
                 Application.DoEvents()
                 pubSkipResetMsg = False
@@ -321,14 +321,14 @@ Public Class frmCustom
 
         'Operating Mode
         If OpModeFound Then
-            If comReadParam(Compass.eTNT_ID.OpMode, "Error reading Operating Mode", pubLongRes) Then
+            If comReadParam(Compass.eTNT_ID.ID_fRunStop, "Error reading Operating Mode", pubLongRes) Then
                 pubUnits.OperatingMode = CInt(pubLongRes)
             End If
             ' Raised around the Checked change so handlers that test pubSkipClick can ignore it.
             pubSkipClick = True
             mdiMain.mnuToolsMode.Checked = (pubUnits.OperatingMode = 0)
             pubSkipClick = False
-            If pubUnits.OperatingMode = Compass.eOperatingMode.Run Then
+            If pubUnits.OperatingMode = MODE_RUN Then
                 mdiMain.tsbMode.Image = frmHidden.picRunInactive.Image
                 mdiMain.mnuToolsMode.Image = frmHidden.picSmallRun.Image
             Else
@@ -343,9 +343,9 @@ Public Class frmCustom
             pubUnits.AnglesX10 = pubCompass.GetAnglesX10()
             ' Leaves the unit in decimal radix with tenths enabled, whatever radix the settings
             ' set.
-            If pubUnits.Radix <> Compass.eRadix.Decimal Then
-                pubRes = CInt(comWriteParam(Compass.eTNT_ID.Radix, "", CType(eRadix.Decimal, Long)))
-                pubUnits.Radix = Compass.eRadix.Decimal
+            If pubUnits.Radix <> RADIX_DECIMAL Then
+                pubRes = CInt(comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", CType(RADIX_DECIMAL, Long)))
+                pubUnits.Radix = RADIX_DECIMAL
                 pubCompass.SetAnglesX10(True)
             End If
 
@@ -387,7 +387,7 @@ CustomExit:
 VerifyStart:
         ' SendTiltRef is set to 1 first and read back after the pass. A value of 0 then means the
         ' unit cleared it during verification.
-        If comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) = False Then GoTo VerifyExit
+        If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) = False Then GoTo VerifyExit
         For i As Integer = 0 To TheCount - 1
             ' Progress advances before ReverifySetting so that retries of one entry do not move
             ' the bar.
@@ -412,14 +412,14 @@ ReverifySetting:
             ' A "P" as the second character selects plain radix for that entry. Every other entry
             ' is compared in decimal.
             If Mid(TheArray(i), 2, 1) = "P" Then
-                If pubUnits.Radix <> eRadix.Plain Then
-                    pubRes = CInt(comWriteParam(Compass.eTNT_ID.Radix, "", CType(eRadix.Plain, Long)))
-                    pubUnits.Radix = eRadix.Plain
+                If pubUnits.Radix <> RADIX_HEX Then
+                    pubRes = CInt(comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", CType(RADIX_HEX, Long)))
+                    pubUnits.Radix = RADIX_HEX
                 End If
             Else
-                If pubUnits.Radix <> eRadix.Decimal Then
-                    pubRes = CInt(comWriteParam(Compass.eTNT_ID.Radix, "", CType(eRadix.Decimal, Long)))
-                    pubUnits.Radix = eRadix.Decimal
+                If pubUnits.Radix <> RADIX_DECIMAL Then
+                    pubRes = CInt(comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", CType(RADIX_DECIMAL, Long)))
+                    pubUnits.Radix = RADIX_DECIMAL
                     pubCompass.SetAnglesX10(True)
                 End If
             End If
@@ -469,7 +469,7 @@ ReverifySetting:
             End If
         Next i
         TiltRef = 0
-        If comReadParam(Compass.eTNT_ID.SendTiltRef, "Error reading SendTiltRef", TiltRef) = False Then GoTo VerifyExit
+        If comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error reading SendTiltRef", TiltRef) = False Then GoTo VerifyExit
         If TiltRef <> 1 Then
             Cursor.Current = Cursors.Default
             str1 = "SendTiltRef has been cleared on Unit " & pubUnits.SerialNum & vbCrLf & vbCrLf & "Do you wish to try loading custom settings again?"
@@ -484,9 +484,9 @@ ReverifySetting:
         If status = False Then VerifyCustomSettings = True
 VerifyExit:
         ' Always runs, so the unit is left in decimal radix with tenths on.
-        If pubUnits.Radix <> eRadix.Decimal Then
-            pubRes = CInt(comWriteParam(Compass.eTNT_ID.Radix, "", CType(eRadix.Decimal, Long)))
-            pubUnits.Radix = eRadix.Decimal
+        If pubUnits.Radix <> RADIX_DECIMAL Then
+            pubRes = CInt(comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", CType(RADIX_DECIMAL, Long)))
+            pubUnits.Radix = RADIX_DECIMAL
             pubCompass.SetAnglesX10(True)
         End If
         lblStatus.Text = ""

@@ -67,7 +67,7 @@ Public Class frmExtendedProperties
 
     Private Sub frmExtendedProperties_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         'Set SendTiltRef to original value
-        pubRes = comWriteParam(Compass.eTNT_ID.eSendTiltRef, "Error setting SendTiltRef", frmOriginalSendTiltRef)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", frmOriginalSendTiltRef)
         ' The right side is a comparison, not a second assignment, so pubSendTiltRef becomes True
         ' only when frmOriginalSendTiltRef equals 1 and False for any other value.
         pubSendTiltRef = frmOriginalSendTiltRef = 1
@@ -119,11 +119,11 @@ Public Class frmExtendedProperties
         Dim intKeyChar As Integer
         intKeyChar = Asc(e.KeyChar)
         Select Case intKeyChar
-            Case eKeys.Enter
+            Case Keys.Enter
                 'Press Enter key
                 e.KeyChar = Chr(0) 'Zero key press so Windows won't beep
             ' Escape closes the form, while Enter is only swallowed.
-            Case eKeys.Escape
+            Case Keys.Escape
                 'Press Escape key
                 e.KeyChar = Chr(0) 'Zero key press so Windows won't beep
                 TheCancelButton()
@@ -150,7 +150,7 @@ Public Class frmExtendedProperties
         frmOriginalSendTiltRef = 0
         ' frmOriginalSendTiltRef is zeroed first, so if the read fails it stays 0 and FormClosed
         ' will write 0 back to the device.
-        pubRes = comReadParam(Compass.eTNT_ID.eSendTiltRef, 0, frmOriginalSendTiltRef)
+        pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, 0, frmOriginalSendTiltRef)
         pubSendTiltRef = frmOriginalSendTiltRef = 1
 
         frmDirty = False
@@ -253,18 +253,18 @@ Public Class frmExtendedProperties
             'PURPOSE: If the selected property is a protected setting then ensure SendTiltRef is enabled
             If pubProperties(lngIndex).IsProtected Then
                 'Ensure SendTiltRef is enabled
-                pubRes = comReadParam(Compass.eTNT_ID.eSendTiltRef, 0, pubLongRes)
+                pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, 0, pubLongRes)
                 If pubRes Then pubSendTiltRef = pubLongRes = 1
                 If pubLongRes = 0 Then
                     'Enable SendTiltRef
-                    pubRes = comWriteParam(Compass.eTNT_ID.eSendTiltRef, "Error setting SendTiltRef", 1)
+                    pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
                     If pubRes Then pubSendTiltRef = True
                 End If
             End If
 
             ' A baud change over a wireless link is refused. The text is reverted to the last
             ' value read, and nothing is sent.
-            If pubAllowWireless And pubProperties(lngIndex).Index = Compass.eTNT_ID.eBaud Then
+            If pubAllowWireless And pubProperties(lngIndex).Index = Compass.eTNT_ID.ID_cBaudIndex Then
                 'PURPOSE: Cannot change baud rate of unit through wireless connection
                 frmDirty = False
                 btnApply.Enabled = frmDirty
@@ -288,12 +288,12 @@ Public Class frmExtendedProperties
 
                     'Take extra actions based on property
                     Select Case pubProperties(lngIndex).Index
-                        Case Compass.eTNT_ID.eSendTiltRef
+                        Case Compass.eTNT_ID.ID_fSendTiltRef
                             'Do nothing so ReadParams respects the change during property queries 
                             'and does not reset the change back to 1
                             frmOriginalSendTiltRef = lngTempValue
                             pubSendTiltRef = frmOriginalSendTiltRef = 1
-                        Case Compass.eTNT_ID.eBaud
+                        Case Compass.eTNT_ID.ID_cBaudIndex
                             'Changing the baud index must trigger a Cold Reset and must update the 'latest connected' baud index in case of a crash
                             comResetUnit()
                             pubCompass.SetCommBaud(pubBaudRates(lngTempValue).Rate)
@@ -301,7 +301,7 @@ Public Class frmExtendedProperties
                             pubXmlApplicationNode("BaudIndex").InnerText = CStr(pubBaudIndex)
                             pubXmlFile.Save(pubXmlFileName)
                             updBaud(True) 'Update main form to show the new baud rate
-                        Case Compass.eTNT_ID.eOpMode
+                        Case Compass.eTNT_ID.ID_fRunStop
                             pubUnits.OperatingMode = lngTempValue
                             ' Mode 1 shows the run images, and any other mode shows the sample
                             ' images.
@@ -321,7 +321,7 @@ Public Class frmExtendedProperties
                             'Update rates on this form if able
                             updRates()
 
-                        Case Compass.eTNT_ID.eSensorOrientation, Compass.eTNT_ID.eMagType, Compass.eTNT_ID.eAccelType
+                        Case Compass.eTNT_ID.ID_wAxisOrient, Compass.eTNT_ID.ID_wMagUnits, Compass.eTNT_ID.ID_fIsRange60
                             pubRes = propGetAngles()
                             updAngles(True)
                             ' UpdatingAngles stays True from here through the propRefresh call
@@ -330,47 +330,47 @@ Public Class frmExtendedProperties
                             ' just changed.
                             UpdatingAngles = True
 
-                        Case Compass.eTNT_ID.eCCDRate
+                        Case Compass.eTNT_ID.ID_cCCDrate
                             ' The written value is an index into pubUpdateRates, and the stored
                             ' rate is the table entry at that index. The same holds for the other
                             ' rate settings.
                             pubUnits.CCDRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eHDGRate
+                        Case Compass.eTNT_ID.ID_cHDGrate
                             pubUnits.HDGRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eHDTRate
+                        Case Compass.eTNT_ID.ID_cHDTrate
                             pubUnits.HDTRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eHTMRate
+                        Case Compass.eTNT_ID.ID_cHTMrate
                             pubUnits.HTMRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eNCDRate
+                        Case Compass.eTNT_ID.ID_cNCDrate
                             pubUnits.NCDRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eRCDRate
+                        Case Compass.eTNT_ID.ID_cRCDrate
                             pubUnits.RCDRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eXDRRate
+                        Case Compass.eTNT_ID.ID_cXDRrate
                             pubUnits.XDRRate = pubUpdateRates(lngTempValue).Rate
                             If (pubForms And 32L) = 32L Then updRates()
 
-                        Case Compass.eTNT_ID.eEnable6DOF
+                        Case Compass.eTNT_ID.ID_fGyroZinstalled
                             ' Any nonzero value counts as enabled or installed.
                             pubUnits.GyroZInstalled = lngTempValue <> 0
-                        Case Compass.eTNT_ID.eGyrosEnabled
+                        Case Compass.eTNT_ID.ID_fGyroPRinstalled
                             pubUnits.GyroPRInstalled = lngTempValue <> 0
-                        Case Compass.eTNT_ID.eAccelEnabled
+                        Case Compass.eTNT_ID.ID_fAccelInstalled
                             pubUnits.AccelInstalled = lngTempValue <> 0
-                        Case Compass.eTNT_ID.eBubbleEnabled
+                        Case Compass.eTNT_ID.ID_fBubbleInstalled
                             pubUnits.BubbleInstalled = lngTempValue <> 0
-                        Case Compass.eTNT_ID.eGyrosInstalled
+                        Case Compass.eTNT_ID.ID_fGyrosInstalled
                             pubUnits.GyrosInstalled = lngTempValue <> 0
                     End Select
 
@@ -384,7 +384,7 @@ Public Class frmExtendedProperties
                     'PURPOSE: Updates unsuccessful
                     utilPause(1, SPANTYPE.Seconds)
                     'Set SendTiltRef back to original value
-                    pubRes = comWriteParam(Compass.eTNT_ID.eSendTiltRef, "Error setting SendTiltRef", frmOriginalSendTiltRef)
+                    pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", frmOriginalSendTiltRef)
                     pubSendTiltRef = frmOriginalSendTiltRef = 1
 
                     'Log the failure
@@ -398,7 +398,7 @@ Public Class frmExtendedProperties
                 If (pubForms And 32L) = 32L Then
                     If pubUnits.IsAV Then
                         'UNIT IS AV SENSOR
-                        If pubProperties(lngIndex).Index = Compass.eTNT_ID.eSendTiltRef And lngTempValue = 1 Then
+                        If pubProperties(lngIndex).Index = Compass.eTNT_ID.ID_fSendTiltRef And lngTempValue = 1 Then
                             ' Not binds looser than =, so this reads Not (caption = "Raw Gyro
                             ' A:"). Captions and values are rewritten only when the set actually
                             ' changes, so repeated applies do not blank live readings.
@@ -672,7 +672,7 @@ Public Class frmExtendedProperties
     Private Sub txtValue_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtValue.KeyDown
         'PURPOSE: Update the property if the Enter key is pressed
         Select Case e.KeyValue
-            Case eKeys.Enter
+            Case Keys.Enter
                 'Press Enter key
                 e.Handled = True
                 ' TextChanged is called directly so frmDirty reflects the current text before
@@ -692,10 +692,10 @@ Public Class frmExtendedProperties
         Select Case intKeyAsc
             ' Enter is also swallowed here because KeyDown already handled it. Escape restores the
             ' last value read from the device.
-            Case eKeys.Enter
+            Case Keys.Enter
                 'Press Enter key
                 e.Handled = True
-            Case eKeys.Escape
+            Case Keys.Escape
                 'Press Escape key
                 e.Handled = True
                 txtValue.Text = txtValue.Tag

@@ -32,7 +32,7 @@ Partial Public Class frmExternal
         Else
             'This code runs with GUI permissions
             Select Case pubMagCal.CalibrateState
-                Case eCalibrateStates.eInvalidParameter
+                Case eCalibrateStates.CAL_BAD_COMMAND
                     ' Tag holds the previous state, so this block runs only on entry into the
                     ' state and repeated notifications do not log again.
                     If (pubMagCal.CalibrateState <> lblStatus.Tag) Then
@@ -48,7 +48,7 @@ Partial Public Class frmExternal
                     pubExtFinishCalibResults = True
                     pubCalibAbort = True
 
-                Case eCalibrateStates.eWaitingForSample
+                Case eCalibrateStates.CAL_COLLECT
 
                     ' The status text is not changed here, so the message logged is whichever one
                     ' was showing before this state.
@@ -83,7 +83,7 @@ Partial Public Class frmExternal
                         End If
                     End If
 
-                Case eCalibrateStates.eResetted
+                Case eCalibrateStates.CAL_COLLECT_REVERSE_ROTATION
                     If pubMagCal.CalibrateState <> lblStatus.Tag Then
                         lblStatus.ForeColor = System.Drawing.Color.Red
                         lblStatus.Text = "Reset due to reversal detected."
@@ -111,7 +111,7 @@ Partial Public Class frmExternal
                         End If
                     End If
 
-                Case eCalibrateStates.eMaxVectors
+                Case eCalibrateStates.CAL_COLLECT_OVERFLOW
                     If pubMagCal.CalibrateState <> lblStatus.Tag Then
                         lblStatus.ForeColor = System.Drawing.Color.Red
                         lblStatus.Text = "Maximum number of vectors collected"
@@ -123,7 +123,7 @@ Partial Public Class frmExternal
 
                 ' A rejected vector resets the good count, so the out-of-range label stays visible
                 ' until enough saved vectors follow.
-                Case eCalibrateStates.eMagRangeTooLow, eCalibrateStates.eMagVectorTooClose
+                Case eCalibrateStates.CAL_COLLECT_MAG_LOW, eCalibrateStates.CAL_COLLECT_MAG_HIGH
                     lblMagOutOfRange.Visible = True
                     pubCalMagGoodCount = 0
 
@@ -144,7 +144,7 @@ Partial Public Class frmExternal
 
                     Cursor.Current = Cursors.Default
 
-                Case eCalibrateStates.eTiltRangeTooLow
+                Case eCalibrateStates.CAL_COLLECT_TILT_HIGH
                     lblTiltOutOfRange.Visible = True
                     pubCalMagGoodCount = 0
 
@@ -162,7 +162,7 @@ Partial Public Class frmExternal
                     End If
                     Cursor.Current = Cursors.Default
 
-                Case eCalibrateStates.eIgnoringInitialSamples
+                Case eCalibrateStates.CAL_COLLECT_IGNORE_DATA
                     ' Counts down the samples to ignore, one per notification. The "&" in
                     ' "&Resume" is the mnemonic marker, and the compare includes it.
                     If pubExtIgnoreCount > 0 Then
@@ -210,12 +210,12 @@ Partial Public Class frmExternal
                         End If
                     End If
 
-                Case eCalibrateStates.eVectorSaved
+                Case eCalibrateStates.CAL_COLLECT_ACCUM_DATA
                     If pubExternalMode = 0 Then
                         lblSaved.Text = CStr(pubMagCal.NumVectors)
                     End If
 
-                Case eCalibrateStates.eVectorSavedFlagged
+                Case eCalibrateStates.CAL_COLLECT_SAVE_SAMPLE
                     lblSaved.Text = CStr(pubMagCal.NumVectors)
                     lblSaved.Refresh()
                     'Keep counter of samples since resuming from Pause
@@ -404,7 +404,7 @@ Partial Public Class frmExternal
                     Cursor.Current = Cursors.Default
 
 
-                Case eCalibrateStates.eTimeOut
+                Case eCalibrateStates.CAL_COLLECT_TIMEOUT
                     ' On timeout, a message that is not a routine prompt is logged. Otherwise the
                     ' status and result text are cleared.
                     If (pubMagCal.CalibrateState <> lblStatus.Tag) Then
@@ -424,7 +424,7 @@ Partial Public Class frmExternal
 
                 ' The last vector arrives with this state and is plotted or binned here, in the
                 ' same way as a saved vector.
-                Case eCalibrateStates.eAlreadyDone  'Vectors Saved, Sample, Remove or call Finish
+                Case eCalibrateStates.CAL_CHECK_OK  'Vectors Saved, Sample, Remove or call Finish
                     lblSaved.Text = CStr(pubMagCal.NumVectors)
 
                     ' Readings at these exact values are logged as overflow and are neither
@@ -508,12 +508,12 @@ Partial Public Class frmExternal
 
                 ' These states end the run with an abort and re-enable the options, so the
                 ' operator can change settings and start again.
-                Case eCalibrateStates.eNotEnoughSamples, eCalibrateStates.eSampleDataTooSmall
+                Case eCalibrateStates.CAL_CHECK_TOO_FEW_SAMPLES, eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW
                     lblStatus.ForeColor = System.Drawing.Color.Red
                     Select Case pubMagCal.CalibrateState
-                        Case eCalibrateStates.eNotEnoughSamples
+                        Case eCalibrateStates.CAL_CHECK_TOO_FEW_SAMPLES
                             lblStatus.Text = "Too few captured samples to proceed"
-                        Case eCalibrateStates.eSampleDataTooSmall
+                        Case eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW
                             lblStatus.Text = "Range of mag field component(s) too low"
                     End Select
                     If lblStatus.Text <> "Position compass and click Sample Button" And lblStatus.Text <> "Click Finish Button to calculate values OR position compass and click Sample Button" And lblStatus.Text <> "Reading data from unit..." Then
@@ -524,11 +524,11 @@ Partial Public Class frmExternal
                     pubCalibAbort = True
                     Beep()    'Let the operator know Calibration is done.
                     EnableOptions(True)
-                Case eCalibrateStates.ePausing
+                Case eCalibrateStates.CAL_COLLECT_IGNORE_DATA
                     'operator clicked pause button
-                Case eCalibrateStates.eFinished, eCalibrateStates.ePaused, eCalibrateStates.eResuming, eCalibrateStates.eCancelled, eCalibrateStates.eIdle      'Results calculated
+                Case eCalibrateStates.CAL_RESULTS_READY, eCalibrateStates.CAL_COLLECT_IGNORE_DATA, eCalibrateStates.CAL_COLLECT_IGNORE_DATA, eCalibrateStates.CAL_DESTROYING_OBJECT, eCalibrateStates.CAL_READY      'Results calculated
                     'Do Nothing
-                Case eCalibrateStates.eBusy
+                Case eCalibrateStates.CAL_CALCULATE
                     lblStatus.ForeColor = System.Drawing.Color.Black
                     lblStatus.Text = "Calculating results..."
                 Case Else

@@ -355,13 +355,13 @@ Partial Public Class frmExternal
         pubLineCount = 0
 
         'fromSetup is a special case
-        If (pubForms And Forms.frmMagSetup) <> Forms.frmMagSetup Then
+        If (pubForms And FORM_ONBOARD) <> FORM_ONBOARD Then
             mdiMain.mnuToolsConnect.Enabled = Not pubCDOnly
             mdiMain.tsbConnect.Enabled = Not pubCDOnly
         End If
 
         ' Clears the bit set in Load so other code sees this form as closed.
-        pubForms = pubForms And (Not CLng(Forms.frmExternal))
+        pubForms = pubForms And (Not CLng(FORM_EXTERNAL))
 
     End Sub
 
@@ -383,12 +383,12 @@ Partial Public Class frmExternal
                     ' A file replay has no device to abort, so it is treated as already
                     ' inactive.
                     If pubExternalFile Then
-                        eCalState = eCalibrateStates.eCalInactive
+                        eCalState = eCalibrateStates.CAL_DESTROYING_OBJECT
                     Else
-                        eCalState = pubCompass.CalibrateCmd(eCalibrateCmd.eCalAbort)
+                        eCalState = pubCompass.CalibrateCmd(eCalibrateCmd.CAL_ABORT_CMD)
                         frmLog.comGetLog(True)
 
-                        If eCalState = eCalibrateStates.ePmCalTimeOut Then
+                        If eCalState = eCalibrateStates.CAL_THREAD_EXIT_ERROR Then
                             If utilRetryAfterDisconnect() Then
                                 GoTo TryAgain
                             Else
@@ -404,7 +404,7 @@ TryAgain:
                 lblStatus.ForeColor = Color.Navy
                 ' Inactive and setup are the only states accepted after an abort. Any other
                 ' state is reported with level 2.
-                If eCalState <> eCalibrateStates.eCalInactive And eCalState <> eCalibrateStates.ecalSetup Then
+                If eCalState <> eCalibrateStates.CAL_DESTROYING_OBJECT And eCalState <> eCalibrateStates.CAL_READY Then
                     msg = "Unexpected return from Cal Abort command:  " & comGeteCalibrateStateString(eCalState)
                     mainReportError("", msg, 2)
                 End If
@@ -481,7 +481,7 @@ TryAgain:
             ControlStyles.UserPaint Or _
             ControlStyles.OptimizedDoubleBuffer, True)
 
-        pubForms = pubForms Or Forms.frmExternal
+        pubForms = pubForms Or FORM_EXTERNAL
 
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 

@@ -564,8 +564,8 @@ Partial Public Class frmExternal
         ' CalStatus is what StartCalibrate returned, not a result of Test. Success and all the
         ' CalIgn statuses pass quietly; anything else is logged and reported as a setup error.
         Select Case CalStatus   'any status not listed below shouldn't ever occur
-            Case eCalibrateStates.CalSuccess, eCalibrateStates.CalIgnore, eCalibrateStates.CalIgnTimeout, eCalibrateStates.CalIgnVariation, _
-                    eCalibrateStates.CalIgnEllipsoid, eCalibrateStates.CalIgnMagDev, eCalibrateStates.CalIgnTilt
+            Case eCalibrateStates.CAL_CALCULATE, eCalibrateStates.CAL_READY, eCalibrateStates.CAL_COLLECT_TIMEOUT, eCalibrateStates.CAL_STDEV_INCREASING, _
+                    eCalibrateStates.CAL_MAX_ITERATIONS, eCalibrateStates.CAL_COLLECT_MAG_HIGH, eCalibrateStates.CAL_COLLECT_TILT_HIGH
             Case Else
                 fileLogCalReturn(CalStatus)
                 lblResults.Text = "Setup Error  (See log for details.)"

@@ -24,7 +24,7 @@ Partial Public Class frmExternal
         ' Discard only 1 sample
         reqStatus = pubMagCal.DiscardMagCalSamples(1)
         frmLog.comGetLog(True)
-        If reqStatus = Compass.eReqStatus.COMM_STATUS_SUCCESS Then
+        If reqStatus = Compass.eReqStatus.TUNE_SUCCESS Then
             If pubExternal2D Then
                 ' Remove the sample point from the list
                 pubExt2DSamplePoints(pubExtSampleIndex - 1).X = 0
@@ -273,15 +273,15 @@ skip:
                     ' Buttons stay disabled while the unit answers. Any reply other than a
                     ' magnetic sample collected, a continuous sample collected or done ends the
                     ' calibration and advances the file series.
-                    calibStatus = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.eCalibrateCmd_SampleManual)
+                    calibStatus = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.CAL_TRIGGER_SAMPLE_CMD)
                     frmLog.comGetLog(True)
                     Me.lblStatus.ForeColor = System.Drawing.Color.Blue
                     Me.lblStatus.Text = "Click Sample button to take a reading"
 
                     ' Take action depending on the response
-                    If calibStatus <> Compass.eCalibrateStates.eCalibrateMagSampleCollected And _
-                        calibStatus <> Compass.eCalibrateStates.eCalibrateDone And _
-                        calibStatus <> Compass.eCalibrateStates.eCalibrateContSampleCollected Then
+                    If calibStatus <> Compass.eCalibrateStates.CAL_COMMAND_ASSERTED And _
+                        calibStatus <> Compass.eCalibrateStates.CAL_RESULTS_READY And _
+                        calibStatus <> Compass.eCalibrateStates.CAL_COLLECT_SAVE_SAMPLE Then
                         ' Something went wrong
                         pubRes = CInt(calExternalStop(False))
                         fileIncExtFileSeries()
@@ -321,7 +321,7 @@ skip:
 
                     reqStatus = pubMagCal.DiscardMagCalSamples(count)
                     frmLog.comGetLog(True)
-                    If reqStatus <> Compass.eReqStatus.COMM_STATUS_SUCCESS Then
+                    If reqStatus <> Compass.eReqStatus.TUNE_SUCCESS Then
                         Me.lblStatus.ForeColor = System.Drawing.Color.Red
                         Me.lblStatus.Text = "Sample not ignored.  Error Code = " & CStr(reqStatus)
                         frmLog.LogIt(Format(System.DateTime.Now, "HH:mm:ss.fff") & " " & Me.lblStatus.Text)
@@ -533,9 +533,9 @@ skip:
                 ' Stop is retried for as long as the unit reports a disconnect and a retry is
                 ' accepted. If it is not, End ends the application at once.
                 Do
-                    calibStatus = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.eCalibrateCmd_StopCalibration)
+                    calibStatus = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.CAL_ABORT_CMD)
                     frmLog.comGetLog(True)
-                    If calibStatus = Compass.eCalibrateStates.eCalibrateDisconnected Then
+                    If calibStatus = Compass.eCalibrateStates.CAL_THREAD_EXIT_ERROR Then
                         If utilRetryAfterDisconnect() = False Then
                             End
                         End If
@@ -545,8 +545,8 @@ skip:
                 Loop
 
                 ' The only acceptable responses
-                If calibStatus <> Compass.eCalibrateStates.eCalibrateAbortCalibCmdReceived And _
-                calibStatus <> Compass.eCalibrateStates.eCalibrateNormal Then
+                If calibStatus <> Compass.eCalibrateStates.CAL_DESTROYING_OBJECT And _
+                calibStatus <> Compass.eCalibrateStates.CAL_READY Then
                     ' Any other reply is reported, but the cancel still goes ahead.
                     str = "Unexpected return from Cal Abort command:  " & comGeteCalibrateStateString(calibStatus)
                     mainReportError("", str, 2)

@@ -22,7 +22,7 @@ Partial Public Class frmExternal
         ' with CInt.
         If lblNewOffsetX.Text <> frmCurrentOffsetX Then
             tempValue = CInt(lblNewOffsetX.Text)
-            pubRes = comWriteParam(eTNT_ID.MAG_X_OFF, "Error writing Mag X Offset", tempValue)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagXoffset, "Error writing Mag X Offset", tempValue)
             If pubRes Then
                 ' An empty status marks success and "FAILED" marks a failed write. Both record the
                 ' old value, the new value and the unit's serial number.
@@ -39,7 +39,7 @@ Partial Public Class frmExternal
 
         If lblNewOffsetY.Text <> frmCurrentOffsetY Then
             tempValue = CInt(lblNewOffsetY.Text)
-            pubRes = comWriteParam(eTNT_ID.MAG_Y_OFF, "Error writing Mag Y Offset", tempValue)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagYoffset, "Error writing Mag Y Offset", tempValue)
             If pubRes Then
                 pubSettingsLog.LogIt("Y Offset", frmCurrentOffsetY, lblNewOffsetY.Text, Now, "", pubUnits.SerialNum, False)
             Else
@@ -56,7 +56,7 @@ Partial Public Class frmExternal
             If lblNewOffsetZ.Text <> frmCurrentOffsetZ Then
                 If optGeo3D.Checked = True Or chkUseZOffset.Checked Then
                     tempValue = CInt(lblNewOffsetZ.Text)
-                    pubRes = comWriteParam(eTNT_ID.MAG_Z_OFF, "Error writing Mag Z Offset", tempValue)
+                    pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset, "Error writing Mag Z Offset", tempValue)
                     If pubRes Then
                         pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblNewOffsetZ.Text, Now, "", pubUnits.SerialNum, False)
                     Else
@@ -70,7 +70,7 @@ Partial Public Class frmExternal
         Else
             If chkUseZOffset.Checked And (lblNewOffsetZ.Text <> frmCurrentOffsetZ) Then
                 tempValue = CInt(lblNewOffsetZ.Text)
-                pubRes = comWriteParam(eTNT_ID.MAG_Zr_OFF, "Error writing Mag Zr Offset", tempValue)
+                pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", tempValue)
                 If pubRes Then
                     pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblNewOffsetZ.Text, Now, "", pubUnits.SerialNum, False)
                 Else
@@ -131,7 +131,7 @@ Partial Public Class frmExternal
                 'User gains (application-specific) - X gain
                 If CLng(pubExtCompensationData.UsrXGain) <> CLng(frmCurrentUsrMagXGain * 16384) Then
                     tempValue = CInt(pubExtCompensationData.UsrXGain)
-                    pubRes = comWriteParam(eTNT_ID.USR_MAG_X_GAIN, "Error writing X Gain", tempValue)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrXgain, "Error writing X Gain", tempValue)
                     If pubRes Then
                         ' The log shows the gain in real units to four decimals, so raw 16500 logs
                         ' as 1.0071.
@@ -150,7 +150,7 @@ Partial Public Class frmExternal
                 ' XY gain
                 If CLng(pubExtCompensationData.UsrXYGain) <> CLng(frmCurrentUsrMagXyGain * 16384) Then
                     tempValue = CInt(pubExtCompensationData.UsrXYGain)
-                    pubRes = comWriteParam(eTNT_ID.USR_MAG_XY_GAIN, "Error writing Xy Gain", tempValue)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrXYgain, "Error writing Xy Gain", tempValue)
                     If pubRes Then
                         pubSettingsLog.LogIt("Xy", frmCurrentUsrMagXyGain, Format(pubExtCompensationData.UsrXYGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                     Else
@@ -164,7 +164,7 @@ Partial Public Class frmExternal
                 'User gains (application-specific) - Y gain
                 If CLng(pubExtCompensationData.UsrYGain) <> CLng(frmCurrentUsrMagYGain * 16384) Then
                     tempValue = CInt(pubExtCompensationData.UsrYGain)
-                    pubRes = comWriteParam(eTNT_ID.USR_MAG_Y_GAIN, "Error writing Y Gain", tempValue)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrYgain, "Error writing Y Gain", tempValue)
                     If pubRes Then
                         pubSettingsLog.LogIt("Y", frmCurrentUsrMagYGain, Format(pubExtCompensationData.UsrYGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                     Else
@@ -178,7 +178,7 @@ Partial Public Class frmExternal
                 ' YX gain
                 If CLng(pubExtCompensationData.UsrYXGain) <> CLng(frmCurrentUsrMagYxGain * 16384) Then
                     tempValue = CInt(pubExtCompensationData.UsrYXGain)
-                    pubRes = comWriteParam(eTNT_ID.USR_MAG_YX_GAIN, "Error writing Yx Gain", tempValue)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrYXgain, "Error writing Yx Gain", tempValue)
                     If pubRes Then
                         pubSettingsLog.LogIt("Yx", frmCurrentUsrMagYxGain, Format(pubExtCompensationData.UsrYXGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                     Else
@@ -194,7 +194,7 @@ Partial Public Class frmExternal
                     ' XZ gain
                     If CLng(pubExtCompensationData.UsrXZGain) <> CLng(frmCurrentUsrMagXzGain * 16384) Then
                         tempValue = CInt(pubExtCompensationData.UsrXZGain)
-                        pubRes = comWriteParam(eTNT_ID.USR_MAG_XZ_GAIN, "Error writing Xz Gain", tempValue)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", tempValue)
                         If pubRes Then
                             pubSettingsLog.LogIt("Xz", frmCurrentUsrMagXzGain, Format(pubExtCompensationData.UsrXZGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                         Else
@@ -208,7 +208,7 @@ Partial Public Class frmExternal
                     ' Yz gain
                     If CLng(pubExtCompensationData.UsrYZGain) <> CLng(frmCurrentUsrMagYzGain * 16384) Then
                         tempValue = CInt(pubExtCompensationData.UsrYZGain)
-                        pubRes = comWriteParam(eTNT_ID.USR_MAG_YZ_GAIN, "Error writing Yz Gain", tempValue)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrYZgain, "Error writing Yz Gain", tempValue)
                         If pubRes Then
                             pubSettingsLog.LogIt("Yz", frmCurrentUsrMagYzGain, Format(pubExtCompensationData.UsrYZGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                         Else
@@ -222,7 +222,7 @@ Partial Public Class frmExternal
                     ' ZX gain
                     If CLng(pubExtCompensationData.UsrZXGain) <> CLng(frmCurrentUsrMagZxGain * 16384) Then
                         tempValue = CInt(pubExtCompensationData.UsrZXGain)
-                        pubRes = comWriteParam(eTNT_ID.USR_MAG_ZX_GAIN, "Error writing Zx Gain", tempValue)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZXgain, "Error writing Zx Gain", tempValue)
                         If pubRes Then
                             pubSettingsLog.LogIt("Zx", frmCurrentUsrMagZxGain, Format(pubExtCompensationData.UsrZXGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                         Else
@@ -236,7 +236,7 @@ Partial Public Class frmExternal
                     ' Z gain
                     If CLng(pubExtCompensationData.UsrZGain) <> CLng(frmCurrentUsrMagZGain * 16384) Then
                         tempValue = CInt(pubExtCompensationData.UsrZGain)
-                        pubRes = comWriteParam(eTNT_ID.USR_MAG_Z_GAIN, "Error writing Z Gain", tempValue)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZgain, "Error writing Z Gain", tempValue)
                         If pubRes Then
                             pubSettingsLog.LogIt("Z", frmCurrentUsrMagZGain, Format(pubExtCompensationData.UsrZGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                         Else
@@ -250,7 +250,7 @@ Partial Public Class frmExternal
                     ' ZY gain
                     If CLng(pubExtCompensationData.UsrZYGain) <> CLng(frmCurrentUsrMagZyGain * 16384) Then
                         tempValue = CInt(pubExtCompensationData.UsrZYGain)
-                        pubRes = comWriteParam(eTNT_ID.USR_MAG_ZY_GAIN, "Error writing Zy Gain", tempValue)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZYgain, "Error writing Zy Gain", tempValue)
                         If pubRes Then
                             pubSettingsLog.LogIt("Zy", frmCurrentUsrMagZyGain, Format(pubExtCompensationData.UsrZYGain / 16384, "0.0000"), Now, "", pubUnits.SerialNum, True)
                         Else
@@ -279,7 +279,7 @@ Partial Public Class frmExternal
             Else
                 CurSoftIron = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.DO_SOFT_IRON, "Error writing Do Soft Iron", tempValue)
+            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", tempValue)
             If pubRes Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", CurSoftIron, Trim(CStr(tempValue)), Now, "", pubUnits.SerialNum, False)
             Else
@@ -307,7 +307,7 @@ Partial Public Class frmExternal
             Else
                 CurSoftIron = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.D3_SOFT_IRON, "Error writing 3D Soft Iron", tempValue)
+            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", tempValue)
 
             If pubRes Then
                 pubSettingsLog.LogIt("3D Soft Iron", CurSoftIron, Trim(CStr(tempValue)), Now, "", pubUnits.SerialNum, False)

@@ -16,7 +16,7 @@ Partial Public Class frmExternal
         ' write out the original to the module in case a fault occurs
         If frmOldOffsetX <> frmCurrentOffsetX Then
             temp = frmOldOffsetX
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_MAG_X_OFFSET, "Error writing Mag X Offset", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagXoffset, "Error writing Mag X Offset", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("X Offset", frmCurrentOffsetX, lblOldOffsetX.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo BadExit
@@ -29,7 +29,7 @@ Partial Public Class frmExternal
         End If
         If frmOldOffsetY <> frmCurrentOffsetY Then
             temp = Trim(lblOldOffsetY.Text)
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_MAG_Y_OFFSET, "Error writing Mag Y Offset", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagYoffset, "Error writing Mag Y Offset", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("Y Offset", frmCurrentOffsetY, lblOldOffsetY.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo BadExit
@@ -43,7 +43,7 @@ Partial Public Class frmExternal
         If optGeo3D.Checked Then
             If frmOldOffsetZ <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_MAG_Z_OFFSET, "Error writing Mag Z Offset", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Error writing Mag Z Offset", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblOldOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                     GoTo BadExit
@@ -55,7 +55,7 @@ Partial Public Class frmExternal
         Else ' 2 systems need to know which zr or z_3d to use
             If frmOldOffsetZr <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_MAG_Z_OFFSET, "Error writing Mag Zr Offset", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Error writing Mag Zr Offset", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblOldOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                     GoTo BadExit
@@ -73,7 +73,7 @@ Partial Public Class frmExternal
             ' and 1.25 becomes 20480. The comparison above rounds both sides first, so differences
             ' under one count (about 0.00006) are treated as equal and not written.
             temp = frmOldUsrMagXGain * 2 ^ 14
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_X_GAIN, "Error writing X Gain", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrXgain, "Error writing X Gain", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("X", frmCurrentUsrMagXGain, Format(frmOldUsrMagXGain / 2 ^ 14, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo BadExit
@@ -84,7 +84,7 @@ Partial Public Class frmExternal
         End If
         If CLng(frmOldUsrMagXyGain * 2 ^ 14) <> CLng(frmCurrentUsrMagXyGain * 2 ^ 14) Then
             temp = frmOldUsrMagXyGain * 2 ^ 14
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_XY_GAIN, "Error writing Xy Gain", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrXYgain, "Error writing Xy Gain", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("Xy", frmCurrentUsrMagXyGain, frmOldUsrMagXyGain, Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo BadExit
@@ -95,7 +95,7 @@ Partial Public Class frmExternal
         End If
         If CLng(frmOldUsrMagYGain * 2 ^ 14) <> CLng(frmCurrentUsrMagYGain * 2 ^ 14) Then
             temp = frmOldUsrMagYGain * 2 ^ 14
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_Y_GAIN, "Error writing Y Gain", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrYgain, "Error writing Y Gain", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("Y", frmCurrentUsrMagYGain, frmOldUsrMagYGain, Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo BadExit
@@ -106,7 +106,7 @@ Partial Public Class frmExternal
         End If
         If CLng(frmOldUsrMagYxGain * 2 ^ 14) <> CLng(frmCurrentUsrMagYxGain * 2 ^ 14) Then
             temp = frmOldUsrMagYxGain * 2 ^ 14
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_YX_GAIN, "Error writing Yx Gain", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrYXgain, "Error writing Yx Gain", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("Yx", frmCurrentUsrMagYxGain, frmOldUsrMagYxGain, Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo BadExit
@@ -120,7 +120,7 @@ Partial Public Class frmExternal
         If pubExternal2D = False Then
             If CLng(frmOldUsrMagXzGain * 2 ^ 14) <> CLng(frmCurrentUsrMagXzGain * 2 ^ 14) Then
                 temp = frmOldUsrMagXzGain * 2 ^ 14
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_XZ_GAIN, "Error writing Xz Gain", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Xz", frmCurrentUsrMagXzGain, frmOldUsrMagXzGain, Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo BadExit
@@ -131,7 +131,7 @@ Partial Public Class frmExternal
             End If
             If CLng(frmOldUsrMagYzGain * 2 ^ 14) <> CLng(frmCurrentUsrMagYzGain * 2 ^ 14) Then
                 temp = frmOldUsrMagYzGain * 2 ^ 14
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_YZ_GAIN, "Error writing Yz Gain", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrYZgain, "Error writing Yz Gain", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Yz", frmCurrentUsrMagYzGain, frmOldUsrMagYzGain, Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo BadExit
@@ -142,7 +142,7 @@ Partial Public Class frmExternal
             End If
             If CLng(frmOldUsrMagZxGain * 2 ^ 14) <> CLng(frmCurrentUsrMagZxGain * 2 ^ 14) Then
                 temp = frmOldUsrMagZxGain * 2 ^ 14
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_ZX_GAIN, "Error writing Zx Gain", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrZXgain, "Error writing Zx Gain", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Zx", frmCurrentUsrMagZxGain, frmOldUsrMagZxGain, Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo BadExit
@@ -153,7 +153,7 @@ Partial Public Class frmExternal
             End If
             If CLng(frmOldUsrMagZGain * 2 ^ 14) <> CLng(frmCurrentUsrMagZGain * 2 ^ 14) Then
                 temp = frmOldUsrMagZGain * 2 ^ 14
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_Z_GAIN, "Error writing Z Gain", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrZgain, "Error writing Z Gain", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Z", frmCurrentUsrMagZGain, frmOldUsrMagZGain, Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo BadExit
@@ -164,7 +164,7 @@ Partial Public Class frmExternal
             End If
             If CLng(frmOldUsrMagZyGain * 2 ^ 14) <> CLng(frmCurrentUsrMagZyGain * 2 ^ 14) Then
                 temp = frmOldUsrMagZyGain * 2 ^ 14
-                pubRes = comWriteParam(Compass.eTNT_ID.eTNT_USR_MAG_ZY_GAIN, "Error writing Zy Gain", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrZYgain, "Error writing Zy Gain", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Zy", frmCurrentUsrMagZyGain, frmOldUsrMagZyGain, Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo BadExit
@@ -189,7 +189,7 @@ Partial Public Class frmExternal
             Else
                 soft = "0"
             End If
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_DO_SOFT_IRON, "Error writing Do Soft Iron", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", temp)
             If Not pubRes Then
                 ' The log gets the state being replaced and the value just written.
                 pubSettingsLog.LogIt("Use Soft Iron Gains", soft, Trim(temp), Now(), "FAILED", pubUnits.SerialNum, False)
@@ -210,7 +210,7 @@ Partial Public Class frmExternal
             Else
                 soft = "0"
             End If
-            pubRes = comWriteParam(Compass.eTNT_ID.eTNT_3D_SOFT_IRON, "Error writing 3D Soft Iron", temp)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", temp)
             If Not pubRes Then
                 pubSettingsLog.LogIt("3D Soft Iron", soft, Trim(temp), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo BadExit

@@ -12,6 +12,7 @@ Public Class frmLog
     ''' </summary>
     Public Const ORIGINAL_HEIGHT = 343
     Public Const ORIGINAL_WIDTH = 617
+    Private Const MSG_NONE As Short = 0
     ''' <summary>
     ''' The widest text added since the last clear. It sizes the horizontal scroll extent.
     ''' </summary>
@@ -114,7 +115,7 @@ Public Class frmLog
     Public Sub CalibProgress(ByVal iPort As Short)
         On Error Resume Next
         If pubCompass Is Nothing Then Exit Sub
-        If CBool(pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then comGetLog(True)
+        If CBool(pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then comGetLog(True)
     End Sub
 
     ''' <summary>
@@ -135,7 +136,7 @@ Public Class frmLog
 
     Private Sub frmLog_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' Clearing FORM_LOG stops LogIt from feeding this list. The file logging carries on.
-        pubForms = pubForms And Not FORMS.FORM_LOG
+        pubForms = pubForms And Not FORM_LOG
     End Sub
 
     ''' <summary>
@@ -185,7 +186,7 @@ Public Class frmLog
         Me.SetStyle((ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer), True)
         Me.Visible = False
         ' From here on, LogIt mirrors log lines into this list.
-        pubForms = pubForms Or FORMS.FORM_LOG
+        pubForms = pubForms Or FORM_LOG
         Me.Icon = frmSplash.Icon 'Use same icon as splash screen
         ' The form must be an MDI child before RestoreForm, which positions it inside mdiMain's
         ' client area.
@@ -194,7 +195,7 @@ Public Class frmLog
         ' pubSkipClick is held True while the menu checks are set from saved state, so the option
         ' handlers, which test it, do not toggle them again or save settings.
         pubSkipClick = True
-        mnuOptionsShowRecent.Checked = CBool(pubLogCode And LOG_CODE.LOG_SCROLL_SELECTED_ENTRY)
+        mnuOptionsShowRecent.Checked = CBool(pubLogCode And LOG_ALWAYSSHOWRECENT)
         mnuOptionsLogNMEA.Checked = pubCompass.GetLogAll()
         pubSkipClick = False
         Dim TempFont As String = pubXmlApplicationNode("CommLogFontSize").InnerText
@@ -254,7 +255,7 @@ Public Class frmLog
         If Not pubCompass Is Nothing Then
             ' The Boolean Not becomes -1 (all bits) or 0 in the bitwise And. So the LOG_NMEA bit
             ' survives only while no log view is loading, and any nonzero result counts as True.
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -262,13 +263,13 @@ Public Class frmLog
         End If
         ' This holds only when every bit of nmeaCCD is set in both SentenceType and Status, that
         ' is, recording is on and this sentence type is selected.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaCCD)) = nmeaCCD Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_CCD)) = RECORD_CCD Then
             Dim tempHdg As String
             If pubPrevCCDNoHeadng Then
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     ' The one-decimal format is used only when AnglesX10 is set, the radix is base
                     ' 10 and angles are in degrees. Any other unit setting writes the plain
                     ' integer text.
@@ -279,7 +280,7 @@ Public Class frmLog
             End If
             ' The column order is tilt P, tilt R, mag X, Y, Z, total, heading, then the time. The
             ' heading column is blank when the compass reports no heading.
-            Call comRecord(nmeaCCD, NMEA_SENTENCE_ID.CCD, CStr(pubPrevCCDTiltP) & pubCSVSeparator _
+            Call comRecord(RECORD_CCD, RECORD_CCDINDEX, CStr(pubPrevCCDTiltP) & pubCSVSeparator _
                 & CStr(pubPrevCCDTiltR) & pubCSVSeparator _
                 & CStr(pubPrevCCDMagX) & pubCSVSeparator _
                 & CStr(pubPrevCCDMagY) & pubCSVSeparator _
@@ -290,7 +291,7 @@ Public Class frmLog
         End If
 
         ' Non polled sentence check
-        If pubCapture.Status And pubCapture.Type = nmeaCCD Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_CCD Then
             pubCCDSentence.tanP = pubCompass.mCCD.tanP
             pubCCDSentence.tanR = pubCompass.mCCD.tanR
             pubCCDSentence.magX = pubCompass.mCCD.magX
@@ -340,7 +341,7 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -350,11 +351,11 @@ Public Class frmLog
         ' Readings = 0 means no limit. Otherwise a line is written only while this type's count in
         ' BNRReadCount is below Readings. For example, with Readings = 100, counts 0 through 99
         ' pass and 100 stops recording.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_COMPASS_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_COMPASS_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_COMPASS) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_COMPASS, _
             CStr(pubPrevBNRCompassHeading) & pubCSVSeparator _
             & CStr(pubPrevBNRCompassPitch) & pubCSVSeparator _
             & CStr(pubPrevBNRCompassRoll) & pubCSVSeparator _
@@ -373,7 +374,7 @@ Public Class frmLog
 
         ' In VB, = binds tighter than And, so this reads as Status And (Type = nmeaAV). The values
         ' are copied live from mBNR, not from the snapshot above.
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.CompassHeading = pubCompass.mBNR.heading
             pubBNRSentence.CompassPitch = pubCompass.mBNR.pitch
             pubBNRSentence.CompassRoll = pubCompass.mBNR.roll
@@ -424,7 +425,7 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -433,11 +434,11 @@ Public Class frmLog
 
         ' Like every AV handler, this reads the limit and the per-type counters from the
         ' AV_COMPASS_DATA entry. Only the BNRReadCount index differs.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_IMU_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_IMU_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_IMU) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_IMU, _
             CStr(pubPrevBNRIMUAccelXNow) & pubCSVSeparator _
             & CStr(pubPrevBNRIMUAccelYNow) & pubCSVSeparator _
             & CStr(pubPrevBNRIMUAccelZNow) & pubCSVSeparator _
@@ -452,7 +453,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.IMUAccelXNow = pubCompass.mBNR.accelXnow
             pubBNRSentence.IMUAccelYNow = pubCompass.mBNR.accelYnow
             pubBNRSentence.IMUAccelZNow = pubCompass.mBNR.accelZnow
@@ -498,18 +499,18 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_NORM_MAG_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_NORM_MAG_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_NORMMAG) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_NORMMAG, _
             CStr(pubPrevBNRNormMagX) & pubCSVSeparator _
             & CStr(pubPrevBNRNormMagY) & pubCSVSeparator _
             & CStr(pubPrevBNRNormMagZ) & pubCSVSeparator _
@@ -522,7 +523,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.NormMagX = pubCompass.mBNR.magX
             pubBNRSentence.NormMagY = pubCompass.mBNR.magY
             pubBNRSentence.NormMagZ = pubCompass.mBNR.magZ
@@ -570,18 +571,18 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_NORM_TILT_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_NORM_TILT_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_NORMTILT) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_NORMTILT, _
             CStr(pubPrevBNRNormTiltAccelXNow) & pubCSVSeparator _
             & CStr(pubPrevBNRNormTiltAccelYNow) & pubCSVSeparator _
             & CStr(pubPrevBNRNormTiltAccelZNow) & pubCSVSeparator _
@@ -596,7 +597,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.NormTiltAccelXNow = pubCompass.mBNR.accelXnow
             pubBNRSentence.NormTiltAccelYNow = pubCompass.mBNR.accelYnow
             pubBNRSentence.NormTiltAccelZNow = pubCompass.mBNR.accelZnow
@@ -656,20 +657,20 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_MIX_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_MIXDATA) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
             ' The column order here must match whatever reads the MixData CSV. The sixteen values
             ' are followed by the timestamp.
-            Call comRecordBNR(nmeaAV, BNR_MIX_DATA, _
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_MIXDATA, _
             CStr(pubPrevBNRMixDataeTiltXNow) & pubCSVSeparator _
             & CStr(pubPrevBNRMixDataAccelX) & pubCSVSeparator _
             & CStr(pubPrevBNRMixDataGyroXNow) & pubCSVSeparator _
@@ -689,7 +690,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.MixDataeTiltXNow = pubCompass.mBNR.bubbleXnow
             pubBNRSentence.MixDataAccelX = pubCompass.mBNR.accelX
             pubBNRSentence.MixDataGyroXNow = pubCompass.mBNR.gyroXnow
@@ -736,18 +737,18 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_RAW_MAG_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_RAW_MAG_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_RAWMAG) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_RAWMAG, _
             CStr(pubPrevBNRRawMagA) & pubCSVSeparator _
             & CStr(pubPrevBNRRawMagB) & pubCSVSeparator _
             & CStr(pubPrevBNRRawMagC) & pubCSVSeparator _
@@ -758,7 +759,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.RawMagA = pubCompass.mBNR.magA
             pubBNRSentence.RawMagB = pubCompass.mBNR.magB
             pubBNRSentence.RawMagC = pubCompass.mBNR.magC
@@ -810,18 +811,18 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_RAW_TILT_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_RAW_TILT_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_RAWTILT) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_RAWTILT, _
             CStr(pubPrevBNRRawTiltAccelA) & pubCSVSeparator _
             & CStr(pubPrevBNRRawTiltAccelB) & pubCSVSeparator _
             & CStr(pubPrevBNRRawTiltAccelC) & pubCSVSeparator _
@@ -839,7 +840,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.RawTiltAccelA = pubCompass.mBNR.rawAccelA
             pubBNRSentence.RawTiltAccelB = pubCompass.mBNR.rawAccelB
             pubBNRSentence.RawTiltAccelC = pubCompass.mBNR.rawAccelC
@@ -890,18 +891,18 @@ Public Class frmLog
         pubPrevBNRTimeRcvd = pubCompass.mBNR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaAV)) = nmeaAV And _
-            (pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings = 0 Or _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).BNRReadCount(BNR_RAW_GYRO_DATA) < _
-             pubRecord.Sentence(AV_SENTENCE_ID.AV_COMPASS_DATA).Readings) Then
-            Call comRecordBNR(nmeaAV, BNR_RAW_GYRO_DATA, _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
+            (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
+             pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_RAWGYRO) < _
+             pubRecord.Sentence(RECORD_BNRINDEX).Readings) Then
+            Call comRecordBNR(RECORD_BNR, BNRINDEX_RAWGYRO, _
             CStr(pubPrevBNRRawGyroA) & pubCSVSeparator _
             & CStr(pubPrevBNRRawGyroB) & pubCSVSeparator _
             & CStr(pubPrevBNRRawGyroC) & pubCSVSeparator _
@@ -915,7 +916,7 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaAV Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.RawGyroA = pubCompass.mBNR.rawGyroA
             pubBNRSentence.RawGyroB = pubCompass.mBNR.rawGyroB
             pubBNRSentence.RawGyroC = pubCompass.mBNR.rawGyroC
@@ -956,7 +957,7 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -965,12 +966,12 @@ Public Class frmLog
 
         ' Same rule as the AV handlers: Readings = 0 records every sentence, otherwise recording
         ' stops once BINReadCount(BIN_ANGLE_DATA) reaches Readings.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_ANGLE_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_ANGLE_DATA).BINReadCount(BIN_ANGLE_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_ANGLE_DATA).Readings) Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_ANGLE) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
             ' Long / 10 gives a Double, so the temperature column carries one decimal. For
             ' example, 253 is written as 25.3.
-            Call comRecordBIN(nmeaBIN, BIN_ANGLE_DATA, _
+            Call comRecordBIN(RECORD_BIN, BININDEX_ANGLE, _
                 CStr(pubPrevBINAngleHeading) & pubCSVSeparator _
                 & CStr(pubPrevBINAnglePitch) & pubCSVSeparator _
                 & CStr(pubPrevBINAngleRoll) & pubCSVSeparator _
@@ -982,7 +983,7 @@ Public Class frmLog
         End If
 
         ' The captured set also takes accelTotal, which the CSV line above does not write.
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.AngleHeading = pubCompass.mBIN.heading
             pubBINSentence.AnglePitch = pubCompass.mBIN.pitch
             pubBINSentence.AngleRoll = pubCompass.mBIN.roll
@@ -1012,20 +1013,20 @@ Public Class frmLog
         pubPrevHDG.TimeRcvd = pubCompass.mHDG.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaHDG)) = nmeaHDG Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_HDG)) = RECORD_HDG Then
             Dim tempHdg As String
             If pubPrevHDG.noHeading Then
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     tempHdg = Format(pubPrevHDG.headingX10, "0.0")
                 Else
                     tempHdg = CStr(pubPrevHDG.headingX10)
@@ -1033,12 +1034,12 @@ Public Class frmLog
             End If
             ' Deviation and variation are written as absolute values. Their sign is carried by the
             ' direction letter that follows each one in the line.
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHDGDeviation = Format(Math.Abs(pubPrevHDG.deviationX10), "0.0")
             Else
                 pubPrevHDGDeviation = CStr(Math.Abs(pubPrevHDG.deviationX10))
             End If
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHDGVariation = Format(Math.Abs(pubPrevHDG.variationX10), "0.0")
             Else
                 pubPrevHDGVariation = CStr(Math.Abs(pubPrevHDG.variationX10))
@@ -1046,7 +1047,7 @@ Public Class frmLog
 
             ' The columns are heading, deviation, deviation direction, variation, variation
             ' direction, time. A heading flagged as missing leaves the first column empty.
-            Call comRecord(nmeaHDG, NMEA_SENTENCE_ID.HDG, tempHdg _
+            Call comRecord(RECORD_HDG, RECORD_HDGINDEX, tempHdg _
             & pubCSVSeparator _
             & pubPrevHDGDeviation _
             & pubCSVSeparator _
@@ -1059,7 +1060,7 @@ Public Class frmLog
             & Format(pubPrevHDG.TimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaHDG Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_HDG Then
             pubHDGSentence.headingX10 = pubCompass.mHDG.heading
             pubHDGSentence.noHeading = pubCompass.mHDG.noHeading
             pubHDGSentence.deviationX10 = pubCompass.mHDG.deviation
@@ -1080,34 +1081,34 @@ Public Class frmLog
         pubPrevHDT.TimeRcvd = pubCompass.mHDT.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaHDT)) = nmeaHDT Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_HDT)) = RECORD_HDT Then
             Dim tempHdg As String
 
             If pubPrevHDT.noHeading Then
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     tempHdg = Format(pubPrevHDT.headingX10, "0.0")
                 Else
                     tempHdg = CStr(pubPrevHDT.headingX10)
                 End If
             End If
             ' An HDT line has only two columns: heading (blank when there is none) and the time.
-            Call comRecord(nmeaHDT, NMEA_SENTENCE_ID.HDT, tempHdg _
+            Call comRecord(RECORD_HDT, RECORD_HDTINDEX, tempHdg _
             & pubCSVSeparator _
             & Format(pubPrevHDT.TimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
         ' Non polled sentence check
-        If pubCapture.Status And pubCapture.Type = nmeaHDT Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_HDT Then
             pubHDTSentence.headingX10 = pubCompass.mHDT.heading
             pubHDTSentence.noHeading = pubCompass.mHDT.noHeading
 
@@ -1135,20 +1136,20 @@ Public Class frmLog
         pubPrevHTM.TimeRcvd = pubCompass.mHTM.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaHTM)) = nmeaHTM Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_HTM)) = RECORD_HTM Then
             ' A value column is filled only for the status letters listed. For any other status
             ' the column is left empty, but the status letter itself is still written next to it.
             Select Case Asc(pubPrevHTM.magStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMHeading = Format(pubPrevHTM.headingX10, "0.0")
                     Else
                         pubPrevHTMHeading = CStr(pubPrevHTM.headingX10)
@@ -1160,7 +1161,7 @@ Public Class frmLog
             Select Case Asc(pubPrevHTM.pitchStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMPitch = Format(pubPrevHTM.pitchX10, "0.0")
                     Else
                         pubPrevHTMPitch = CStr(pubPrevHTM.pitchX10)
@@ -1172,7 +1173,7 @@ Public Class frmLog
             Select Case Asc(pubPrevHTM.rollStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMRoll = Format(pubPrevHTM.rollX10, "0.0")
                     Else
                         pubPrevHTMRoll = CStr(pubPrevHTM.rollX10)
@@ -1182,12 +1183,12 @@ Public Class frmLog
             End Select
 
             ' Dip and magH use the same unit test as the angles for the one-decimal format.
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHTMDip = Format(pubPrevHTM.dipX10, "0.0")
             Else
                 pubPrevHTMDip = CStr(pubPrevHTM.dipX10)
             End If
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHTMMagH = Format(pubPrevHTM.magH, "0.0")
             Else
                 pubPrevHTMMagH = CStr(pubPrevHTM.magH)
@@ -1195,7 +1196,7 @@ Public Class frmLog
 
             ' The columns are heading, heading status, pitch, pitch status, roll, roll status,
             ' dip, magH, time.
-            Call comRecord(nmeaHTM, NMEA_SENTENCE_ID.HTM, pubPrevHTMHeading _
+            Call comRecord(RECORD_HTM, RECORD_HTMINDEX, pubPrevHTMHeading _
             & pubCSVSeparator _
             & pubPrevHTM.magStatus _
             & pubCSVSeparator _
@@ -1215,7 +1216,7 @@ Public Class frmLog
         End If
 
         ' Non polled sentence check
-        If pubCapture.Status And pubCapture.Type = nmeaHTM Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_HTM Then
             pubHTMSentence.headingX10 = pubCompass.mHTM.heading
             pubHTMSentence.magStatus = CStr(pubCompass.mHTM.headingStatus)
             pubHTMSentence.pitchX10 = pubCompass.mHTM.pitch
@@ -1245,19 +1246,19 @@ Public Class frmLog
         pubPreviousNCD.TimeRcvd = pubCompass.mNCD.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaNCD)) = nmeaNCD Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_NCD)) = RECORD_NCD Then
             If pubPreviousNCD.noHeading Then
                 pubPreviousNCDHeading = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPreviousNCDHeading = Format(pubPreviousNCD.headingX10, "0.0")
                 Else
                     pubPreviousNCDHeading = CStr(pubPreviousNCD.headingX10)
@@ -1265,7 +1266,7 @@ Public Class frmLog
             End If
             ' The columns are tilt P, tilt R, mag N, E, H, V, heading (blank when there is none),
             ' time.
-            Call comRecord(nmeaNCD, NMEA_SENTENCE_ID.NCD, CStr(pubPreviousNCD.tanP) & pubCSVSeparator _
+            Call comRecord(RECORD_NCD, RECORD_NCDINDEX, CStr(pubPreviousNCD.tanP) & pubCSVSeparator _
             & CStr(pubPreviousNCD.tanR) & pubCSVSeparator _
             & CStr(pubPreviousNCD.magN) & pubCSVSeparator _
             & CStr(pubPreviousNCD.magE) & pubCSVSeparator _
@@ -1275,7 +1276,7 @@ Public Class frmLog
             & pubCSVSeparator _
             & Format(pubPreviousNCD.TimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
-        If pubCapture.Status And pubCapture.SentenceType = nmeaNCD Then
+        If pubCapture.Status And pubCapture.SentenceType = CAPTURE_NCD Then
             pubNCDSentence.tanP = pubCompass.mNCD.tanP
             pubNCDSentence.tanR = pubCompass.mNCD.tanR
             pubNCDSentence.magN = pubCompass.mNCD.magN
@@ -1306,7 +1307,7 @@ Public Class frmLog
         pubPreviousRCD.TimeRcvd = pubCompass.mRCD.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -1314,8 +1315,8 @@ Public Class frmLog
         End If
 
         ' RCD raw values are written as they arrive, with no unit formatting.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaRCD)) = nmeaRCD Then
-            Call comRecord(nmeaRCD, NMEA_SENTENCE_ID.RCD, CStr(pubPreviousRCD.tiltAp) & pubCSVSeparator _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_RCD)) = RECORD_RCD Then
+            Call comRecord(RECORD_RCD, RECORD_RCDINDEX, CStr(pubPreviousRCD.tiltAp) & pubCSVSeparator _
             & CStr(pubPreviousRCD.tiltAm) & pubCSVSeparator _
             & CStr(pubPreviousRCD.tiltBp) & pubCSVSeparator _
             & CStr(pubPreviousRCD.tiltBm) & pubCSVSeparator _
@@ -1328,7 +1329,7 @@ Public Class frmLog
             & Format(pubPreviousRCD.TimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaRCD Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_RCD Then
             pubRCDSentence.tiltAp = pubCompass.mRCD.tiltAp
             pubRCDSentence.tiltAm = pubCompass.mRCD.tiltAm
             pubRCDSentence.tiltBp = pubCompass.mRCD.tiltBp
@@ -1366,18 +1367,18 @@ Public Class frmLog
         pubPrevXDR.TimeRcvd = pubCompass.mXDR.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaXDR)) = nmeaXDR Then
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_XDR)) = RECORD_XDR Then
             ' Each XDR field is written only when the sentence carried it. Absent fields leave an
             ' empty column, so the column count stays fixed at six.
             If pubCompass.mXDR.hasPitch Then
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPrevXDRPitch = Format(pubPrevXDR.pitchX10, "0.0")
                 Else
                     pubPrevXDRPitch = CStr(pubPrevXDR.pitchX10)
@@ -1387,7 +1388,7 @@ Public Class frmLog
             End If
 
             If pubCompass.mXDR.hasRoll Then
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = BASE_10) And CBool(pubUnits.Angles = ANGULAR_UNITS.DEGREES) Then
+                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPrevXDRRoll = Format(pubPrevXDR.rollX10, "0.0")
                 Else
                     pubPrevXDRRoll = CStr(pubPrevXDR.rollX10)
@@ -1414,7 +1415,7 @@ Public Class frmLog
                 pubPrevXDRMagZ = ""
             End If
 
-            Call comRecord(nmeaXDR, NMEA_SENTENCE_ID.XDR, pubPrevXDRPitch _
+            Call comRecord(RECORD_XDR, RECORD_XDRINDEX, pubPrevXDRPitch _
             & pubCSVSeparator _
             & pubPrevXDRRoll _
             & pubCSVSeparator _
@@ -1429,7 +1430,7 @@ Public Class frmLog
         End If
 
         ' Non polled sentence check
-        If pubCapture.Status And pubCapture.Type = nmeaXDR Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_XDR Then
             pubXDRSentence.pitchX10 = pubCompass.mXDR.pitch
             pubXDRSentence.rollX10 = pubCompass.mXDR.roll
             pubXDRSentence.magX = pubCompass.mXDR.magX
@@ -1472,7 +1473,7 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -1482,10 +1483,10 @@ Public Class frmLog
         ' The limit and counters come from the BIN_NORM_MAG_DATA entry, which NormTiltData,
         ' RawGyroData, RawAccelData, RawMagData and RawTiltData also read. Each one counts in its
         ' own BINReadCount slot.
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_NORM_MAG_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-            Call comRecordBIN(nmeaBIN, BIN_NORM_MAG_DATA, CStr(pubPrevBINNormMagTiltX) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_NORMMAG) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+            Call comRecordBIN(RECORD_BIN, BININDEX_NORMMAG, CStr(pubPrevBINNormMagTiltX) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINNormMagTiltY) _
                 & pubCSVSeparator _
@@ -1504,7 +1505,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.NormMagTiltX = pubCompass.mBIN.tiltX
             pubBINSentence.NormMagTiltY = pubCompass.mBIN.tiltY
             pubBINSentence.NormMagX = pubCompass.mBIN.magX
@@ -1538,17 +1539,17 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_NORM_TILT_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-                Call comRecordBIN(nmeaBIN, BIN_NORM_TILT_DATA, CStr(pubPrevBINNormTiltA) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_NORMTILT) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+                Call comRecordBIN(RECORD_BIN, BININDEX_NORMTILT, CStr(pubPrevBINNormTiltA) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINNormTiltB) _
                 & pubCSVSeparator _
@@ -1561,7 +1562,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.NormTiltA = pubCompass.mBIN.tiltA
             pubBINSentence.NormTiltB = pubCompass.mBIN.tiltB
             pubBINSentence.NormTiltGyroA = pubCompass.mBIN.gyroA
@@ -1597,17 +1598,17 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_RAW_GYRO_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-            Call comRecordBIN(nmeaBIN, BIN_RAW_GYRO_DATA, CStr(pubPrevBINRawGyroA) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_RAWGYRO) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+            Call comRecordBIN(RECORD_BIN, BININDEX_RAWGYRO, CStr(pubPrevBINRawGyroA) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINRawGyroB) _
                 & pubCSVSeparator _
@@ -1622,7 +1623,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.RawGyroA = pubCompass.mBIN.rawGyroA
             pubBINSentence.RawGyroB = pubCompass.mBIN.rawGyroB
             pubBINSentence.RawGyroAvref = pubCompass.mBIN.gyroAvref
@@ -1660,17 +1661,17 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_ACCEL_RAW_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-            Call comRecordBIN(nmeaBIN, BIN_ACCEL_RAW_DATA, CStr(pubPrevBINRawAccelAx) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_RAWACCEL) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+            Call comRecordBIN(RECORD_BIN, BININDEX_RAWACCEL, CStr(pubPrevBINRawAccelAx) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINRawAccelAy) _
                 & pubCSVSeparator _
@@ -1689,7 +1690,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.RawAccelAx = pubCompass.mBIN.accelAx
             pubBINSentence.RawAccelAy = pubCompass.mBIN.accelAy
             pubBINSentence.RawAccelBx = pubCompass.mBIN.accelBx
@@ -1727,17 +1728,17 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_MAG_RAW_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-            Call comRecordBIN(nmeaBIN, BIN_MAG_RAW_DATA, CStr(pubPrevBINRawMagA) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_RAWMAG) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+            Call comRecordBIN(RECORD_BIN, BININDEX_RAWMAG, CStr(pubPrevBINRawMagA) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINRawMagB) _
                 & pubCSVSeparator _
@@ -1754,7 +1755,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.RawMagA = pubCompass.mBIN.magA
             pubBINSentence.RawMagB = pubCompass.mBIN.magB
             pubBINSentence.RawMagC = pubCompass.mBIN.magC
@@ -1793,17 +1794,17 @@ Public Class frmLog
         pubPrevBINTimeRcvd = pubCompass.mBIN.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
 
-        If (pubRecord.Status And (pubRecord.SentenceType And nmeaBIN)) = nmeaBIN And (pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings = 0 Or _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).BINReadCount(BIN_TILT_RAW_DATA) < _
-            pubRecord.Sentence(BIN_SENTENCE_ID.BIN_NORM_MAG_DATA).Readings) Then
-            Call comRecordBIN(nmeaBIN, BIN_TILT_RAW_DATA, CStr(pubPrevBINRawTiltAp) _
+        If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
+            pubRecord.Sentence(RECORD_BININDEX).BINReadCount(BININDEX_RAWTILT) < _
+            pubRecord.Sentence(RECORD_BININDEX).Readings) Then
+            Call comRecordBIN(RECORD_BIN, BININDEX_RAWTILT, CStr(pubPrevBINRawTiltAp) _
                 & pubCSVSeparator _
                 & CStr(pubPrevBINRawTiltAm) _
                 & pubCSVSeparator _
@@ -1822,7 +1823,7 @@ Public Class frmLog
                 & Format(pubPrevBINTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        If pubCapture.Status And pubCapture.Type = nmeaBIN Then
+        If pubCapture.Status And pubCapture.Type = CAPTURE_BIN Then
             pubBINSentence.RawTiltAp = pubCompass.mBIN.tiltAp
             pubBINSentence.RawTiltAm = pubCompass.mBIN.tiltAm
             pubBINSentence.RawTiltBp = pubCompass.mBIN.tiltBp
@@ -1868,7 +1869,7 @@ Public Class frmLog
         ' This handler only pulls the comm log. Its guard tests pubCnmea, where the others test
         ' pubCompass.
         If Not pubCnmea Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
@@ -1887,28 +1888,28 @@ Public Class frmLog
         If pubIgnoreSerialErrors Then Exit Sub
         Dim msg As String = ""
 
-        If CBool(code And RX_OVERRUN) Then
+        If CBool(code And CompassCom.MASK_RxOverRun) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass receive overrun" & vbNewLine
         End If
-        If CBool(code And FRAMING_ERROR) Then
+        If CBool(code And CompassCom.MASK_RxFramingErr) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass receive framing error" & vbNewLine
         End If
-        If CBool(code And BUFFER_OVERRUN) Then
+        If CBool(code And CompassCom.MASK_RxBufOverRun) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass receive buffer overrun" & vbNewLine
         End If
-        If CBool(code And CHECKSUM_ERROR) Then
+        If CBool(code And CompassCom.MASK_RxCheckSumErr) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass detected checksum error in received sentence" & vbNewLine
         End If
-        If CBool(code And UNKNOWN_SENTENCE) Then
+        If CBool(code And CompassCom.MASK_UnknownSent) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass received unknown NMEA sentence" & vbNewLine
         End If
-        If CBool(code And EEPROM_BLOCK_READ_ERROR) Then
+        If CBool(code And CompassCom.MASK_EEreadError) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass EEPROM read error" & vbNewLine
         End If
-        If CBool(code And POWER_ON_RESET) Then
+        If CBool(code And CompassCom.MASK_PowerOnReset) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass power-on reset" & vbNewLine
         End If
-        If CBool(code And TIMER_RESET) Then
+        If CBool(code And CompassCom.MASK_TimeOutReset) Then
             msg &= "Unit:  " & pubUnits.SerialNum & ", Compass timer reset" & vbNewLine
         End If
         ' The same text goes to the main window's message area and to the log file, the latter
@@ -1928,7 +1929,7 @@ Public Class frmLog
         Dim j As Integer
 
         ' An unexpected event is reported, but the copy below still runs.
-        If Not pubUnits.CalPending Then mainReportError("Statistics event was fired unexpectedly.", "", ERR_CALLBACK)
+        If Not pubUnits.CalPending Then mainReportError("Statistics event was fired unexpectedly.", "", REPORT_ERROR)
         j = 0
         ' The statistics are copied index for index, since j always equals i. pubCompass.Stat
         ' needs at least UBound(pubStatistics) + 1 entries.
@@ -2011,7 +2012,7 @@ Public Class frmLog
         ' When the option to stay on the most recent entry is off, the list jumps to its first
         ' row. pubSkipClick keeps click handlers that test it from acting on this selection. Any
         ' failure here is skipped by the On Error Resume Next above.
-        If Not (pubLogCode And LOG_CODE.LOG_SCROLL_SELECTED_ENTRY) = LOG_CODE.LOG_SCROLL_SELECTED_ENTRY Then
+        If Not (pubLogCode And LOG_ALWAYSSHOWRECENT) = LOG_ALWAYSSHOWRECENT Then
             pubSkipClick = True
             lstLog.SelectedIndex = 0
             pubSkipClick = False
@@ -2048,7 +2049,7 @@ Public Class frmLog
         Try
             pubLogFile.WriteLine(str2)
         Catch ex As Exception
-            mainReportError("An error occurred while writing to the log file:  " & pubLogFileStream.Name, "Error:  " & ex.Message, ERR_REFRESH)
+            mainReportError("An error occurred while writing to the log file:  " & pubLogFileStream.Name, "Error:  " & ex.Message, REPORT_ERRORNOLOG)
             Exit Sub
         End Try
         ' The file is flushed after every message, so it is up to date even if the program stops
@@ -2056,7 +2057,7 @@ Public Class frmLog
         pubLogFile.Flush()
         ' The list is fed only while the FORM_LOG bit is set. Load sets it and FormClosed clears
         ' it, so lines logged while the form is not loaded go only to the file.
-        If ((pubForms And FORMS.FORM_LOG) = FORMS.FORM_LOG) Then
+        If ((pubForms And FORM_LOG) = FORM_LOG) Then
             ' sep.ToCharArray holds CR and LF as two separate characters, so each CR LF pair
             ' splits into a line, an empty piece and the next line. For example, "a" & vbNewLine &
             ' "b" gives "a", "", "b", and the length check below drops the empty piece.
@@ -2066,7 +2067,7 @@ Public Class frmLog
                     Call SetText(str1)
                     ' From another thread, SetText and SetIndex only queue work with BeginInvoke.
                     ' So pubSkipClick is back to False before the queued selection actually runs.
-                    If (pubLogCode And LOG_CODE.LOG_SCROLL_SELECTED_ENTRY) = LOG_CODE.LOG_SCROLL_SELECTED_ENTRY Then
+                    If (pubLogCode And LOG_ALWAYSSHOWRECENT) = LOG_ALWAYSSHOWRECENT Then
                         pubSkipClick = True
                         Call SetIndex(lstLog.Items.Count - 1)
                         pubSkipClick = False
@@ -2103,15 +2104,15 @@ Public Class frmLog
         If pubSkipClick Then Exit Sub
         mnuOptionsLogNMEA.Checked = Not mnuOptionsLogNMEA.Checked
         If mnuOptionsLogNMEA.Checked Then
-            pubLogCode = pubLogCode Or LOG_CODE.LOG_NMEA
+            pubLogCode = pubLogCode Or LOG_SENTENCES
         Else
-            pubLogCode = pubLogCode And Not LOG_CODE.LOG_NMEA
+            pubLogCode = pubLogCode And Not LOG_SENTENCES
         End If
         ' The compass and the timer are updated only while the unit is valid. The log code is
         ' saved either way.
         If pubUnits.Valid Then
             ' Set the log all flag.
-            pubCompass.SetLogAll(CBool(pubLogCode And LOG_CODE.LOG_NMEA))
+            pubCompass.SetLogAll(CBool(pubLogCode And LOG_SENTENCES))
             ' The timer pulls the log once every 1000 ms only in IMU mode with log-all set and a
             ' display update rate of 0. Its Tick handler switches it off again if either of the
             ' last two changes.
@@ -2187,9 +2188,9 @@ Public Class frmLog
         If pubSkipClick Then Exit Sub
         mnuOptionsShowRecent.Checked = Not mnuOptionsShowRecent.Checked
         If mnuOptionsShowRecent.Checked Then
-            pubLogCode = pubLogCode Or LOG_CODE.LOG_SCROLL_SELECTED_ENTRY
+            pubLogCode = pubLogCode Or LOG_ALWAYSSHOWRECENT
         Else
-            pubLogCode = pubLogCode And Not LOG_CODE.LOG_SCROLL_SELECTED_ENTRY
+            pubLogCode = pubLogCode And Not LOG_ALWAYSSHOWRECENT
         End If
         pubXmlApplicationNode("LogCode").InnerText = pubLogCode
         pubXmlFile.Save(pubXmlFileName)
@@ -2217,7 +2218,7 @@ Public Class frmLog
     ''' </summary>
     Public Sub CAL(ByVal iPort As Short)
         If Not pubCompass Is Nothing Then
-            If (pubLogCode And LOG_CODE.LOG_NMEA) And (Not pubLoadingLogView) Then
+            If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)

@@ -32,12 +32,12 @@ Partial Public Class frmOnboard
 
         ' The values are read first, but nothing touches the controls unless this form's bit is
         ' set in pubForms.
-        If (pubForms And eForms.frmOnboard) <> eForms.frmOnboard Then Exit Sub
+        If (pubForms And FORM_ONBOARD) <> FORM_ONBOARD Then Exit Sub
 
         ' The status arrives as a character and its code is matched against eCalSentenceStatus. An
         ' empty calStatus makes Asc throw, so no case runs.
         Select Case Asc(mCAL.calStatus)
-            Case eCalSentenceStatus.calCoarseUpdate
+            Case CALSTATUS_GOOD
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
 
                 'NOTE:  lblMagOutOfRange and lblTiltOutOfRange require at least 2 good samples in a row to turn off.
@@ -60,23 +60,23 @@ Partial Public Class frmOnboard
                 SetButtonEnabled(btnFinish, mCAL.numSaved >= 6)
 
 
-            Case eCalSentenceStatus.magOutOfRange
+            Case CALSTATUS_MAGOUTOFRANGE
                 SetLabelVisible(lblMagOutOfRange, IsVisible:=True)
                 ' Any out-of-range report breaks the run of good updates, so the count toward
                 ' hiding the warnings starts over.
                 pubCalMagGoodCount = 0
 
-            Case eCalSentenceStatus.tiltOutOfRange
+            Case CALSTATUS_TILTOUTOFRANGE
                 SetLabelVisible(lblTiltOutOfRange, IsVisible:=True)
                 ' Same restart as for the magnetic warning, because both labels share one counter.
                 pubCalMagGoodCount = 0
 
-            Case eCalSentenceStatus.COARSE_RESET
+            Case CALSTATUS_REVERSED
                 SetLabelText(lblSaved, "0")
                 SetLabelVisible(lblMagOutOfRange, IsVisible:=False)
                 SetLabelVisible(lblTiltOutOfRange, IsVisible:=False)
 
-            Case eCalSentenceStatus.calCoarseSuccess
+            Case CALSTATUS_DONE
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -90,7 +90,7 @@ Partial Public Class frmOnboard
                 ' Switch is enabled only after a successful coarse calibration.
                 SetButtonEnabled(btnSwitch, True)
 
-            Case eCalSentenceStatus.calFineSuccess
+            Case CALSTATUS_NEWOFFSETSSAVED
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -140,7 +140,7 @@ Partial Public Class frmOnboard
 
                 EnableOptions(True)
 
-            Case eCalSentenceStatus.calFineNewOffsets
+            Case CALSTATUS_USENEWOFFSETS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -176,7 +176,7 @@ Partial Public Class frmOnboard
 
                 SetLabelVisible(lblResults, True)
 
-            Case eCalSentenceStatus.calFineOldOffsets
+            Case CALSTATUS_KEEPOLDOFFSETS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -213,7 +213,7 @@ Partial Public Class frmOnboard
 
                 SetLabelVisible(lblResults, True)
 
-            Case eCalSentenceStatus.calFail
+            Case CALSTATUS_TOOFEWPOINTS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -237,7 +237,7 @@ Partial Public Class frmOnboard
 
                 EnableOptions(True)
 
-            Case eCalSentenceStatus.calFail1
+            Case CALSTATUS_LOWMAG
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
                 lblStatus.ForeColor = Color.Black
@@ -311,15 +311,6 @@ Partial Public Class frmOnboard
     ''' Each delegate matches its helper's signature exactly, so the helper can post itself to the
     ''' UI thread.
     ''' </summary>
-    Delegate Sub SetLabelTextCallback(ByRef TheLabel As Label, ByVal TheText As String)
-    Delegate Sub SetButtonTextCallback(ByRef TheButton As Button, ByVal TheText As String)
-    Delegate Sub SetLabelVisibleCallback(ByRef TheLabel As Label, ByVal IsVisible As Boolean)
-    Delegate Sub SetButtonVisibleCallback(ByRef TheButton As Button, ByVal IsVisible As Boolean)
-    Delegate Sub SetButtonEnabledCallback(ByRef TheButton As Button, ByVal Enabled As Boolean)
-    Delegate Sub SetButtonToolTipCallback(ByRef TheButton As Button, ByVal TheText As String)
-    Delegate Sub SetButtonFocusCallback(ByRef TheButton As Button)
-    Delegate Sub SetRadioButtonEnabledCallback(ByRef TheRadioButton As RadioButton, ByVal Enabled As Boolean)
-    Delegate Sub SetTextBoxEnabledCallback(ByRef TheTextBox As TextBox, ByVal Enabled As Boolean)
 
     ''' <summary>
     ''' Thread safe method for updating the status of a label from a different thread.

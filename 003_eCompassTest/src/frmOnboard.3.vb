@@ -136,7 +136,7 @@ Partial Public Class frmOnboard
         Dim bOldState As Object
         bOldState = pubSkipResetMsg
         pubSkipResetMsg = True
-        pubBoolRes = comWriteParam(eTNT_ID.PARAM_ID_HDG_SEND_TSH, "Error setting SendTiltRef", 1)
+        pubBoolRes = comWriteParam(eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
         pubSkipResetMsg = bOldState
 
         ' Setting e.Cancel does not end the handler; the checks below still run.
@@ -161,7 +161,7 @@ Partial Public Class frmOnboard
             pubDialogRes = MessageBox.Show("Are you sure that you want to cancel the current operation?", Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If pubDialogRes = Windows.Forms.DialogResult.Yes Then
                 'disable tilt reference
-                If Not comWriteParam(eTNT_ID.PARAM_ID_HDG_SEND_TSH, "Error setting SendTiltRef", 1) Then
+                If Not comWriteParam(eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                     mainReportError("Unable to cancel OnBoard Calibration", "", 2)
                     Exit Sub
                 Else
@@ -172,7 +172,7 @@ Partial Public Class frmOnboard
                 ' Writing 0 to PARAM_ID_CAL_GO stops the calibration.
                 OnBoardArgs = 0
 
-                If comWriteParam(eTNT_ID.PARAM_ID_CAL_GO, "Error starting OnBoard calibration", OnBoardArgs) Then
+                If comWriteParam(eTNT_ID.ID_fGyroCalibrateMode, "Error starting OnBoard calibration", OnBoardArgs) Then
                     pubSettingsLog.LogIt("Gyro Calibrate Mode", "Onboard Cal", "Normal", Now, "STOPPED", pubUnits.SerialNum, True)
                     frmOnBoardGyroCalibrateMode = False
                     'set dialog
@@ -264,7 +264,7 @@ Partial Public Class frmOnboard
         Dim lArg As Long
         ' Each offset is read on its own. On a failed read the label turns red, and the old text
         ' and cached offset keep their previous values.
-        If comReadParam(eTNT_ID.PARAM_ID_CAL_MAG_X_OFFSET, "Error reading Mag X Offset", lArg) Then
+        If comReadParam(eTNT_ID.ID_wMagXoffset, "Error reading Mag X Offset", lArg) Then
             'populate form with data
             lblOldOffsetX.Text = lArg
             lblOffsetX.ForeColor = Color.Navy
@@ -273,7 +273,7 @@ Partial Public Class frmOnboard
             If Not lblOffsetX.ForeColor = Color.Red Then lblOffsetX.ForeColor = Color.Red
         End If
 
-        If comReadParam(eTNT_ID.PARAM_ID_CAL_MAG_Y_OFFSET, "Error reading Mag Y Offset", lArg) Then
+        If comReadParam(eTNT_ID.ID_wMagYoffset, "Error reading Mag Y Offset", lArg) Then
             'populate form with data
             lblOldOffsetY.Text = lArg
             lblOffsetY.ForeColor = Color.Navy
@@ -282,7 +282,7 @@ Partial Public Class frmOnboard
             If Not lblOffsetY.ForeColor = Color.Red Then lblOffsetY.ForeColor = Color.Red
         End If
 
-        If comReadParam(eTNT_ID.PARAM_ID_CAL_MAG_Z_OFFSET, "Error reading Mag Z Offset", lArg) Then
+        If comReadParam(eTNT_ID.ID_wMagZoffset, "Error reading Mag Z Offset", lArg) Then
             'populate form with data
             lblOldOffsetZ.Text = lArg
             lblOffsetZ.ForeColor = Color.Navy

@@ -20,7 +20,7 @@ Partial Public Class frmOnboard
         ' Each axis is range-checked and written on its own. One axis out of range or failing to
         ' write does not stop the other axes.
         If CLng(Me.lblNewOffsetX.Text) >= -10000 And CLng(Me.lblNewOffsetX.Text) <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetX, "X Offset", CLng(Me.lblNewOffsetX.Text))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagXoffset, "X Offset", CLng(Me.lblNewOffsetX.Text))
             ' Success and failure are both logged. Only the fifth argument differs: empty on
             ' success, "FAILED" on failure.
             If pubLongRes Then
@@ -38,7 +38,7 @@ Partial Public Class frmOnboard
         End If
 
         If CLng(Me.lblNewOffsetY.Text) >= -10000 And CLng(Me.lblNewOffsetY.Text) <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetY, "Y Offset", CLng(Me.lblNewOffsetY.Text))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagYoffset, "Y Offset", CLng(Me.lblNewOffsetY.Text))
             If pubLongRes Then
                 pubSettingsLog.LogIt("Y Offset", Me.lblOldOffsetY.Text, Me.lblNewOffsetY.Text, Now, "", pubUnits.SerialNum, False)
                 Me.lblOldOffsetY.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -51,7 +51,7 @@ Partial Public Class frmOnboard
         End If
 
         If CLng(Me.lblNewOffsetZ.Text) >= -10000 And CLng(Me.lblNewOffsetZ.Text) <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetZ, "Z Offset", CLng(Me.lblNewOffsetZ.Text))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Z Offset", CLng(Me.lblNewOffsetZ.Text))
             If pubLongRes Then
                 pubSettingsLog.LogIt("Z Offset", Me.lblOldOffsetZ.Text, Me.lblNewOffsetZ.Text, Now, "", pubUnits.SerialNum, False)
                 Me.lblOldOffsetZ.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -86,7 +86,7 @@ Partial Public Class frmOnboard
 
         ' The range check here uses the stored frmOffsetX/Y/Z values rather than the label text.
         If frmOffsetX >= -10000 And frmOffsetX <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetX, "X Offset", CLng(frmOffsetX))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagXoffset, "X Offset", CLng(frmOffsetX))
             If pubLongRes Then
                 ' Old and new labels trade places in the log, because this puts the stored offsets
                 ' back over the new ones.
@@ -101,7 +101,7 @@ Partial Public Class frmOnboard
         End If
 
         If frmOffsetY >= -10000 And frmOffsetY <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetY, "Y Offset", CLng(frmOffsetY))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagYoffset, "Y Offset", CLng(frmOffsetY))
             If pubLongRes Then
                 pubSettingsLog.LogIt("Y Offset", Me.lblNewOffsetY.Text, Me.lblOldOffsetY.Text, Now, "", pubUnits.SerialNum, False)
                 Me.lblOldOffsetY.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -114,7 +114,7 @@ Partial Public Class frmOnboard
         End If
 
         If frmOffsetZ >= -10000 And frmOffsetZ <= 10000 Then
-            pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOffsetZ, "Z Offset", CLng(frmOffsetZ))
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Z Offset", CLng(frmOffsetZ))
             If pubLongRes Then
                 pubSettingsLog.LogIt("Z Offset", Me.lblNewOffsetZ.Text, Me.lblOldOffsetZ.Text, Now, "", pubUnits.SerialNum, False)
                 Me.lblOldOffsetZ.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -191,7 +191,7 @@ Partial Public Class frmOnboard
                 MyVal = 0
             End If
             ' For 3D, only OnBoardIs3D is written; OnBoardUseVRef is left as it is.
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardIs3D, "Error writing OnBoardIs3D", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error writing OnBoardIs3D", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "", pubUnits.SerialNum, NewGuTime)
                 panGeo.Tag = "3"
                 frmOnBoardIs3D = CBool(MyVal = 1)
@@ -236,7 +236,7 @@ Partial Public Class frmOnboard
             End If
             ' OnBoardUseVRef is written first (1 for 2D VRef, 0 for 2D). OnBoardIs3D is cleared
             ' only after that write succeeds.
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardUseVRef, "Error writing OnBoardUseVRef", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardUseVref, "Error writing OnBoardUseVRef", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, NewValue, Now, "", pubUnits.SerialNum, NewGuTime)
                 ' MyVal is 0 or 1, so any nonzero value selects "2V".
                 If MyVal Then
@@ -245,7 +245,7 @@ Partial Public Class frmOnboard
                     panGeo.Tag = "2"
                 End If
                 frmOnBoardUseVRef = CBool(MyVal = 1)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOnBoardIs3D, "Error clearing OnBoardIs3D", 0)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error clearing OnBoardIs3D", 0)
             Else
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, "2D", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
             End If
@@ -287,7 +287,7 @@ Partial Public Class frmOnboard
                 MyVal = 0
             End If
 
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardIsMS, "Error writing OnBoardIsMultiStep", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error writing OnBoardIsMultiStep", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Collection", OldValue, "MultiStep", Now, "", pubUnits.SerialNum, NewGuTime)
                 panCol.Tag = "M"
                 frmOnBoardIsMultiStep = CBool(MyVal = 1)
@@ -334,7 +334,7 @@ Partial Public Class frmOnboard
 
             ' OnBoardIsT takes 1 for Time and 0 for Angle. OnBoardIsMS is cleared only after this
             ' write succeeds.
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardIsT, "Error writing OnBoardIsTimed", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsTimed, "Error writing OnBoardIsTimed", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Collection", OldValue, NewValue, Now, "", pubUnits.SerialNum, NewGuTime)
                 If MyVal Then
                     panCol.Tag = "T"
@@ -345,7 +345,7 @@ Partial Public Class frmOnboard
                 btnSample.Enabled = False
                 btnFinish.Enabled = False
                 ToolTip.SetToolTip(txtNumReadings, "Number of readings to skip between captures")
-                pubLongRes = comWriteParam(Compass.eTNT_ID.eTNTOnBoardIsMS, "Error clearing OnBoardIsMultiStep", 0)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error clearing OnBoardIsMultiStep", 0)
             Else
                 pubSettingsLog.LogIt("Onboard Collection", NewValue, OldValue, Now, "FAILED", pubUnits.SerialNum, NewGuTime)
             End If
@@ -373,7 +373,7 @@ Partial Public Class frmOnboard
 
             OldValue = txtNumReadings.Tag
             NewValue = txtNumReadings.Text
-            pubLongRes = ValidateTextBox(txtNumReadings, txtNumReadings.Text, 0, 255, Compass.eTNT_ID.eTNTOnBoardSampleCount, "Error writing OnBoardSampleCount")
+            pubLongRes = ValidateTextBox(txtNumReadings, txtNumReadings.Text, 0, 255, Compass.eTNT_ID.ID_cOnBoardSampleCount, "Error writing OnBoardSampleCount")
             ' Success shows as -1, the value True takes when stored in a Long. Invalid input gives
             ' 0, and the text is put back to the Tag value.
             If pubLongRes = -1 Then
@@ -413,7 +413,7 @@ Partial Public Class frmOnboard
             End If
             OldValue = chkProgSampleCompletion.Tag
             NewValue = chkProgSampleCompletion.Checked
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardNoCalMsg, "Error writing OnBoardNoCALMsg", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardNoCALmsg, "Error writing OnBoardNoCALMsg", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "", pubUnits.SerialNum, NewGuTime)
                 chkProgSampleCompletion.Tag = chkProgSampleCompletion.Checked
                 frmOnBoardNoCALMsg = CBool(MyVal = 1)
@@ -456,7 +456,7 @@ Partial Public Class frmOnboard
             End If
             OldValue = chkCompAuto.Tag
             NewValue = chkCompAuto.Checked
-            If comWriteParam(Compass.eTNT_ID.eTNTOnBoardAutoApply, "Error writing OnBoard AutoApply", MyVal) Then
+            If comWriteParam(Compass.eTNT_ID.ID_fOnBoardAutoApply, "Error writing OnBoard AutoApply", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "", pubUnits.SerialNum, NewGuTime)
                 chkCompAuto.Tag = chkCompAuto.Checked
                 frmOnBoardAutoApply = CBool(MyVal = 1)

@@ -28,7 +28,7 @@ Partial Public Class frmOnboard
         Dim tfOk As Boolean
         ' Only a successful finish resets the Start caption, which returns btnStart_Click to its
         ' start path.
-        tfOk = comWriteParam(Compass.eTNT_ID.NTID_ONBOARDFINISH, "Error starting OnBoard calibration", 1)
+        tfOk = comWriteParam(Compass.eTNT_ID.ID_fOnBoardFinishNow, "Error starting OnBoard calibration", 1)
         If tfOk Then
             pubSettingsLog.LogIt("Gyro Calibrate Mode", "Normal", "Onboard Cal", Now, "FINISHED", pubUnits.SerialNum, True)
             frmOnBoardGyroCalibrateMode = False
@@ -48,7 +48,7 @@ Partial Public Class frmOnboard
         ' The pause and the SendTiltRef write run after both a successful and a failed finish.
         utilPause(1000, SPANTYPE.Milliseconds)
         pubSkipResetMsg = True
-        pubBoolRes = comWriteParam(Compass.eTNT_ID.NTID_SENDTILTREF, "Error setting SendTiltRef", 1)
+        pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
         ' This restores the caller's value even though the write above may have failed.
         pubSkipResetMsg = CBool(sTempPubSkipResetMsg)
     End Sub
@@ -57,7 +57,7 @@ Partial Public Class frmOnboard
         mdiMain.SetMessage(False)
         Me.Focus()
         Dim tfOk As Boolean
-        tfOk = comWriteParam(Compass.eTNT_ID.NTID_ONBOARDSAMPLE, "Error taking sample", 1)
+        tfOk = comWriteParam(Compass.eTNT_ID.ID_fOnBoardTriggerSample, "Error taking sample", 1)
         If tfOk Then
             pubSettingsLog.LogIt("Trigger Sample", "", "", Now, "Sample Taken", pubUnits.SerialNum, True)
         Else
@@ -111,7 +111,7 @@ Partial Public Class frmOnboard
 
             ' SendTiltRef must be accepted before the start command. On failure nothing more is
             ' written and the options stay editable.
-            If Not comWriteParam(Compass.eTNT_ID.NTID_SENDTILTREF, "Error setting SendTiltRef", 1) Then
+            If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                 mainReportError("Unable to enable OnBoard Calibration", "", 2)
                 Exit Sub
             End If
@@ -119,7 +119,7 @@ Partial Public Class frmOnboard
             Dim tfOk As Boolean
             ' ONBOARDSTART with value 1 starts calibration. The cancel path sends the same ID with
             ' 0.
-            tfOk = comWriteParam(Compass.eTNT_ID.NTID_ONBOARDSTART, "Error starting OnBoard calibration", 1)
+            tfOk = comWriteParam(Compass.eTNT_ID.ID_fGyroCalibrateMode, "Error starting OnBoard calibration", 1)
             If tfOk Then
                 pubSettingsLog.LogIt("Gyro Calibrate Mode", "Normal", "Onboard Cal", Now, "", pubUnits.SerialNum, True)
                 frmOnBoardGyroCalibrateMode = True
@@ -139,7 +139,7 @@ Partial Public Class frmOnboard
             ' saved value is restored before the result is checked, so it is restored even on
             ' failure.
             pubSkipResetMsg = True
-            pubBoolRes = comWriteParam(Compass.eTNT_ID.NTID_SENDTILTREF, "Error setting SendTiltRef", 1)
+            pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
             pubSkipResetMsg = CBool(sTempPubSkipResetMsg)
             If Not pubBoolRes Then
                 mainReportError("Unable to cancel OnBoard Calibration", "", 2)
@@ -148,7 +148,7 @@ Partial Public Class frmOnboard
             pubSendTiltRef = True
             Dim tfOk As Boolean
             ' A value of 0 on the start ID stops the calibration.
-            tfOk = comWriteParam(Compass.eTNT_ID.NTID_ONBOARDSTART, "Error stopping OnBoard calibration", 0)
+            tfOk = comWriteParam(Compass.eTNT_ID.ID_fGyroCalibrateMode, "Error stopping OnBoard calibration", 0)
             If tfOk Then
                 pubSettingsLog.LogIt("Gyro Calibrate Mode", "Onboard Cal", "Normal", Now, "STOPPED", pubUnits.SerialNum, True)
                 ' The Start caption is not changed here, only the mode flag and the options.

@@ -87,9 +87,9 @@ Public Class frmOrient
         timQuery.Enabled = False
 
         'restore original settings
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_SEND_TILTREF, "Error setting SendTiltRef", 1)
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_BNR_POLLRATE, "Error setting BNR Rate", frmOldBNRRate)
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_BNR_FLAGS, "Error setting BNRFlags", frmOldBNRFlags)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_cBNRrate, "Error setting BNR Rate", frmOldBNRRate)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_cBNRflags, "Error setting BNRFlags", frmOldBNRFlags)
 
         RemoveHandler pubMnuItem_Orient.Click, AddressOf MenuClick
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_Orient)
@@ -162,7 +162,7 @@ Public Class frmOrient
 
         'read original settings
         pubRes = comReadRate(8, "Error reading BNR Rate", frmOldBNRRate)
-        pubRes = comReadParam(Compass.eTNT_ID.ID_BNR_FLAGS, "Error reading BNRFlags", frmOldBNRFlags)
+        pubRes = comReadParam(Compass.eTNT_ID.ID_cBNRflags, "Error reading BNRFlags", frmOldBNRFlags)
 
         'get the compass orientation and show it - cno bother with dots
         pubOrientation = New Compass.MountingOrientation(pubCompass)
@@ -175,9 +175,9 @@ Public Class frmOrient
         ' If the device reports a side not listed here, no option is checked. ApplyValue would
         ' then compare against 0.
         Select Case pubOrientation.GetSideForward
-            Case Compass.MountingOrientation.eCompassSides.NON_CONNECTOR
+            Case Compass.MountingOrientation.eCompassSides.FRONT
                 optNonConnectorEnd.Checked = True
-            Case Compass.MountingOrientation.eCompassSides.CONNECTOR
+            Case Compass.MountingOrientation.eCompassSides.BACK
                 optConnectorEnd.Checked = True
             Case Compass.MountingOrientation.eCompassSides.LEFT
                 optLeftSide.Checked = True
@@ -191,12 +191,12 @@ Public Class frmOrient
         pubSkipClick = False ' resume option click setting to FrmDirty
 
         'set rate flags
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_SEND_TILTREF, "Error setting SendTiltRef", 1)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
 
         ' Rate 0 and flags 4 apply only while the form is open. FormClosed puts back frmOldBNRRate
         ' and frmOldBNRFlags.
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_BNR_POLLRATE, "Error setting BNR Rate", 0)
-        pubRes = comWriteParam(Compass.eTNT_ID.ID_BNR_FLAGS, "Error setting BNRFlags", 4)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_cBNRrate, "Error setting BNR Rate", 0)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_cBNRflags, "Error setting BNRFlags", 4)
 
         'setup the query timer
         SetQueryTimer()
@@ -243,7 +243,7 @@ Public Class frmOrient
                 optLeftSide.Enabled = False : optRightSide.Enabled = False
                 optTop.Enabled = True : optBottom.Enabled = True
                 lblWarning.Visible = optLeftSide.Checked Or optRightSide.Checked
-            Case Compass.MountingOrientation.eCompassSides.NON_CONNECTOR, Compass.MountingOrientation.eCompassSides.CONNECTOR
+            Case Compass.MountingOrientation.eCompassSides.FRONT, Compass.MountingOrientation.eCompassSides.BACK
                 lblPosition.Text = POSITION_VERT
                 picNormal.Visible = False : picUpsideDown.Visible = False
                 picSide.Visible = False : picVert.Visible = True
@@ -288,9 +288,9 @@ Public Class frmOrient
 
         ApplyValue = False   'newly set value is not applied
         If optNonConnectorEnd.Checked Then
-            NewSideForward = Compass.MountingOrientation.eCompassSides.NON_CONNECTOR
+            NewSideForward = Compass.MountingOrientation.eCompassSides.FRONT
         ElseIf optConnectorEnd.Checked Then
-            NewSideForward = Compass.MountingOrientation.eCompassSides.CONNECTOR
+            NewSideForward = Compass.MountingOrientation.eCompassSides.BACK
         ElseIf optLeftSide.Checked Then
             NewSideForward = Compass.MountingOrientation.eCompassSides.LEFT
         ElseIf optRightSide.Checked Then
@@ -388,7 +388,7 @@ Public Class frmOrient
         mdiMain.SetMessage(False, "")
         Me.Focus()
         ResetColors()
-        If pubOrientation.GetSideForward <> Compass.MountingOrientation.eCompassSides.CONNECTOR Then
+        If pubOrientation.GetSideForward <> Compass.MountingOrientation.eCompassSides.BACK Then
             optConnectorEnd.ForeColor = Color.Blue : frmDirty = True : btnOK.Enabled = frmDirty
         Else
             optConnectorEnd.ForeColor = Color.Black : frmDirty = False : btnOK.Enabled = frmDirty
@@ -415,7 +415,7 @@ Public Class frmOrient
         mdiMain.SetMessage(False, "")
         Me.Focus()
         ResetColors()
-        If pubOrientation.GetSideForward <> Compass.MountingOrientation.eCompassSides.NON_CONNECTOR Then
+        If pubOrientation.GetSideForward <> Compass.MountingOrientation.eCompassSides.FRONT Then
             optNonConnectorEnd.ForeColor = Color.Blue : frmDirty = True : btnOK.Enabled = frmDirty
         Else
             optNonConnectorEnd.ForeColor = Color.Black : frmDirty = False : btnOK.Enabled = frmDirty
@@ -499,6 +499,30 @@ Public Class frmOrient
             timQuery.Interval = 1000
         End If
 
+        timQuery.Enabled = True
+
+    End Sub
+
+    ''' <summary>
+    ''' Measures which side of the compass is down and shows it. After pubMaxConsecCommErrors failed
+    ''' measurements in a row the polling stops and the error is reported.
+    ''' </summary>
+    Private Sub timQuery_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Dim Measured As Compass.MountingOrientation
+
+        timQuery.Enabled = False
+        Measured = New Compass.MountingOrientation(pubCompass)
+        If Measured.ReturnStatus = Compass.eReqStatus.TUNE_SUCCESS Then
+            frmCommErrorCount = 0
+            ShowCompass(Measured.MeasSideDown)
+        Else
+            frmCommErrorCount = frmCommErrorCount + 1
+            If frmCommErrorCount >= pubMaxConsecCommErrors Then
+                mainReportError("Unable to read the position of the compass.", "Error:  " & Measured.ReturnStatus.ToString, REPORT_ERROR)
+                Exit Sub
+            End If
+        End If
         timQuery.Enabled = True
 
     End Sub

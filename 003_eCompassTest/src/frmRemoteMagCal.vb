@@ -93,7 +93,7 @@ Public Class frmRemoteMagCal
 
             pubExtFinishCalibResults = True
 
-            pubCompass.MagCalType = eCompassCalibration
+            pubCompass.MagCalType = eMagCalTypes.COMPASS_CAL
 
             Call frmLog.comGetLog(True)
 
@@ -645,14 +645,14 @@ Public Class frmRemoteMagCal
         ' The listed states pass silently. Any other state is logged and reported as a setup
         ' error.
         Select Case calMode
-            Case Compass.eCalibrateStates.cCalibGoodFinished
-            Case Compass.eCalibrateStates.cCalibBadInputArgument
-            Case Compass.eCalibrateStates.cCalibNotConnected
-            Case Compass.eCalibrateStates.cCalibOutOfMemory
-            Case Compass.eCalibrateStates.cCalibSetupError
-            Case Compass.eCalibrateStates.cCalibHardIronResults
-            Case Compass.eCalibrateStates.cCalibFileDataResults
-            Case Compass.eCalibrateStates.cCalibResultsOnly
+            Case Compass.eCalibrateStates.CAL_RESULTS_READY
+            Case Compass.eCalibrateStates.CAL_BAD_COMMAND
+            Case Compass.eCalibrateStates.CAL_NO_IO_OBJECT
+            Case Compass.eCalibrateStates.CAL_NO_MEMORY
+            Case Compass.eCalibrateStates.CAL_SETUP_ERROR
+            Case Compass.eCalibrateStates.CAL_CHECK_OK
+            Case Compass.eCalibrateStates.CAL_CALCULATE
+            Case Compass.eCalibrateStates.CAL_MAX_ITERATIONS
             Case Else
                 Call fileLogCalReturn(calMode)
                 lblResults.Text = "Setup Error  (See log for details.)"
@@ -680,7 +680,7 @@ Public Class frmRemoteMagCal
         ' not yet been written.
         If lblNewOffsetX.Text <> frmCurrentOffsetX Then
             NewOffset = CInt(lblNewOffsetX.Text)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGX_OFFSET, "Error writing Mag X Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagXoffset, "Error writing Mag X Offset", NewOffset)
             ' On a failed write the FAILED entry is logged and everything after it is skipped.
             ' Writes already made stay on the device, and frmNeedToApply stays set.
             If pubRes = False Then
@@ -694,7 +694,7 @@ Public Class frmRemoteMagCal
 
         If lblNewOffsetY.Text <> frmCurrentOffsetY Then
             NewOffset = CInt(lblNewOffsetY.Text)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGY_OFFSET, "Error writing Mag Y Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagYoffset, "Error writing Mag Y Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Y Offset", frmCurrentOffsetY, lblNewOffsetY.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -708,7 +708,7 @@ Public Class frmRemoteMagCal
         ' offset parameter.
         If (chkUseZOffset.Checked) And (lblNewOffsetZ.Text <> frmCurrentOffsetZ) Then
             NewOffset = CInt(lblNewOffsetZ.Text)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZREF_OFFSET, "Error writing Mag Zr Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblNewOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -762,7 +762,7 @@ Public Class frmRemoteMagCal
                 ' text.
                 If pubExtCompensationData.UsrXGain <> CDbl(frmCurrentUsrMagXGain) Then
                     NewOffset = CInt(pubExtCompensationData.UsrXGain)
-                    pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXGAIN_VALUE, "Error writing X Gain", NewOffset)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrXgain, "Error writing X Gain", NewOffset)
                     If pubRes = False Then
                         ' Gains are raw integers scaled by 16384 and are logged as ratios. For
                         ' example, 16384 is logged as 1.0000 and 8192 as 0.5000.
@@ -776,7 +776,7 @@ Public Class frmRemoteMagCal
 
                 If pubExtCompensationData.UsrXYGain <> CDbl(frmCurrentUsrMagXyGain) Then
                     NewOffset = CInt(pubExtCompensationData.UsrXYGain)
-                    pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXYGAIN_VALUE, "Error writing Xy Gain", NewOffset)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrXYgain, "Error writing Xy Gain", NewOffset)
                     If pubRes = False Then
                         pubSettingsLog.LogIt("Xy", Format(CDbl(frmCurrentUsrMagXyGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrXYGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                         GoTo Finished
@@ -788,7 +788,7 @@ Public Class frmRemoteMagCal
 
                 If pubExtCompensationData.UsrYGain <> CDbl(frmCurrentUsrMagYGain) Then
                     NewOffset = CInt(pubExtCompensationData.UsrYGain)
-                    pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYGAIN_VALUE, "Error writing Y Gain", NewOffset)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrYgain, "Error writing Y Gain", NewOffset)
                     If pubRes = False Then
                         pubSettingsLog.LogIt("Y", Format(CDbl(frmCurrentUsrMagYGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrYGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                         GoTo Finished
@@ -800,7 +800,7 @@ Public Class frmRemoteMagCal
 
                 If pubExtCompensationData.UsrYXGain <> CDbl(frmCurrentUsrMagYxGain) Then
                     NewOffset = CInt(pubExtCompensationData.UsrYXGain)
-                    pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYXGAIN_VALUE, "Error writing Yx Gain", NewOffset)
+                    pubRes = comWriteParam(eTNT_ID.ID_wUsrYXgain, "Error writing Yx Gain", NewOffset)
                     If pubRes = False Then
                         pubSettingsLog.LogIt("Yx", Format(CDbl(frmCurrentUsrMagYxGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrYXGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                         GoTo Finished
@@ -814,7 +814,7 @@ Public Class frmRemoteMagCal
 
                     If pubExtCompensationData.UsrXZGain <> CDbl(frmCurrentUsrMagXzGain) Then
                         NewOffset = CInt(pubExtCompensationData.UsrXZGain)
-                        pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXZGAIN_VALUE, "Error writing Xz Gain", NewOffset)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", NewOffset)
                         If pubRes = False Then
                             pubSettingsLog.LogIt("Xz", Format(CDbl(frmCurrentUsrMagXzGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrXZGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                             GoTo Finished
@@ -826,7 +826,7 @@ Public Class frmRemoteMagCal
 
                     If pubExtCompensationData.UsrYZGain <> CDbl(frmCurrentUsrMagYzGain) Then
                         NewOffset = CInt(pubExtCompensationData.UsrYZGain)
-                        pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYZGAIN_VALUE, "Error writing Yz Gain", NewOffset)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrYZgain, "Error writing Yz Gain", NewOffset)
                         If pubRes = False Then
                             pubSettingsLog.LogIt("Yz", Format(CDbl(frmCurrentUsrMagYzGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrYZGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                             GoTo Finished
@@ -838,7 +838,7 @@ Public Class frmRemoteMagCal
 
                     If pubExtCompensationData.UsrZXGain <> CDbl(frmCurrentUsrMagZxGain) Then
                         NewOffset = CInt(pubExtCompensationData.UsrZXGain)
-                        pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZXGAIN_VALUE, "Error writing Zx Gain", NewOffset)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZXgain, "Error writing Zx Gain", NewOffset)
                         If pubRes = False Then
                             pubSettingsLog.LogIt("Zx", Format(CDbl(frmCurrentUsrMagZxGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrZXGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                             GoTo Finished
@@ -850,7 +850,7 @@ Public Class frmRemoteMagCal
 
                     If pubExtCompensationData.UsrZGain <> CDbl(frmCurrentUsrMagZGain) Then
                         NewOffset = CInt(pubExtCompensationData.UsrZGain)
-                        pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZGAIN_VALUE, "Error writing Z Gain", NewOffset)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZgain, "Error writing Z Gain", NewOffset)
                         If pubRes = False Then
                             pubSettingsLog.LogIt("Z", Format(CDbl(frmCurrentUsrMagZGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrZGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                             GoTo Finished
@@ -862,7 +862,7 @@ Public Class frmRemoteMagCal
 
                     If pubExtCompensationData.UsrZYGain <> CDbl(frmCurrentUsrMagZyGain) Then
                         NewOffset = CInt(pubExtCompensationData.UsrZYGain)
-                        pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZYGAIN_VALUE, "Error writing Zy Gain", NewOffset)
+                        pubRes = comWriteParam(eTNT_ID.ID_wUsrZYgain, "Error writing Zy Gain", NewOffset)
                         If pubRes = False Then
                             pubSettingsLog.LogIt("Zy", Format(CDbl(frmCurrentUsrMagZyGain) / 16384, "0.0000"), Format(pubExtCompensationData.UsrZYGain / 16384, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                             GoTo Finished
@@ -886,7 +886,7 @@ Public Class frmRemoteMagCal
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.CC_ID_DO_SOFT_IRON, "Error writing Do Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", CInt(i))
             If pubRes = False Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -907,7 +907,7 @@ Public Class frmRemoteMagCal
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.CC_ID_3DSOFT_IRON, "Error writing 3D Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", CInt(i))
             If pubRes = False Then
                 pubSettingsLog.LogIt("3D Soft Iron", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -948,7 +948,7 @@ Finished:
         ' first failure stops the rest.
         If frmOldOffsetX <> frmCurrentOffsetX Then
             NewOffset = CInt(frmOldOffsetX)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGX_OFFSET, "Error writing Mag X Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagXoffset, "Error writing Mag X Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("X Offset", frmCurrentOffsetX, lblOldOffsetX.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -960,7 +960,7 @@ Finished:
 
         If frmOldOffsetY <> frmCurrentOffsetY Then
             NewOffset = CInt(Trim(lblOldOffsetY.Text))
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGY_OFFSET, "Error writing Mag Y Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagYoffset, "Error writing Mag Y Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Y Offset", frmCurrentOffsetY, lblOldOffsetY.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -972,7 +972,7 @@ Finished:
 
         If frmOldOffsetZr <> frmCurrentOffsetZ Then
             NewOffset = CInt(Trim(lblOldOffsetZ.Text))
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZ_OFFSET, "Error writing Mag Zr Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset, "Error writing Mag Zr Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblOldOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -986,7 +986,7 @@ Finished:
 
         If frmOldUsrMagXGain <> frmCurrentUsrMagXGain Then
             NewOffset = CInt(frmOldUsrMagXGain)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXGAIN_VALUE, "Error writing X Gain", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wUsrXgain, "Error writing X Gain", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("X", Format(Val((CDbl(frmCurrentUsrMagXGain) / 16384)), "0.0000"), Format((((CDbl(frmOldUsrMagXGain) / 16384))), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
 
@@ -999,7 +999,7 @@ Finished:
 
         If frmOldUsrMagXyGain <> frmCurrentUsrMagXyGain Then
             NewOffset = CInt(frmOldUsrMagXyGain)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXYGAIN_VALUE, "Error writing Xy Gain", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wUsrXYgain, "Error writing Xy Gain", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Xy", Format(Val((CDbl(frmCurrentUsrMagXyGain) / 16384)), "0.0000"), Format((CDbl(frmOldUsrMagXyGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo Finished
@@ -1011,7 +1011,7 @@ Finished:
 
         If frmOldUsrMagYGain <> frmCurrentUsrMagYGain Then
             NewOffset = CInt(frmOldUsrMagYGain)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYGAIN_VALUE, "Error writing Y Gain", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wUsrYgain, "Error writing Y Gain", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Y", Format(Val((CDbl(frmCurrentUsrMagYGain) / 16384)), "0.0000"), Format((CDbl(frmOldUsrMagYGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo Finished
@@ -1023,7 +1023,7 @@ Finished:
 
         If frmOldUsrMagYxGain <> frmCurrentUsrMagYxGain Then
             NewOffset = CInt(frmOldUsrMagYxGain)
-            pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYXGAIN_VALUE, "Error writing Yx Gain", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wUsrYXgain, "Error writing Yx Gain", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Yx", Format(Val((CDbl(frmCurrentUsrMagYxGain) / 16384)), "0.0000"), Format((CDbl(frmOldUsrMagYxGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo Finished
@@ -1038,7 +1038,7 @@ Finished:
         If pubExternal2D = 0 Then
             If frmOldUsrMagXzGain <> frmCurrentUsrMagXzGain Then
                 NewOffset = CInt(frmOldUsrMagXzGain)
-                pubRes = comWriteParam(eTNT_ID.CC_ID_MAGXZGAIN_VALUE, "Error writing Xz Gain", NewOffset)
+                pubRes = comWriteParam(eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", NewOffset)
                 If pubRes = False Then
                     pubSettingsLog.LogIt("Xz", Format(Val(frmCurrentUsrMagXzGain) / 16384, "0.0000"), Format((CDbl(frmOldUsrMagXzGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo Finished
@@ -1050,7 +1050,7 @@ Finished:
 
             If frmOldUsrMagYzGain <> frmCurrentUsrMagYzGain Then
                 NewOffset = CInt(frmOldUsrMagYzGain)
-                pubRes = comWriteParam(eTNT_ID.CC_ID_MAGYZGAIN_VALUE, "Error writing Yz Gain", NewOffset)
+                pubRes = comWriteParam(eTNT_ID.ID_wUsrYZgain, "Error writing Yz Gain", NewOffset)
                 If pubRes = False Then
                     pubSettingsLog.LogIt("Yz", Format(Val(frmCurrentUsrMagYzGain) / 16384, "0.0000"), Format((CDbl(frmOldUsrMagYzGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo Finished
@@ -1062,7 +1062,7 @@ Finished:
 
             If frmOldUsrMagZxGain <> frmCurrentUsrMagZxGain Then
                 NewOffset = CInt(frmOldUsrMagZxGain)
-                pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZXGAIN_VALUE, "Error writing Zx Gain", NewOffset)
+                pubRes = comWriteParam(eTNT_ID.ID_wUsrZXgain, "Error writing Zx Gain", NewOffset)
                 If pubRes = False Then
                     pubSettingsLog.LogIt("Zx", Format(Val(frmCurrentUsrMagZxGain) / 16384, "0.0000"), Format((CDbl(frmOldUsrMagZxGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo Finished
@@ -1074,7 +1074,7 @@ Finished:
 
             If frmOldUsrMagZGain <> frmCurrentUsrMagZGain Then
                 NewOffset = CInt(frmOldUsrMagZGain)
-                pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZGAIN_VALUE, "Error writing Z Gain", NewOffset)
+                pubRes = comWriteParam(eTNT_ID.ID_wUsrZgain, "Error writing Z Gain", NewOffset)
                 If pubRes = False Then
                     pubSettingsLog.LogIt("Z", Format(Val(frmCurrentUsrMagZGain) / 16384, "0.0000"), Format((CDbl(frmOldUsrMagZGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo Finished
@@ -1086,7 +1086,7 @@ Finished:
 
             If frmOldUsrMagZyGain <> frmCurrentUsrMagZyGain Then
                 NewOffset = CInt(frmOldUsrMagZyGain)
-                pubRes = comWriteParam(eTNT_ID.CC_ID_MAGZYGAIN_VALUE, "Error writing Zy Gain", NewOffset)
+                pubRes = comWriteParam(eTNT_ID.ID_wUsrZYgain, "Error writing Zy Gain", NewOffset)
                 If pubRes = False Then
                     pubSettingsLog.LogIt("Zy", Format(Val(frmCurrentUsrMagZyGain) / 16384, "0.0000"), Format((CDbl(frmOldUsrMagZyGain) / 16384), "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
                     GoTo Finished
@@ -1107,7 +1107,7 @@ Finished:
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.CC_ID_DO_SOFT_IRON, "Error writing Do Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", CInt(i))
             If pubRes = False Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -1124,7 +1124,7 @@ Finished:
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.CC_ID_3DSOFT_IRON, "Error writing 3D Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", CInt(i))
             If pubRes = False Then
                 pubSettingsLog.LogIt("3D Soft Iron", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished

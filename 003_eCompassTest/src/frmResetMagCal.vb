@@ -6,6 +6,10 @@ Public Class frmResetMagCal
 
     Public FORM_CAPTION = "Reset Magnetic Calibration"
 
+    ' Set when the unit could not be put in configuration mode before the reset.
+    Private magcal_Error As Boolean
+    Private Const RESET_ON As Long = 1
+
     Public Sub RestoreForm()
         Me.Width = ORIGINAL_WIDTH
         Me.Height = ORIGINAL_HEIGHT
@@ -112,7 +116,7 @@ Public Class frmResetMagCal
 
 try_again:
         ' make sure we are in the right mode before we do this
-        pubRes = comSetMode(M_CONFIG, 100)
+        pubRes = comSetMode(MODE_STROBE, 100)
         ' A failed mode change is recorded, but the reset attempt still goes ahead.
         magcal_Error = (pubRes = False)
 
@@ -120,7 +124,7 @@ try_again:
         ' restores the mode.
         On Error GoTo cleanup
 
-        If Not comWriteParam(Compass.eTNT_ID.TNT_SEND_TILT_REF, "Error setting SendTiltRef", RESET_ON) Then GoTo cleanup
+        If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", RESET_ON) Then GoTo cleanup
         pubSendTiltRef = True
 
         For index = 0 To pubMagDefaultsCount - 1
@@ -129,22 +133,22 @@ try_again:
             Retries = 0
 resend_mag:
             res = pubCompass.PutNmeaText(pubMagDefaults(index), Nothing)
-            If res <> Compass.eReqStatus.ts_Success Then
+            If res <> Compass.eReqStatus.TUNE_SUCCESS Then
                 ' On the wireless link, a lost carrier or no clear-to-send aborts at once, with no
                 ' retry.
                 If pubUsingWireless Then
                     If Not pubCompass.FreeWaveCarrierGood Then
-                        Call mainReportError("Error:" & vbTab & "Wireless Carrier Lost", , REPORT_REASON_DISPLAY_ONLY)
+                        Call mainReportError("Error:" & vbTab & "Wireless Carrier Lost", , REPORT_ERRORNOLOG)
                         GoTo cleanup
                     End If
                     If Not pubCompass.FreeWaveClearToSend Then
-                        Call mainReportError("Error:" & vbTab & "Not Clear to Send", , REPORT_REASON_DISPLAY_ONLY)
+                        Call mainReportError("Error:" & vbTab & "Not Clear to Send", , REPORT_ERRORNOLOG)
                         GoTo cleanup
                     End If
                 End If
                 ' Any other failure status moves on to the next sentence. The final readback still
                 ' decides the result.
-                If res = Compass.eReqStatus.ts_Retry Then
+                If res = Compass.eReqStatus.TUNE_TIMEOUT Then
                     If Retries < pubMaxRetries Then
                         Retries += 1
                         frmLog.LogIt(Format(Date.Now, "HH:mm:ss.fff") & " Retrying to send sentence")
@@ -152,7 +156,7 @@ resend_mag:
                     End If
                     Retries = 0
                     GoTo cleanup
-                ElseIf res = Compass.eReqStatus.ts_Disconnect Then
+                ElseIf res = Compass.eReqStatus.TUNE_THREAD_EXIT_ERROR Then
                     ' If reconnecting fails, End stops the whole application at once. Cleanup and
                     ' the return to NMEA input mode do not run.
                     If utilRetryAfterDisconnect() Then
@@ -166,7 +170,7 @@ resend_mag:
 
         ' Cleared before the read so a failed read cannot pass as RESET_ON and report success.
         SettingValue = 0
-        res = -comReadParam(Compass.eTNT_ID.TNT_SEND_TILT_REF, "", SettingValue)
+        res = -comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "", SettingValue)
         ' pubSendTiltRef is updated only when the read succeeded. A failed read leaves the earlier
         ' value.
         If res <> 0 Then
@@ -194,7 +198,7 @@ cleanup:
         If SettingValue = RESET_ON Then WriteDefaultMagStrings = True
 
         ' do this last..even if an invalid setting may have occurred earlier on
-        pubRes = comSetMode(M_NMEA_INPUT, REPORT_NO_ERRORS)
+        pubRes = comSetMode(MODE_RUN, REPORT_SILENT)
     End Function
 
     Private Sub timResize_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timResize.Tick

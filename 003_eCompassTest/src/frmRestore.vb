@@ -344,7 +344,7 @@ Public Class frmRestore
 
         ' The serial number is read again after the write pass; messages and logs from here on use
         ' the value the unit reports.
-        pubRes = comReadParam(Compass.eTNT_ID.SerialNum, "Error reading serial number of unit", pubLongRes)
+        pubRes = comReadParam(Compass.eTNT_ID.ID_wUnitSerialNum, "Error reading serial number of unit", pubLongRes)
         pubUnits.SerialNum = CStr(pubLongRes)
         updSerial(True)
         PrevFlood = Flood
@@ -393,11 +393,11 @@ Public Class frmRestore
         'set the operating mode if in 32 point mode
         If pubRunMode = 1 Then
             TempLong = 1
-            pubBoolRes = comWriteParam(Compass.eTNT_ID.OprModeOrCfgFlagBits, "Error setting Operating Mode", TempLong)
+            pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_cConfigFlags, "Error setting Operating Mode", TempLong)
             pubSkipResetMsg = True
             comResetUnit()
             pubSkipResetMsg = False
-            If comReadParam(Compass.eTNT_ID.OprModeOrCfgFlagBits, "Error reading Operating Mode", TempLong) Then
+            If comReadParam(Compass.eTNT_ID.ID_cConfigFlags, "Error reading Operating Mode", TempLong) Then
                 If TempLong <> pubRunMode Then
                     MessageBox.Show("Operating mode has not been restored properly for unit " & _
                     pubUnits.SerialNum & ".", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -409,7 +409,7 @@ Public Class frmRestore
         If Not pubAllowWireless Then
             ' Skipped when wireless is allowed. ItemData goes to the unit, Rate to the local port.
             ' A failed write ends the restore without reverting.
-            If Not comWriteParam(Compass.eTNT_ID.CommBaud, "Error writing baud rate", pubBaudRates(CInt(TempBaudRate)).ItemData) Then
+            If Not comWriteParam(Compass.eTNT_ID.ID_cBaudIndex, "Error writing baud rate", pubBaudRates(CInt(TempBaudRate)).ItemData) Then
                 lblStatus.Text = "Settings have NOT been verified!"
                 GoTo ExitRestore
             End If
@@ -451,7 +451,7 @@ Public Class frmRestore
         lblStatus.Text = "Adjusting settings..."
         lblStatus.Refresh()
 
-        If Not comReadParam(Compass.eTNT_ID.Radix, "Error reading Radix", pubLongRes) Then GoTo ExitRestore
+        If Not comReadParam(Compass.eTNT_ID.ID_fDecimalHex, "Error reading Radix", pubLongRes) Then GoTo ExitRestore
         pubUnits.Radix = CInt(pubLongRes)
 
         If Not propGetAngles() Then GoTo ExitRestore
@@ -465,7 +465,7 @@ Public Class frmRestore
         pbrProgressBar.Value = CInt(Flood)
         Application.DoEvents()
 
-        If Not comReadParam(Compass.eTNT_ID.StrobeModeCount, "Error reading Sample Mode Count", pubLongRes) Then GoTo ExitRestore
+        If Not comReadParam(Compass.eTNT_ID.ID_cStrobeModeCount, "Error reading Sample Mode Count", pubLongRes) Then GoTo ExitRestore
         pubUnits.StrobeModeCount = pubLongRes
 
         Flood = Flood + FloodInc
@@ -473,7 +473,7 @@ Public Class frmRestore
         pbrProgressBar.Value = CInt(Flood)
         Application.DoEvents()
 
-        If Not comReadParam(Compass.eTNT_ID.StrobeIgnoreCount, "Error reading Sample Ignore Count", pubLongRes) Then GoTo ExitRestore
+        If Not comReadParam(Compass.eTNT_ID.ID_cStrobeIgnoreCount, "Error reading Sample Ignore Count", pubLongRes) Then GoTo ExitRestore
         pubUnits.StrobeIgnoreCount = pubLongRes
 
         Flood = Flood + FloodInc
@@ -492,13 +492,13 @@ Public Class frmRestore
         ' SendTiltRef held at 1 during the write, and recorded as 0. Otherwise the value read is
         ' kept.
         If pubUnits.IsGyro Then
-            If Not comReadParam(Compass.eTNT_ID.CfgFlagBits128, "Error reading BIN Content Flag", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_cBinFlags, "Error reading BIN Content Flag", TempLong) Then GoTo ExitRestore
 
             If (TempLong And 1) = 1 Then
                 pubLongRes = 0
-                If comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then
+                If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                     pubSendTiltRef = True
-                    pubLongRes = comWriteParam(Compass.eTNT_ID.CfgFlagBits128, "Error writing BIN Content Flag", 0)
+                    pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBinFlags, "Error writing BIN Content Flag", 0)
                 End If
                 ' comWriteParam returns a Boolean, and True stored in the Long pubLongRes becomes
                 ' -1. So -1 means both writes succeeded, and the preset 0 means SendTiltRef could
@@ -508,7 +508,7 @@ Public Class frmRestore
                 Else
                     pubSettingsLog.LogIt("BIN Content Flag", Str(TempLong), CStr(0), Now(), "FAILED", pubUnits.SerialNum, True)
                 End If
-                pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
                 If pubRes Then pubSendTiltRef = False
                 pubUnits.BINFlag = 0
             Else
@@ -518,23 +518,23 @@ Public Class frmRestore
             If Not comReadRate(7, "Error reading BIN Sentence Rate", TempLong) Then GoTo ExitRestore
             pubUnits.BINRate = TempLong
 
-            If Not comReadParam(Compass.eTNT_ID.GyrosInstalled, "Error reading Gyros Installed", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_fGyrosInstalled, "Error reading Gyros Installed", TempLong) Then GoTo ExitRestore
             pubUnits.GyrosInstalled = (TempLong = 1)
 
-            If Not comReadParam(Compass.eTNT_ID.AutosamplingOnboardCalibration, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRestore
             pubUnits.OnboardCalibration = (TempLong = 1)
 
         End If 'gyro compasses
 
         ' AV units follow the same rule for the BNR content flag.
         If pubUnits.IsAV Then
-            If Not comReadParam(Compass.eTNT_ID.CfgFlagBits169, "Error reading BNR Content Flag", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_cBNRflags, "Error reading BNR Content Flag", TempLong) Then GoTo ExitRestore
 
             If (TempLong And 1) = 1 Then
                 pubLongRes = 0
-                If comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then
+                If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                     pubSendTiltRef = True
-                    pubLongRes = comWriteParam(Compass.eTNT_ID.CfgFlagBits169, "Error writing BNR Content Flag", 0)
+                    pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBNRflags, "Error writing BNR Content Flag", 0)
                 End If
                 ' Same Boolean-to-Long rule as the BIN flag: -1 only when both writes succeeded.
                 If pubLongRes = -1 Then
@@ -542,7 +542,7 @@ Public Class frmRestore
                 Else
                     pubSettingsLog.LogIt("BNR Content Flag", Str(TempLong), CStr(0), Now(), "FAILED", pubUnits.SerialNum, True)
                 End If
-                pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
                 If pubRes Then pubSendTiltRef = False
                 pubUnits.BNRFlag = 0
             Else
@@ -551,13 +551,13 @@ Public Class frmRestore
             If Not comReadRate(8, "Error reading BNR Sentence Rate", TempLong) Then GoTo ExitRestore
             pubUnits.BNRRate = TempLong
 
-            If Not comReadParam(Compass.eTNT_ID.GyrosHeading, "Error reading Heading Gyro Enabled", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_fEnableZ_Gyro, "Error reading Heading Gyro Enabled", TempLong) Then GoTo ExitRestore
             pubUnits.GyroZ_Enabled = (TempLong = 1)
 
-            If Not comReadParam(Compass.eTNT_ID.GyrosPitchRoll, "Error reading Pitch/Roll Gyros Enabled", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_fEnablePR_Gyros, "Error reading Pitch/Roll Gyros Enabled", TempLong) Then GoTo ExitRestore
             pubUnits.GyrosPR_Enabled = (TempLong = 1)
 
-            If Not comReadParam(Compass.eTNT_ID.AutosamplingOnboardCalibration, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRestore
+            If Not comReadParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRestore
             pubUnits.OnboardCalibration = (TempLong = 1)
         End If 'AV compasses
 
@@ -730,7 +730,7 @@ ExitRestore:
                 ' SendTiltRef is set at the start of every pass and read back after it. A 0 at the
                 ' end means the unit lost it during the pass, and the whole pass is repeated if
                 ' the user agrees.
-                If Not comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
+                If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
                 pubSendTiltRef = True
 
                 For I = 0 To TheCount - 1
@@ -744,7 +744,7 @@ ExitRestore:
                         pubRes = pubCompass.PutNmeaText(TheArray(I), TempLine)
                         frmLog.comGetLog(True)
                         'Everything is good (no errors)
-                        If pubRes = Compass.eReqStatus.PutInProgress Then Exit Do
+                        If pubRes = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
                             mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
                             GoTo RestoreSettingsError
@@ -799,7 +799,7 @@ ExitRestore:
 
                 'check that SendTiltRef is still set (the unit has not been reset)
                 TempLong = 0
-                pubRes = comReadParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", TempLong)
+                pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", TempLong)
                 If pubRes Then pubSendTiltRef = (TempLong = 1)
                 If TempLong = 1 Then Exit Do
                 Cursor.Current = Cursors.Default
@@ -977,7 +977,7 @@ RestoreSettingsError:
         Loop
 
         'get new serial number in case the unit could have been swapped out during the backup time
-        pubRes = comReadParam(Compass.eTNT_ID.SerialNum, "Error reading serial number of unit", pubLongRes)
+        pubRes = comReadParam(Compass.eTNT_ID.ID_wUnitSerialNum, "Error reading serial number of unit", pubLongRes)
         pubUnits.SerialNum = CStr(pubLongRes)
         updSerial(True)
 
@@ -1014,7 +1014,7 @@ RestoreSettingsError:
         ' verifying happen at the current rate.
         If Not pubAllowWireless Then
             'set the baud rate to our original baud rate unless using wireless (in which case, leave it alone!)
-            If Not comWriteParam(Compass.eTNT_ID.CommBaud, "Error writing Baud Rate", pubBaudRates(CInt(TheBaudIndex)).ItemData) Then
+            If Not comWriteParam(Compass.eTNT_ID.ID_cBaudIndex, "Error writing Baud Rate", pubBaudRates(CInt(TheBaudIndex)).ItemData) Then
                 lblStatus.Text = "Settings have NOT been verified!"
                 GoTo ExitRevert
             End If
@@ -1056,16 +1056,16 @@ RestoreSettingsError:
         lblStatus.Refresh()
 
         pubSkipResetMsg = True
-        pubRes = comReadParam(Compass.eTNT_ID.SendTiltRef, CStr(0), pubLongRes)
+        pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes)
         If pubRes Then pubSendTiltRef = (pubLongRes = 1)
-        pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, CStr(0), pubLongRes)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes)
         If pubRes Then pubSendTiltRef = (pubLongRes = 1)
         Application.DoEvents()
         pubSkipResetMsg = False
 
         pubUnits.AnglesX10 = pubCompass.GetAnglesX10()
 
-        If Not comReadParam(Compass.eTNT_ID.Radix, "Error reading Radix", pubLongRes) Then GoTo ExitRevert
+        If Not comReadParam(Compass.eTNT_ID.ID_fDecimalHex, "Error reading Radix", pubLongRes) Then GoTo ExitRevert
         pubUnits.Radix = CInt(pubLongRes)
 
         If Not propGetAngles() Then GoTo ExitRevert
@@ -1077,7 +1077,7 @@ RestoreSettingsError:
         pbrProgressBar.Value = CInt(Flood)
         Application.DoEvents()
 
-        If Not comReadParam(Compass.eTNT_ID.StrobeModeCount, "Error reading Sample Mode Count", pubLongRes) Then GoTo ExitRevert
+        If Not comReadParam(Compass.eTNT_ID.ID_cStrobeModeCount, "Error reading Sample Mode Count", pubLongRes) Then GoTo ExitRevert
         pubUnits.StrobeModeCount = pubLongRes
 
         Flood = Flood + FloodInc
@@ -1085,7 +1085,7 @@ RestoreSettingsError:
         pbrProgressBar.Value = CInt(Flood)
         Application.DoEvents()
 
-        If Not comReadParam(Compass.eTNT_ID.StrobeIgnoreCount, "Error reading Sample Ignore Count", pubLongRes) Then GoTo ExitRevert
+        If Not comReadParam(Compass.eTNT_ID.ID_cStrobeIgnoreCount, "Error reading Sample Ignore Count", pubLongRes) Then GoTo ExitRevert
         pubUnits.StrobeIgnoreCount = pubLongRes
 
         Flood = Flood + FloodInc
@@ -1100,13 +1100,13 @@ RestoreSettingsError:
         Application.DoEvents()
 
         If pubUnits.IsGyro Then
-            If Not comReadParam(Compass.eTNT_ID.CfgFlagBits128, "Error reading BIN Content Flag", TempLong) Then GoTo ExitRevert
+            If Not comReadParam(Compass.eTNT_ID.ID_cBinFlags, "Error reading BIN Content Flag", TempLong) Then GoTo ExitRevert
 
             If (TempLong And 1) = 1 Then
                 pubLongRes = 0
-                If comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then
+                If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                     pubSendTiltRef = True
-                    pubLongRes = comWriteParam(Compass.eTNT_ID.CfgFlagBits128, "Error writing BIN Content Flag", 0)
+                    pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBinFlags, "Error writing BIN Content Flag", 0)
                 End If
                 ' Same Boolean-to-Long rule: -1 only when both SendTiltRef and the flag write
                 ' succeeded.
@@ -1115,7 +1115,7 @@ RestoreSettingsError:
                 Else
                     pubSettingsLog.LogIt("BIN Content Flag", Str(TempLong), CStr(0), Now(), "FAILED", pubUnits.SerialNum, True)
                 End If
-                pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
                 If pubRes Then pubSendTiltRef = False
                 pubUnits.BINFlag = 0
             Else
@@ -1124,25 +1124,25 @@ RestoreSettingsError:
 
             If Not comReadRate(7, "Error reading BIN Sentence Rate", TempLong) Then GoTo ExitRevert
             pubUnits.BINRate = TempLong
-            If Not comReadParam(Compass.eTNT_ID.GyrosInstalled, "Error reading Gyros Installed", TempLong) Then GoTo ExitRevert
+            If Not comReadParam(Compass.eTNT_ID.ID_fGyrosInstalled, "Error reading Gyros Installed", TempLong) Then GoTo ExitRevert
             pubUnits.GyrosInstalled = (TempLong = 1)
         End If
 
         If pubUnits.IsAV Then
-            If Not comReadParam(Compass.eTNT_ID.CfgFlagBits169, "Error reading BNR Content Flag", TempLong) Then GoTo ExitRevert
+            If Not comReadParam(Compass.eTNT_ID.ID_cBNRflags, "Error reading BNR Content Flag", TempLong) Then GoTo ExitRevert
 
             If (TempLong And 1) = 1 Then
                 pubLongRes = 0
-                If comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then
+                If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
                     pubSendTiltRef = True
-                    pubLongRes = comWriteParam(Compass.eTNT_ID.CfgFlagBits169, "Error writing BNR Content Flag", 0)
+                    pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBNRflags, "Error writing BNR Content Flag", 0)
                 End If
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("BNR Content Flag", Str(TempLong), CStr(0), Now(), "", pubUnits.SerialNum, True)
                 Else
                     pubSettingsLog.LogIt("BNR Content Flag", Str(TempLong), CStr(0), Now(), "FAILED", pubUnits.SerialNum, True)
                 End If
-                pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 0) 'SendTiltRef is set back to Off
                 If pubRes Then pubSendTiltRef = False
                 pubUnits.BNRFlag = 0
             Else
@@ -1151,10 +1151,10 @@ RestoreSettingsError:
             If Not comReadRate(8, "Error reading BNR Sentence Rate", TempLong) Then GoTo ExitRevert
             pubUnits.BNRRate = TempLong
 
-            If Not comReadParam(Compass.eTNT_ID.GyrosPitchRoll, "Error reading Pitch/Roll Gyros Enabled", TempLong) Then GoTo ExitRevert
+            If Not comReadParam(Compass.eTNT_ID.ID_fEnablePR_Gyros, "Error reading Pitch/Roll Gyros Enabled", TempLong) Then GoTo ExitRevert
             pubUnits.GyrosPR_Enabled = (TempLong = 1)
 
-            If Not comReadParam(Compass.eTNT_ID.AutosamplingOnboardCalibration, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRevert
+            If Not comReadParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error reading OnboardMagCal", TempLong) Then GoTo ExitRevert
             pubUnits.OnboardCalibration = (TempLong = 1)
 
         End If 'AV compasses
@@ -1251,7 +1251,7 @@ ExitRevert:
                 Flood = PrevFlood
                 ' Each pass restarts the progress from where the first pass began and resends
                 ' every line.
-                If Not comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
+                If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
                 pubSendTiltRef = True
 
                 For I = 0 To TheCount - 1
@@ -1266,11 +1266,11 @@ ExitRevert:
                         ' can tell whether it must be put back to 1.
                         If Mid(TheArray(I), 2, 1) = "P" Then
                             If pubUnits.Radix <> 0 Then
-                                pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 0)
+                                pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 0)
                                 pubUnits.Radix = 0
                             End If
                         Else
-                            pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+                            pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
                             pubUnits.Radix = 1
                         End If
 
@@ -1297,7 +1297,7 @@ ExitRevert:
 
                         pubRes = pubCompass.PutNmeaText(TheArray(I), TempLine)
                         frmLog.comGetLog(True)
-                        If pubRes = Compass.eReqStatus.PutInProgress Then Exit Do    'Wrote O.K.
+                        If pubRes = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do    'Wrote O.K.
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
                             mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
                             GoTo RestoreSettingsError
@@ -1309,7 +1309,7 @@ ExitRevert:
                         ' Only PutFieldEchoIncorrect is retried here. Any other failure status
                         ' leaves the loop and the next line is sent, leaving any wrong value for
                         ' VerifySettings to report.
-                        If pubRes <> Compass.eReqStatus.PutFieldEchoIncorrect Then Exit Do
+                        If pubRes <> Compass.eReqStatus.TUNE_BAD_SENTENCE Then Exit Do
                         If ResetCount < pubMaxRetries Then
                             ResetCount += 1
                             frmLog.LogIt(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence")
@@ -1325,7 +1325,7 @@ ExitRevert:
                     If TheBinaryMode And TheMode <> "0" Then
                         'we just wrote the run mode sentence, so write the operating mode too
                         pubSkipResetMsg = True
-                        pubRes = pubCompass.PutCompassParameter(Compass.eTNT_ID.OprModeOrCfgFlagBits, 0)
+                        pubRes = pubCompass.PutCompassParameter(Compass.eTNT_ID.ID_cConfigFlags, 0)
                         frmLog.comGetLog(True)
                         pubSkipResetMsg = False
                     End If
@@ -1339,12 +1339,12 @@ ExitRevert:
                 Next
 
                 If pubUnits.Radix <> 1 Then
-                    pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+                    pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
                     pubUnits.Radix = 1
                 End If
                 'check that SendTiltRef is still set (the unit has not been reset)
                 TempLong = 0
-                pubRes = comReadParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", TempLong)
+                pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", TempLong)
                 If pubRes Then pubSendTiltRef = (TempLong = 1)
                 If TempLong = 1 Then Exit Do
                 Cursor.Current = Cursors.Default
@@ -1360,7 +1360,7 @@ ExitRevert:
                 lblStatus.Text = "Resetting the unit..."
                 comResetUnit()
                 If pubUnits.Radix <> 1 Then
-                    pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+                    pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
                     pubUnits.Radix = 1
                 End If
                 lblStatus.Text = ""
@@ -1373,8 +1373,8 @@ RestoreSettingsError:
         ' Every exit with Radix not 1 sets SendTiltRef and puts Radix back to 1, so the unit is
         ' left with Radix 1 whichever path was taken.
         If pubUnits.Radix <> 1 Then
-            pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1)
-            pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
             pubUnits.Radix = 1
         End If
         lblStatus.Text = ""
@@ -1447,7 +1447,7 @@ RestoreSettingsError:
 StartOver:
             Do
                 Flood = PrevFlood
-                If Not comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
+                If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then GoTo RestoreSettingsError
                 pubSendTiltRef = True
 
                 'read each setting back from the unit
@@ -1461,17 +1461,17 @@ StartOver:
                         ' Radix is written only when it differs from the tracked value.
                         If Mid(SavedArrayNmeaText(I), 2, 1) = "P" Then
                             If pubUnits.Radix <> 0 Then
-                                pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 0)
+                                pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 0)
                                 pubUnits.Radix = 0
                             End If
                         ElseIf pubUnits.Radix <> 1 Then
-                            pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+                            pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
                             pubUnits.Radix = 1
                         End If
 
                         Res = pubCompass.PutNmeaText(SavedArrayNmeaText(I), TempLine)
                         frmLog.comGetLog(True)
-                        If Res = Compass.eReqStatus.PutInProgress Then Exit Do
+                        If Res = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
                             mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
                             GoTo RestoreSettingsError
@@ -1565,12 +1565,12 @@ StartOver:
                 If Flood > 100 Then Flood = 100
                 pbrProgressBar.Value = CInt(Flood)
                 If pubUnits.Radix <> 1 Then
-                    pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+                    pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
                     pubUnits.Radix = 1
                 End If
                 'check that SendTiltRef is still set (the unit has not been reset)
                 TempLong = 0
-                pubRes = comReadParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", TempLong)
+                pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", TempLong)
                 If pubRes Then pubSendTiltRef = (TempLong = 1)
                 If TempLong = 1 Then Exit Do
                 Cursor.Current = Cursors.Default
@@ -1590,8 +1590,8 @@ StartOver:
 RestoreSettingsError:
         ' Same exit rule as WriteSettings: Radix is left at 1.
         If pubUnits.Radix <> 1 Then
-            pubRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1)
-            pubRes = comWriteParam(Compass.eTNT_ID.Radix, "", 1)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
             pubUnits.Radix = 1
         End If
         lblStatus.Text = ""

@@ -32,13 +32,13 @@ Public Class frmRetryOrExit
         Cursor.Current = Cursors.Default
         pubSkipResetMsg = True
         'Determine unit's setting of TiltRef:
-        pubRes = CInt(comReadParam(eTNT_ID.ePARAMID_TILTREF, CStr(0), pubLongRes))
+        pubRes = CInt(comReadParam(eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes))
         ' pubSendTiltRef changes only on a nonzero result; otherwise it keeps its earlier value.
         If pubRes <> 0 Then
             pubSendTiltRef = (pubLongRes = 1)
         End If
         ' Writes the value just read back to the unit.
-        pubRes = CInt(comWriteParam(eTNT_ID.ePARAMID_TILTREF, CStr(0), pubLongRes))
+        pubRes = CInt(comWriteParam(eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes))
         If pubRes <> 0 Then
             pubSendTiltRef = (pubLongRes = 1)
         End If

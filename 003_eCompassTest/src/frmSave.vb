@@ -97,7 +97,7 @@ Public Class frmSave
             Case ControlChars.Cr
                 e.KeyChar = ControlChars.NullChar
             ' Esc is swallowed and treated as Cancel.
-            Case ControlChars.Esc
+            Case ChrW(27)
                 e.KeyChar = ControlChars.NullChar
                 TheCancelButton()
         End Select
@@ -299,7 +299,7 @@ MayTryAgain:
 
         ' SendTiltRef is set to 1 before the strings are sent and read back afterwards. If it is
         ' no longer 1, the user may resend everything from MayTryAgain.
-        If comWriteParam(Compass.eTNT_ID.TNT_ID_SENDTIL_REF, "Error setting SendTiltRef", 1) = False Then
+        If comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) = False Then
             GoTo JustSayin
         End If
 
@@ -319,7 +319,7 @@ MayTryAgain:
             Do
                 compReply = pubCompass.PutNmeaText(TheArray(Ndx), rtnStr)
                 frmLog.comGetLog(True)
-                If compReply = Compass.eReqStatus.ReqCompleted Then
+                If compReply = Compass.eReqStatus.TUNE_SUCCESS Then
                     Exit Do
                 End If
                 ' Allows pubMaxRetries extra attempts, so each sentence is sent at most
@@ -391,7 +391,7 @@ MayTryAgain:
         Next
 
         ParamValue = 0
-        compReply = comReadParam(Compass.eTNT_ID.TNT_ID_SENDTIL_REF, "0", ParamValue)
+        compReply = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, "0", ParamValue)
         ' Only a read-back value of 1 lets the file be written. Any other value, including a
         ' failed read that leaves 0, prompts for a resend.
         If ParamValue = 1 Then

@@ -16,7 +16,7 @@ Partial Public Class frmSettings
     ' therefore not counted as a user edit.
     If pubSkipClick Then
     Else
-      ToggleEntry(txtPitch, btnApply, frmMain)
+      ToggleEntry(txtPitch, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 #End Region
@@ -68,12 +68,12 @@ Partial Public Class frmSettings
 
   Private Sub txtRoll_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRoll.LostFocus
 
-    ToggleEntry(txtRoll, btnApply, frmMain)
+    ToggleEntry(txtRoll, btnApply, SETTINGS_TILTTAB)
 
     ' Values get one decimal only when AnglesX10 is set and angles are in degrees; otherwise they
     ' are whole numbers. For example, 12.34 becomes "12.3" or "12". The last FormatNumber argument
     ' leaves out group separators, so 1234 stays "1234".
-    If pubUnits.AnglesX10 And pubUnits.Angles = EUnit.Degrees Then
+    If pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES Then
       txtRoll.Text = FormatNumber(Round(utilCSng(txtRoll.Text), 1), 1, TriState.UseDefault, TriState.UseDefault, TriState.False)
     Else
       ' Round uses banker's rounding, so 2.5 becomes 2 and 3.5 becomes 4.
@@ -84,7 +84,7 @@ Partial Public Class frmSettings
   Private Sub txtRoll_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRoll.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtRoll, btnApply, frmMain)
+      ToggleEntry(txtRoll, btnApply, SETTINGS_TILTTAB)
     End If
 
   End Sub
@@ -136,7 +136,7 @@ Partial Public Class frmSettings
     ' as typed. It is not formatted, and the slider keeps its position.
     If Not IsNumeric(txtTiltTC.Text) Then Exit Sub
 
-    ToggleEntry(txtTiltTC, btnApply, frmMain)
+    ToggleEntry(txtTiltTC, btnApply, SETTINGS_TILTTAB)
 
     ' The slider stores tenths, so the typed value is multiplied by 10 before the comparison: 2.5
     ' is checked as 25. The message converts the limits back, so a Minimum of 5 is shown as 0.5.
@@ -162,7 +162,7 @@ Partial Public Class frmSettings
   Private Sub txtTiltTC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTiltTC.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtTiltTC, btnApply, frmMain)
+      ToggleEntry(txtTiltTC, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 
@@ -209,7 +209,7 @@ Partial Public Class frmSettings
 
     If Not IsNumeric(txtGyroTC.Text) Then Exit Sub
 
-    ToggleEntry(txtGyroTC, btnApply, frmMain)
+    ToggleEntry(txtGyroTC, btnApply, SETTINGS_TILTTAB)
 
     If (txtGyroTC.Text * 10) < trkGyroTC.Minimum Then
       ' The message takes the field name from the label text, so renaming the label changes the
@@ -229,7 +229,7 @@ Partial Public Class frmSettings
   Private Sub txtGyroTC_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGyroTC.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtGyroTC, btnApply, frmMain)
+      ToggleEntry(txtGyroTC, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 
@@ -272,9 +272,9 @@ Partial Public Class frmSettings
 
   Private Sub txtAlarm_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlarm.LostFocus
 
-    ToggleEntry(txtAlarm, btnApply, frmMain)
+    ToggleEntry(txtAlarm, btnApply, SETTINGS_TILTTAB)
 
-    If pubUnits.AnglesX10 And pubUnits.Angles = EUnit.Degrees Then
+    If pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES Then
       txtAlarm.Text = FormatNumber(Round(utilCSng(txtAlarm.Text), 1), 1, TriState.UseDefault, TriState.UseDefault, TriState.False)
     Else
       txtAlarm.Text = FormatNumber(Round(utilCSng(txtAlarm.Text), 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
@@ -284,7 +284,7 @@ Partial Public Class frmSettings
   Private Sub txtAlarm_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAlarm.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtAlarm, btnApply, frmMain)
+      ToggleEntry(txtAlarm, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 
@@ -327,9 +327,9 @@ Partial Public Class frmSettings
 
   Private Sub txtWarn_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtWarn.LostFocus
 
-    ToggleEntry(txtWarn, btnApply, frmMain)
+    ToggleEntry(txtWarn, btnApply, SETTINGS_TILTTAB)
 
-    If pubUnits.AnglesX10 And pubUnits.Angles = EUnit.Degrees Then
+    If pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES Then
       txtWarn.Text = FormatNumber(Round(utilCSng(txtWarn.Text), 1), 1, TriState.UseDefault, TriState.UseDefault, TriState.False)
     Else
       txtWarn.Text = FormatNumber(Round(utilCSng(txtWarn.Text), 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
@@ -340,7 +340,7 @@ Partial Public Class frmSettings
   Private Sub txtWarn_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtWarn.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtWarn, btnApply, frmMain)
+      ToggleEntry(txtWarn, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 
@@ -389,7 +389,7 @@ Partial Public Class frmSettings
 
     If Not IsNumeric(txtScaleAdjust.Text) Then Exit Sub
 
-    ToggleEntry(txtScaleAdjust, btnApply, frmMain)
+    ToggleEntry(txtScaleAdjust, btnApply, SETTINGS_TILTTAB)
 
     ' This works in hundredths, so 1.25 is checked as 125.
     If (txtScaleAdjust.Text * 100) < trkScaleAdjust.Minimum Then
@@ -423,7 +423,7 @@ Partial Public Class frmSettings
   Private Sub txtScaleAdjust_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtScaleAdjust.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtScaleAdjust, btnApply, frmMain)
+      ToggleEntry(txtScaleAdjust, btnApply, SETTINGS_TILTTAB)
     End If
   End Sub
 
@@ -471,7 +471,7 @@ Partial Public Class frmSettings
 
   Private Sub txtX_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtX.LostFocus
 
-    ToggleEntry(txtX, btnApply, frmCalib)
+    ToggleEntry(txtX, btnApply, SETTINGS_MAGNETICTAB)
     ' Alignment offsets are whole numbers: 12.6 becomes "13", and 2.5 becomes "2" under banker's
     ' rounding.
     txtX.Text = FormatNumber(Round(utilCSng(txtX.Text), 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
@@ -481,7 +481,7 @@ Partial Public Class frmSettings
   Private Sub txtX_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtX.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtX, btnApply, frmCalib)
+      ToggleEntry(txtX, btnApply, SETTINGS_MAGNETICTAB)
     End If
   End Sub
 
@@ -525,7 +525,7 @@ Partial Public Class frmSettings
 
   Private Sub txtY_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtY.LostFocus
 
-    ToggleEntry(txtY, btnApply, frmCalib)
+    ToggleEntry(txtY, btnApply, SETTINGS_MAGNETICTAB)
     txtY.Text = FormatNumber(Round(utilCSng(txtY.Text), 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
 
   End Sub
@@ -533,7 +533,7 @@ Partial Public Class frmSettings
   Private Sub txtY_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtY.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtY, btnApply, frmCalib)
+      ToggleEntry(txtY, btnApply, SETTINGS_MAGNETICTAB)
     End If
   End Sub
 
@@ -577,7 +577,7 @@ Partial Public Class frmSettings
 
   Private Sub txtZr_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtZr.LostFocus
 
-    ToggleEntry(txtZr, btnApply, frmCalib)
+    ToggleEntry(txtZr, btnApply, SETTINGS_MAGNETICTAB)
     txtZr.Text = FormatNumber(Round(utilCSng(txtZr.Text), 0), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
 
   End Sub
@@ -585,7 +585,7 @@ Partial Public Class frmSettings
   Private Sub txtZr_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtZr.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtZr, btnApply, frmCalib)
+      ToggleEntry(txtZr, btnApply, SETTINGS_MAGNETICTAB)
     End If
 
   End Sub
@@ -632,7 +632,7 @@ Partial Public Class frmSettings
 
   Private Sub txtXGain_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXGain.LostFocus
 
-    ToggleEntry(txtXGain, btnApply, frmCalib)
+    ToggleEntry(txtXGain, btnApply, SETTINGS_MAGNETICTAB)
     txtXGain.Text = FormatNumber(Round(utilCSng(txtXGain.Text), 4), 4, TriState.UseDefault, TriState.UseDefault, TriState.False)
 
   End Sub
@@ -640,7 +640,7 @@ Partial Public Class frmSettings
   Private Sub txtXGain_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtXGain.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtXGain, btnApply, frmCalib)
+      ToggleEntry(txtXGain, btnApply, SETTINGS_MAGNETICTAB)
     End If
 
   End Sub
@@ -685,7 +685,7 @@ Partial Public Class frmSettings
 
   Private Sub txtXyGain_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXyGain.LostFocus
 
-    ToggleEntry(txtXyGain, btnApply, frmCalib)
+    ToggleEntry(txtXyGain, btnApply, SETTINGS_MAGNETICTAB)
     txtXyGain.Text = FormatNumber(Round(utilCSng(txtXyGain.Text), 4), 4, TriState.UseDefault, TriState.UseDefault, TriState.False)
 
   End Sub
@@ -693,7 +693,7 @@ Partial Public Class frmSettings
   Private Sub txtXyGain_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtXyGain.TextChanged
     If pubSkipClick Then
     Else
-      ToggleEntry(txtXyGain, btnApply, frmCalib)
+      ToggleEntry(txtXyGain, btnApply, SETTINGS_MAGNETICTAB)
     End If
 
   End Sub

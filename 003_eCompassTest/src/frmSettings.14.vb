@@ -753,7 +753,7 @@ Partial Public Class frmSettings
 		Dim RecType As Integer
 		
 		' if this form is not active, do nothing
-		If (pubForms And formSettings) <> formSettings Then Exit Sub
+		If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then Exit Sub
 		
 		' disable active recorders if recorder is active
 		On Error Resume Next

@@ -185,7 +185,7 @@ Partial Public Class frmSettings
         Dim PITCH, ROLL As Single
         Select Case pubUnits.Angles
             Case 0 'Degrees
-                If comReadParam(eTNT_ID.PITCH_OFFSET, "Error reading Pitch Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", L) Then
                     ' The = binds tighter than And, so this reads as AnglesX10 And (Radix = 1).
                     ' Tenths are applied only when both hold: a raw 125 becomes 12.5.
                     If pubUnits.AnglesX10 And pubUnits.Radix = 1 Then
@@ -194,7 +194,7 @@ Partial Public Class frmSettings
                         PITCH = L
                     End If
                 End If
-                If comReadParam(eTNT_ID.ROLL_OFFSET, "Error reading Roll Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", L) Then
                     If pubUnits.AnglesX10 And pubUnits.Radix = 1 Then
                         ROLL = L / 10
                     Else
@@ -203,24 +203,24 @@ Partial Public Class frmSettings
                 End If
             ' Mils, milli-g and arc seconds are used as read, with no scaling.
             Case 1 'Mils
-                If comReadParam(eTNT_ID.PITCH_OFFSET, "Error reading Pitch Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", L) Then
                     PITCH = L
                 End If
-                If comReadParam(eTNT_ID.ROLL_OFFSET, "Error reading Roll Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", L) Then
                     ROLL = L
                 End If
             Case 2 'Milli-g
-                If comReadParam(eTNT_ID.PITCH_OFFSET, "Error reading Pitch Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", L) Then
                     PITCH = L
                 End If
-                If comReadParam(eTNT_ID.ROLL_OFFSET, "Error reading Roll Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", L) Then
                     ROLL = L
                 End If
             Case 3 'Arc Seconds
-                If comReadParam(eTNT_ID.PITCH_OFFSET, "Error reading Pitch Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", L) Then
                     PITCH = L
                 End If
-                If comReadParam(eTNT_ID.ROLL_OFFSET, "Error reading Roll Offset", L) Then
+                If comReadParam(eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", L) Then
                     ROLL = L
                 End If
         End Select
@@ -314,7 +314,7 @@ Partial Public Class frmSettings
         ' Stopped first so this one-shot load runs once.
         Me.timDelayLoad.Enabled = False
         Call Me.Focus()
-        If comReadParam(eTNT_ID.SERIAL_NUM, "Error reading Serial Number of unit", L) Then
+        If comReadParam(eTNT_ID.ID_wUnitSerialNum, "Error reading Serial Number of unit", L) Then
             ' Val turns the stored serial number into a number before comparing it with the value
             ' read from the unit.
             If L <> Val(pubUnits.SerialNum) Then
@@ -358,7 +358,7 @@ Partial Public Class frmSettings
         End Select
         ' Re-reading the serial number on every tab switch catches a different unit being
         ' connected while the window is open.
-        If comReadParam(eTNT_ID.SERIAL_NUM, "Error reading Serial Number of unit", L) Then
+        If comReadParam(eTNT_ID.ID_wUnitSerialNum, "Error reading Serial Number of unit", L) Then
             ' A different unit makes every cached tab stale, so all four need-to-read flags are
             ' raised and the new tab is refreshed whether or not it was flagged.
             If L <> pubUnits.SerialNum Then

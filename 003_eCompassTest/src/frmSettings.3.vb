@@ -210,4 +210,21 @@ Partial Public Class frmSettings
 
     End Function
 
+    Public Function DirtyTab(ByVal TheTab As Integer) As Boolean
+
+        'A pending change shows as a BLUE font (see ToggleEntry), so a tab
+        'is dirty when any entry on it is blue.
+        Return DirtyControls(TabSettings.TabPages(TheTab))
+
+    End Function
+
+    Private Function DirtyControls(ByVal TheParent As Control) As Boolean
+
+        For Each TheControl As Control In TheParent.Controls
+            If TheControl.ForeColor = Color.Blue OrElse DirtyControls(TheControl) Then Return True
+        Next
+        Return False
+
+    End Function
+
 End Class

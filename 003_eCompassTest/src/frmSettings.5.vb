@@ -50,7 +50,7 @@ Partial Public Class frmSettings
             ' in that order.
             Reason = txtDeviation.Tag
             LastValue = txtDeviation.Text
-            pubLongRes = ValidateTextBox(txtDeviation, "Deviation", -179.9, 179.9, eTNT_ID.TNT_DEVIATION, "Error writing Deviation", 1)
+            pubLongRes = ValidateTextBox(txtDeviation, "Deviation", -179.9, 179.9, eTNT_ID.ID_wDeviation, "Error writing Deviation", 1)
             ' For ValidateTextBox and comWriteParam, -1 is the success result here. Only then does
             ' Tag take the new value, and any other result restores the text.
             If pubLongRes = -1 Then
@@ -78,7 +78,7 @@ Partial Public Class frmSettings
             End If
             Reason = txtVariation.Tag
             LastValue = txtVariation.Text
-            pubLongRes = ValidateTextBox(txtVariation, "Variation", -179.9, 179.9, eTNT_ID.TNT_VARIATION, "Error writing Variation", 1)
+            pubLongRes = ValidateTextBox(txtVariation, "Variation", -179.9, 179.9, eTNT_ID.ID_wVariation, "Error writing Variation", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Variation", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 txtVariation.Tag = txtVariation.Text
@@ -108,7 +108,7 @@ Partial Public Class frmSettings
             End If
             Reason = chkEnableLED.Tag
             LastValue = chkEnableLED.Checked
-            pubLongRes = comWriteParam(eTNT_ID.TNT_ENABLELED, "Error writing Enable LED", ParamValue)
+            pubLongRes = comWriteParam(eTNT_ID.ID_fLEDEnable, "Error writing Enable LED", ParamValue)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Enable LED", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 chkEnableLED.Tag = chkEnableLED.Checked
@@ -150,7 +150,7 @@ Partial Public Class frmSettings
                 End If
                 Reason = chkVerticalMount.Tag
                 LastValue = chkVerticalMount.Checked
-                pubLongRes = comWriteParam(eTNT_ID.TNT_MOUNTVERT, "Error writing Mounted Vertically", ParamValue)
+                pubLongRes = comWriteParam(eTNT_ID.ID_fVerticalMount, "Error writing Mounted Vertically", ParamValue)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Mounted Vertically", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     chkVerticalMount.Tag = chkVerticalMount.Checked
@@ -185,7 +185,7 @@ Partial Public Class frmSettings
                 End If
                 Reason = chkHGyroEnabled.Tag
                 LastValue = chkHGyroEnabled.Checked
-                pubLongRes = comWriteParam(eTNT_ID.TNT_AHRS_HGYRO_ENABLED, "Error writing Enable Heading Complementary Filter", ParamValue)
+                pubLongRes = comWriteParam(eTNT_ID.ID_fEnableZ_Gyro, "Error writing Enable Heading Complementary Filter", ParamValue)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Enable H Comp Filter", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     chkHGyroEnabled.Tag = chkHGyroEnabled.Checked
@@ -214,7 +214,7 @@ Partial Public Class frmSettings
                 End If
                 Reason = txtGyroHTC.Tag
                 LastValue = txtGyroHTC.Text
-                pubLongRes = ValidateTextBox(txtGyroHTC, "Heading Crossover TC", 0, 255, eTNT_ID.TNT_AHRS_HTC, "Error writing GyroH Time Constant", 2)
+                pubLongRes = ValidateTextBox(txtGyroHTC, "Heading Crossover TC", 0, 255, eTNT_ID.ID_cGyroH_TC, "Error writing GyroH Time Constant", 2)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("H Crossover TC", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     txtGyroHTC.Tag = txtGyroHTC.Text
@@ -243,7 +243,7 @@ Partial Public Class frmSettings
             End If
             Reason = txtSample.Tag
             LastValue = txtSample.Text
-            pubLongRes = ValidateTextBox(txtSample, "Sample", 0, 255, eTNT_ID.TNT_SAMPLE, "Error writing Sample", 2)
+            pubLongRes = ValidateTextBox(txtSample, "Sample", 0, 255, eTNT_ID.ID_cStrobeModeCount, "Error writing Sample", 2)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Sample", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 txtSample.Tag = txtSample.Text
@@ -274,7 +274,7 @@ Partial Public Class frmSettings
             End If
             Reason = chkSendHTMonWakeup.Tag
             LastValue = chkSendHTMonWakeup.Checked
-            pubLongRes = comWriteParam(eTNT_ID.TNT_SENDHTMONWAKEUP, "Error writing Send HTM on Wakeup", ParamValue)
+            pubLongRes = comWriteParam(eTNT_ID.ID_fSendHTMonWakeUp, "Error writing Send HTM on Wakeup", ParamValue)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Send HTM on Wakeup", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 chkSendHTMonWakeup.Tag = chkSendHTMonWakeup.Checked
@@ -305,7 +305,7 @@ Partial Public Class frmSettings
             End If
             Reason = txtKnee.Tag
             LastValue = txtKnee.Text
-            pubLongRes = ValidateTextBox(txtKnee, "Knee", 0, 65535, eTNT_ID.TNT_KNEE, "Error writing Difference Knee", 1)
+            pubLongRes = ValidateTextBox(txtKnee, "Knee", 0, 65535, eTNT_ID.ID_wL, "Error writing Difference Knee", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Knee", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 txtKnee.Tag = txtKnee.Text
@@ -343,7 +343,7 @@ Partial Public Class frmSettings
             End If
             Reason = txtResetLevel.Tag
             LastValue = txtResetLevel.Text
-            pubLongRes = ValidateTextBox(txtResetLevel, "Reset Level", 0, 65535, eTNT_ID.TNT_RESETLEVEL, "Error writing Reset Level", 1)
+            pubLongRes = ValidateTextBox(txtResetLevel, "Reset Level", 0, 65535, eTNT_ID.ID_wSLResetDiff, "Error writing Reset Level", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Reset Level", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 txtResetLevel.Tag = txtResetLevel.Text
@@ -376,7 +376,7 @@ Partial Public Class frmSettings
             Reason = txtDiffGain.Tag
             LastValue = txtDiffGain.Text
             ' Difference Gain accepts up to five decimals. The trackbar below keeps only four.
-            pubLongRes = ValidateTextBox(txtDiffGain, "Difference Gain", 0, 655360, eTNT_ID.TNT_DIFFGAIN, "Error writing Difference Gain", 5)
+            pubLongRes = ValidateTextBox(txtDiffGain, "Difference Gain", 0, 655360, eTNT_ID.ID_wS, "Error writing Difference Gain", 5)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Difference Gain", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                 txtDiffGain.Tag = txtDiffGain.Text
@@ -443,14 +443,14 @@ Partial Public Class frmSettings
             LastValue = comGetAnglesString(0)
             If (Reason <> LastValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINMILS, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMils, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINMILRAD, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMilliRad, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
                 '**************Check Angles in Degrees********************************************************
                 ParamValue = 1
                 ' Any non-zero result from comWriteParam counts as success here, not only -1.
-                If comWriteParam(eTNT_ID.TNT_ANGLESINDEGREES, "Error writing Angles In Degrees value", ParamValue) Then
+                If comWriteParam(eTNT_ID.ID_fAnglesInDegrees, "Error writing Angles In Degrees value", ParamValue) Then
                     pubSettingsLog.LogIt("Angles in", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     ' The options form one group, so all four Tags are snapshotted together on
                     ' success and restored together on failure.
@@ -497,13 +497,13 @@ Partial Public Class frmSettings
             LastValue = comGetAnglesString(2)
             If (Reason <> LastValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINDEGREES, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINMILRAD, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMilliRad, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
                 '**************Check Angles in Mils********************************************************
                 ParamValue = 1
-                If comWriteParam(eTNT_ID.TNT_ANGLESINMILS, "Error writing Angles In Mils value", ParamValue) Then
+                If comWriteParam(eTNT_ID.ID_fAnglesInMils, "Error writing Angles In Mils value", ParamValue) Then
                     pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     optDegrees.Tag = optDegrees.Checked
                     optMils.Tag = optMils.Checked
@@ -544,13 +544,13 @@ Partial Public Class frmSettings
             LastValue = comGetAnglesString(1)
             If (Reason <> LastValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINDEGREES, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINMILS, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMils, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
                 '**************Check Angles in Millirad********************************************************
                 ParamValue = 1
-                If comWriteParam(eTNT_ID.TNT_ANGLESINMILRAD, "Error writing Angles In Millirad value", ParamValue) Then
+                If comWriteParam(eTNT_ID.ID_fAnglesInMilliRad, "Error writing Angles In Millirad value", ParamValue) Then
                     pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
                     optDegrees.Tag = optDegrees.Checked
                     optMils.Tag = optMils.Checked
@@ -593,21 +593,21 @@ Partial Public Class frmSettings
             LastValue = comGetAnglesString(3)
             If (Reason <> LastValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
-                res = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINDEGREES, 0)
+                res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
-                res1 = pubCompass.PutCompassParameter(eTNT_ID.TNT_ANGLESINMILS, 0)
+                res1 = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMils, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
                 '**************Check Angles********************************************************
                 ParamValue = 0
                 ' pubLongRes is not tested in this branch. The outcome is judged from res, res1
                 ' and res2 instead.
-                pubLongRes = comWriteParam(eTNT_ID.TNT_ANGLESINMILRAD, "Error writing Angles value", ParamValue)
+                pubLongRes = comWriteParam(eTNT_ID.ID_fAnglesInMilliRad, "Error writing Angles value", ParamValue)
                 ' res2 is whatever ParamValue holds after the write, read as an eReqStatus.
                 res2 = CType(ParamValue, eReqStatus)
                 ' The 16-bit choice counts as failed only when all three results are
                 ' REQ_IN_PROCESS. Any other combination is logged as success and the new unit is
                 ' kept.
-                If res = eReqStatus.REQ_IN_PROCESS And res1 = eReqStatus.REQ_IN_PROCESS And res2 = eReqStatus.REQ_IN_PROCESS Then
+                If res = eReqStatus.TUNE_WRITE And res1 = eReqStatus.TUNE_WRITE And res2 = eReqStatus.TUNE_WRITE Then
                     pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
                     pubSkipClick = True
                     If optDegrees.Tag <> "" Then

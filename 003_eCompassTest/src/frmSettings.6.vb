@@ -42,7 +42,7 @@ Partial Public Class frmSettings
             PrevL = CStr(txtPitch.Tag)
             PrevR = txtPitch.Text
             ' Pitch and roll offsets are accepted only between -90 and 90.
-            pubLongRes = ValidateTextBox(txtPitch, "Pitch", -90, 90, Compass.eTNT_ID.CPO_tntPitchOffset, "Error writing Pitch Offset", 1)
+            pubLongRes = ValidateTextBox(txtPitch, "Pitch", -90, 90, Compass.eTNT_ID.ID_wPitchOffset, "Error writing Pitch Offset", 1)
             ' -1 is taken as success. Any other result reverts the text to the Tag and logs
             ' "FAILED".
             If pubLongRes = -1 Then
@@ -71,7 +71,7 @@ Partial Public Class frmSettings
             End If
             PrevL = CStr(txtRoll.Tag)
             PrevR = txtRoll.Text
-            pubLongRes = ValidateTextBox(txtRoll, "Roll", -90, 90, Compass.eTNT_ID.CPO_tntRollOffset, "Error writing Roll Offset", 1)
+            pubLongRes = ValidateTextBox(txtRoll, "Roll", -90, 90, Compass.eTNT_ID.ID_wRollOffset, "Error writing Roll Offset", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Roll", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                 txtRoll.Tag = txtRoll.Text
@@ -123,7 +123,7 @@ Partial Public Class frmSettings
                         NewX = 1
                         PrevR = CStr(True)
                     End If
-                    If comWriteParam(Compass.eTNT_ID.CPO_tntAccelActiveTilt, "Error setting " & "UseAccelForTilt", NewX) Then
+                    If comWriteParam(Compass.eTNT_ID.ID_fUseAccelForTilt, "Error setting " & "UseAccelForTilt", NewX) Then
                         pubSettingsLog.LogIt("Accel for Tilt", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, True)
                         optAVAccel.Tag = optAVAccel.Checked
                         optAVeTilt.Tag = optAVeTilt.Checked
@@ -191,7 +191,7 @@ Partial Public Class frmSettings
                     End If
                     ' A failed write logs "FAILED" and restores all three boxes from their Tags
                     ' before the second parameter is written.
-                    If comWriteParam(Compass.eTNT_ID.CPO_tntEtiltActiveTilt, "Error setting " & "UseeTiltForTilt", NewX) Then
+                    If comWriteParam(Compass.eTNT_ID.ID_fUseBubbleForTilt, "Error setting " & "UseeTiltForTilt", NewX) Then
                         pubSettingsLog.LogIt("Tilt Sensor", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, True)
                         optAVAccel.Tag = optAVAccel.Checked
                         optAVeTilt.Tag = optAVeTilt.Checked
@@ -213,7 +213,7 @@ Partial Public Class frmSettings
                         NewX = 0
                     End If
                     'also do accel for tilt instead of direction sensor
-                    If comWriteParam(Compass.eTNT_ID.CPO_tntAccelActiveTilt, "Error setting " & "UseAccelForTilt", NewX) Then
+                    If comWriteParam(Compass.eTNT_ID.ID_fUseAccelForTilt, "Error setting " & "UseAccelForTilt", NewX) Then
                         optAVAccel.Tag = optAVAccel.Checked
                         optAVeTilt.Tag = optAVeTilt.Checked
                         optAVBoth.Tag = optAVBoth.Checked
@@ -256,9 +256,9 @@ Partial Public Class frmSettings
                         ' back to frmOriginalSendTiltRef below whether or not that write
                         ' succeeded. When the original is already 1, neither write is sent.
                         If frmOriginalSendTiltRef <> 1 Then
-                            pubRes = comWriteParam(Compass.eTNT_ID.CPO_tntSendTiltRef, "Error setting " & "SendTiltRef", 1)
+                            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting " & "SendTiltRef", 1)
                         End If
-                        pubLongRes = comWriteParam(Compass.eTNT_ID.CPO_tntEnableTiltAlarms, "Error writing " & "Enable Tilt Alarms", NewX)
+                        pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableTiltAlarms, "Error writing " & "Enable Tilt Alarms", NewX)
                         If pubLongRes = -1 Then
                             pubSettingsLog.LogIt("Enable Tilt Alarms", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                             chkEnableTiltAlarms.Tag = chkEnableTiltAlarms.Checked
@@ -271,7 +271,7 @@ Partial Public Class frmSettings
                         ' This restores the value captured as frmOriginalSendTiltRef, not what the
                         ' device held before this call.
                         If frmOriginalSendTiltRef <> 1 Then
-                            pubRes = comWriteParam(Compass.eTNT_ID.CPO_tntSendTiltRef, "Error setting " & "SendTiltRef", frmOriginalSendTiltRef)
+                            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting " & "SendTiltRef", frmOriginalSendTiltRef)
                         End If
                         chkEnableTiltAlarms.ForeColor = Color.Navy
                         If NewX = 15 Then
@@ -298,7 +298,7 @@ Partial Public Class frmSettings
                 End If
                 PrevL = CStr(chkPRGyrosEnabled.Tag)
                 PrevR = CStr(chkPRGyrosEnabled.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.CPO_tntPRCompFilterEnabled, "Error writing " & "Enable Pitch & Roll Complementary Filters", NewX)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnablePR_Gyros, "Error writing " & "Enable Pitch & Roll Complementary Filters", NewX)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Enable P&R Comp Filters", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     chkPRGyrosEnabled.Tag = chkPRGyrosEnabled.Checked
@@ -330,7 +330,7 @@ Partial Public Class frmSettings
                 NewL = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
                 ' On AV units this box writes CPO_tntGyroYTimeConst. On gyro units the same box
                 ' writes CPO_tntGyroTC.
-                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.CPO_tntGyroYTimeConst, "Error writing " & NewL, 2)
+                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.ID_cGyro_TC, "Error writing " & NewL, 2)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     txtGyroTC.Tag = txtGyroTC.Text
@@ -360,7 +360,7 @@ Partial Public Class frmSettings
                 End If
                 PrevL = CStr(txtGyroPTC.Tag)
                 PrevR = txtGyroPTC.Text
-                pubLongRes = ValidateTextBox(txtGyroPTC, "Pitch Crossover TC", 0, 255, Compass.eTNT_ID.CPO_tntGyroPTimeConst, "Error writing GyroP Time Constant", 2)
+                pubLongRes = ValidateTextBox(txtGyroPTC, "Pitch Crossover TC", 0, 255, Compass.eTNT_ID.ID_cGyroP_TC, "Error writing GyroP Time Constant", 2)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Pitch Crossover TC", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     txtGyroPTC.Tag = txtGyroPTC.Text
@@ -386,7 +386,7 @@ Partial Public Class frmSettings
                 End If
                 PrevL = CStr(txtGyroRTC.Tag)
                 PrevR = txtGyroRTC.Text
-                pubLongRes = ValidateTextBox(txtGyroRTC, "Roll Crossover TC", 0, 255, Compass.eTNT_ID.CPO_tntGyroRTimeConst, "Error writing GyroR Time Constant", 2)
+                pubLongRes = ValidateTextBox(txtGyroRTC, "Roll Crossover TC", 0, 255, Compass.eTNT_ID.ID_cGyroR_TC, "Error writing GyroR Time Constant", 2)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Roll Crossover TC", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     txtGyroRTC.Tag = txtGyroRTC.Text
@@ -419,7 +419,7 @@ Partial Public Class frmSettings
                 End If
                 PrevL = CStr(chkEnableGyros.Tag)
                 PrevR = CStr(chkEnableGyros.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.CPO_tntEnableGyros, "Error writing Enable Gyros", NewX)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableGyros, "Error writing Enable Gyros", NewX)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Enable Gyros", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     chkEnableGyros.Tag = chkEnableGyros.Checked
@@ -447,7 +447,7 @@ Partial Public Class frmSettings
                 PrevL = CStr(txtGyroTC.Tag)
                 PrevR = txtGyroTC.Text
                 NewL = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
-                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.CPO_tntGyroTC, "Error writing " & NewL, 2)
+                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.ID_cGyroTC, "Error writing " & NewL, 2)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     txtGyroTC.Tag = txtGyroTC.Text
@@ -480,7 +480,7 @@ Partial Public Class frmSettings
                 End If
                 PrevL = CStr(chkRateLimiting.Tag)
                 PrevR = CStr(chkRateLimiting.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.CPO_tntEnableRateLimiting, "Error writing Enable Rate Limiting", NewX)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fRateLimitTilt, "Error writing Enable Rate Limiting", NewX)
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Enable Rate Limiting", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                     chkRateLimiting.Tag = chkRateLimiting.Checked
@@ -509,7 +509,7 @@ Partial Public Class frmSettings
             PrevL = CStr(txtTiltTC.Tag)
             PrevR = txtTiltTC.Text
             ' The time constants are accepted between 0 and 255.
-            pubLongRes = ValidateTextBox(txtTiltTC, "Tilt Time Constant", 0, 255, Compass.eTNT_ID.CPO_tntTiltTimeConst, "Error writing Tilt Time Constant", 2)
+            pubLongRes = ValidateTextBox(txtTiltTC, "Tilt Time Constant", 0, 255, Compass.eTNT_ID.ID_cTiltTC, "Error writing Tilt Time Constant", 2)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Tilt Time Constant", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                 txtTiltTC.Tag = txtTiltTC.Text
@@ -537,7 +537,7 @@ Partial Public Class frmSettings
             PrevR = txtAlarm.Text
             ' The alarm and warning thresholds are each checked only against 0 to 179.9, not
             ' against each other.
-            pubLongRes = ValidateTextBox(txtAlarm, "Alarm", 0, 179.9, Compass.eTNT_ID.CPO_tntTiltAlarmThresh, "Error writing Tilt Alarm", 1)
+            pubLongRes = ValidateTextBox(txtAlarm, "Alarm", 0, 179.9, Compass.eTNT_ID.ID_wTiltMax, "Error writing Tilt Alarm", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Alarm", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                 txtAlarm.Tag = txtAlarm.Text
@@ -562,7 +562,7 @@ Partial Public Class frmSettings
             End If
             PrevL = CStr(txtWarn.Tag)
             PrevR = txtWarn.Text
-            pubLongRes = ValidateTextBox(txtWarn, "Warn", 0, 179.9, Compass.eTNT_ID.CPO_tntTiltWarnThresh, "Error writing Tilt Warning", 1)
+            pubLongRes = ValidateTextBox(txtWarn, "Warn", 0, 179.9, Compass.eTNT_ID.ID_wTiltHigh, "Error writing Tilt Warning", 1)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Warn", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                 txtWarn.Tag = txtWarn.Text
@@ -588,7 +588,7 @@ Partial Public Class frmSettings
             PrevL = CStr(txtScaleAdjust.Tag)
             PrevR = txtScaleAdjust.Text
             ' Scale Adjust is accepted only between 15073 and 17695.
-            pubLongRes = ValidateTextBox(txtScaleAdjust, "Scale Adjust", 15073, 17695, Compass.eTNT_ID.CPO_tntScaleAdjust, "Error writing Scale Adjust", 3)
+            pubLongRes = ValidateTextBox(txtScaleAdjust, "Scale Adjust", 15073, 17695, Compass.eTNT_ID.ID_wShakeMult, "Error writing Scale Adjust", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Scale Adjust", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
                 txtScaleAdjust.Tag = txtScaleAdjust.Text

@@ -52,7 +52,7 @@ Partial Public Class frmSettings
 
             ' A result of -1 is the only value treated as success. Any other result logs FAILED
             ' and puts the old value back.
-            pubLongRes = ValidateTextBox(txtX, "X", -10000, 10000, Compass.eTNT_ID.TNT_X_HGOFF, "Error writing Mag X Offset", 0)
+            pubLongRes = ValidateTextBox(txtX, "X", -10000, 10000, Compass.eTNT_ID.ID_wMagXoffset, "Error writing Mag X Offset", 0)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("X", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtX.Tag = txtX.Text
@@ -81,7 +81,7 @@ Partial Public Class frmSettings
             strFrom = txtY.Tag
             strTo = txtY.Text
 
-            pubLongRes = ValidateTextBox(txtY, "Y", -10000, 10000, Compass.eTNT_ID.TNT_Y_HGOFF, "Error writing Mag Y Offset", 0)
+            pubLongRes = ValidateTextBox(txtY, "Y", -10000, 10000, Compass.eTNT_ID.ID_wMagYoffset, "Error writing Mag Y Offset", 0)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Y", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtY.Tag = txtY.Text
@@ -107,7 +107,7 @@ Partial Public Class frmSettings
             strFrom = txtZr.Tag
             strTo = txtZr.Text
 
-            pubLongRes = ValidateTextBox(txtZr, "Zr", -10000, 10000, Compass.eTNT_ID.TNT_Z_HGOFF, "Error writing Mag Zr Offset", 0)
+            pubLongRes = ValidateTextBox(txtZr, "Zr", -10000, 10000, Compass.eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", 0)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Zr", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtZr.Tag = txtZr.Text
@@ -136,7 +136,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtXGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtXGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtXGain, "X", -32768, 32768, Compass.eTNT_ID.TNT_X_GAIN, "Error writing X Gain", 3)
+            pubLongRes = ValidateTextBox(txtXGain, "X", -32768, 32768, Compass.eTNT_ID.ID_wUsrXgain, "Error writing X Gain", 3)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("X", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
@@ -166,7 +166,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtXyGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtXyGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtXyGain, "Xy", -32768, 32768, Compass.eTNT_ID.TNT_XY_GAIN, "Error writing Xy Gain", 3)
+            pubLongRes = ValidateTextBox(txtXyGain, "Xy", -32768, 32768, Compass.eTNT_ID.ID_wUsrXYgain, "Error writing Xy Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Xy", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtXyGain.Tag = txtXyGain.Text
@@ -194,7 +194,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtXzGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtXzGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtXzGain, "Xz", -32768, 32768, Compass.eTNT_ID.TNT_XZ_GAIN, "Error writing Xz Gain", 3)
+            pubLongRes = ValidateTextBox(txtXzGain, "Xz", -32768, 32768, Compass.eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Xz", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtXzGain.Tag = txtXzGain.Text
@@ -221,7 +221,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtYGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtYGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtYGain, "Y", -32768, 32768, Compass.eTNT_ID.TNT_Y_GAIN, "Error writing Y Gain", 3)
+            pubLongRes = ValidateTextBox(txtYGain, "Y", -32768, 32768, Compass.eTNT_ID.ID_wUsrYgain, "Error writing Y Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Y", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtYGain.Tag = txtYGain.Text
@@ -248,7 +248,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtYxGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtYxGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtYxGain, "Yx", -32768, 32768, Compass.eTNT_ID.TNT_YX_GAIN, "Error writing Yx Gain", 3)
+            pubLongRes = ValidateTextBox(txtYxGain, "Yx", -32768, 32768, Compass.eTNT_ID.ID_wUsrYXgain, "Error writing Yx Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Yx", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtYxGain.Tag = txtYxGain.Text
@@ -276,7 +276,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtYzGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtYzGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtYzGain, "Yz", -32768, 32768, Compass.eTNT_ID.TNT_YZ_GAIN, "Error writing Yz Gain", 3)
+            pubLongRes = ValidateTextBox(txtYzGain, "Yz", -32768, 32768, Compass.eTNT_ID.ID_wUsrYZgain, "Error writing Yz Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Yz", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtYzGain.Tag = txtYzGain.Text
@@ -303,7 +303,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtZGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtZGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtZGain, "Z", -32768, 32768, Compass.eTNT_ID.TNT_Z_GAIN, "Error writing Z Gain", 3)
+            pubLongRes = ValidateTextBox(txtZGain, "Z", -32768, 32768, Compass.eTNT_ID.ID_wUsrZgain, "Error writing Z Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Z", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtZGain.Tag = txtZGain.Text
@@ -331,7 +331,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtZxGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtZxGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtZxGain, "Zx", -32768, 32768, Compass.eTNT_ID.TNT_ZX_GAIN, "Error writing Zx Gain", 3)
+            pubLongRes = ValidateTextBox(txtZxGain, "Zx", -32768, 32768, Compass.eTNT_ID.ID_wUsrZXgain, "Error writing Zx Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Zx", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtZxGain.Tag = txtZxGain.Text
@@ -358,7 +358,7 @@ Partial Public Class frmSettings
             strFrom = FormatNumber(System.Math.Round(utilCSng(txtZyGain.Tag), 4), 4, , , TriState.False)
             strTo = FormatNumber(System.Math.Round(utilCSng(txtZyGain.Text), 4), 4, , , TriState.False)
 
-            pubLongRes = ValidateTextBox(txtZyGain, "Zy", -32768, 32768, Compass.eTNT_ID.TNT_ZY_GAIN, "Error writing Zy Gain", 3)
+            pubLongRes = ValidateTextBox(txtZyGain, "Zy", -32768, 32768, Compass.eTNT_ID.ID_wUsrZYgain, "Error writing Zy Gain", 3)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Zy", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtZyGain.Tag = txtZyGain.Text
@@ -423,7 +423,7 @@ Partial Public Class frmSettings
                     lngNewValue = 1
                     strTo = "On"
                 End If
-                If comWriteParam(Compass.eTNT_ID.TNT_COMP_MODE, "Error enabling OnBoard calibration", lngNewValue) Then ' writes to TNT_COMP_MODE rather than page 155 element 34 to be compatible with newer firmware - see TNT_COMP_EX_EN for more details
+                If comWriteParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error enabling OnBoard calibration", lngNewValue) Then ' writes to TNT_COMP_MODE rather than page 155 element 34 to be compatible with newer firmware - see TNT_COMP_EX_EN for more details
                     ' This entry always logs with the first flag True, whatever its position in
                     ' the pass.
                     pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "", pubUnits.SerialNum, True)
@@ -486,7 +486,7 @@ Partial Public Class frmSettings
             ' takes the same text.
             strTo = chkDoSoftIron.Checked
 
-            pubLongRes = comWriteParam(Compass.eTNT_ID.TNT_DO_SOFTIRON, "Error writing Do Soft Iron", lngNewValue) 'to make the setting available in the chip file.
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", lngNewValue) 'to make the setting available in the chip file.
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
@@ -530,7 +530,7 @@ Partial Public Class frmSettings
 
             ' 3D soft iron is written to TNT_RESERVED_89 with the same 1 and 0 encoding as soft
             ' iron.
-            pubLongRes = comWriteParam(Compass.eTNT_ID.TNT_RESERVED_89, "Error writing 3D Soft Iron", lngNewValue)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", lngNewValue)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("3D Soft Iron", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 chk3DSoftIron.Tag = chk3DSoftIron.Checked
@@ -566,7 +566,7 @@ Partial Public Class frmSettings
             ' number sent to the device. CLng throws if lblGainHidden does not hold a number.
             lngNewValue = CLng(lblGainHidden.Text)
 
-            pubLongRes = comWriteParam(Compass.eTNT_ID.TNT_GAIN, "Error writing Mag Gain", lngNewValue)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cMagGainPot, "Error writing Mag Gain", lngNewValue)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Gain", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 lblGain.Tag = lblGain.Text
@@ -594,7 +594,7 @@ Partial Public Class frmSettings
             strTo = txtVRef.Text
 
             'VRef tnt changed from 31 to 62 - this is backwards incompatible to older firmware but old firmware is so old it's not worth keeping a work-around
-            pubLongRes = ValidateTextBox(txtVRef, "Vref", -16383, 16383, Compass.eTNT_ID.TNT_VREF, "Error writing V Reference", 0)
+            pubLongRes = ValidateTextBox(txtVRef, "Vref", -16383, 16383, Compass.eTNT_ID.ID_wMagZreference, "Error writing V Reference", 0)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Vref", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
@@ -633,7 +633,7 @@ Partial Public Class frmSettings
             strFrom = txtMagTC.Tag
             strTo = txtMagTC.Text
 
-            pubLongRes = ValidateTextBox(txtMagTC, "Mag Time Constant", 0, 255, Compass.eTNT_ID.TNT_MAG_TC, "Error writing Magnetic Time Constant", 2)
+            pubLongRes = ValidateTextBox(txtMagTC, "Mag Time Constant", 0, 255, Compass.eTNT_ID.ID_cMagTC, "Error writing Magnetic Time Constant", 2)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Mag Time Constant", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
@@ -665,7 +665,7 @@ Partial Public Class frmSettings
             strFrom = txtAlarmTC.Tag
             strTo = txtAlarmTC.Text
 
-            pubLongRes = ValidateTextBox(txtAlarmTC, "Alarm Time Constant", 0, 255, Compass.eTNT_ID.TNT_ALARM_TC, "Error writing AlarmTC", 2)
+            pubLongRes = ValidateTextBox(txtAlarmTC, "Alarm Time Constant", 0, 255, Compass.eTNT_ID.ID_cMagAlarmTC, "Error writing AlarmTC", 2)
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Alarm Time Constant", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 txtAlarmTC.Tag = txtAlarmTC.Text
@@ -698,9 +698,9 @@ Partial Public Class frmSettings
             ' Both branches write TNT_FC_DAMP_TC with the range 0 to 255. Only the last argument
             ' differs: 6 for a fast compass and 2 otherwise.
             If pubCompass.IsFastCompass Then
-                pubLongRes = ValidateTextBox(txtAcquireTime, "Acquire Time", 0, 255, Compass.eTNT_ID.TNT_FC_DAMP_TC, "Error writing Acquire Time", 6)
+                pubLongRes = ValidateTextBox(txtAcquireTime, "Acquire Time", 0, 255, Compass.eTNT_ID.ID_cMagAlarmAcquire, "Error writing Acquire Time", 6)
             Else
-                pubLongRes = ValidateTextBox(txtAcquireTime, "Acquire Time", 0, 255, Compass.eTNT_ID.TNT_FC_DAMP_TC, "Error writing Acquire Time", 2)
+                pubLongRes = ValidateTextBox(txtAcquireTime, "Acquire Time", 0, 255, Compass.eTNT_ID.ID_cMagAlarmAcquire, "Error writing Acquire Time", 2)
             End If
 
             If pubLongRes = -1 Then
@@ -733,7 +733,7 @@ Partial Public Class frmSettings
 
             ' The label's current text is passed as the field name, so any message uses whatever
             ' the label shows.
-            pubLongRes = ValidateTextBox(txtAlarmLimit, lblAlarmLimit.Text, 0, 65535, Compass.eTNT_ID.TNT_ALARM_LIMIT, "Error writing Alarm Limit", 4)
+            pubLongRes = ValidateTextBox(txtAlarmLimit, lblAlarmLimit.Text, 0, 65535, Compass.eTNT_ID.ID_wMagAlarmLim, "Error writing Alarm Limit", 4)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Alarm Limit", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)

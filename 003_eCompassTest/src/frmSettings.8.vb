@@ -124,7 +124,7 @@ Partial Public Class frmSettings
                 ' that table must be in the same order as the list items.
                 lngSetting = pubBaudRates(cboBaudRJ12.SelectedIndex).ItemData
 
-                pubLongRes = comWriteParam(Compass.eTNT_ID.tBaudRJ12_ID, "Error writing Baud Rate of RJ12 port", lngSetting)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBaudIndex, "Error writing Baud Rate of RJ12 port", lngSetting)
 
                 ' Only -1 counts as a successful write. Any other result takes the revert path.
                 If pubLongRes = -1 Then
@@ -215,7 +215,7 @@ Partial Public Class frmSettings
                     strNewSetting = CStr(cboBaudJ2.SelectedIndex)
                     lngSetting = pubBaudRates(cboBaudJ2.SelectedIndex).ItemData
 
-                    pubLongRes = comWriteParam(Compass.eTNT_ID.tBaudJ2_ID, "Error writing Baud Rate of J2 port", lngSetting)
+                    pubLongRes = comWriteParam(Compass.eTNT_ID.ID_cBaudIndexJ2, "Error writing Baud Rate of J2 port", lngSetting)
 
                     If pubLongRes = -1 Then
                         Cursor.Current = Cursors.WaitCursor
@@ -290,7 +290,7 @@ Partial Public Class frmSettings
 
                 strOldSetting = CStr(chkAutoDataRJ12.Tag)
                 strNewSetting = CStr(chkAutoDataRJ12.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.tAutoDataRJ12_ID, "Error writing Enable Auto Data on RJ12 port", lngSetting)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableAutoDataOnRJ12, "Error writing Enable Auto Data on RJ12 port", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Autodata " & lblRJ12.Text, strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -336,7 +336,7 @@ Partial Public Class frmSettings
 
                 strOldSetting = CStr(chkAutoDataJ2.Tag)
                 strNewSetting = CStr(chkAutoDataJ2.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.tAutoDataJ2_ID, "Error writing Enable Auto Data on J2 port", lngSetting)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableAutoDataOnJ2, "Error writing Enable Auto Data on J2 port", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("Autodata " & lblJ2.Text, strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -375,11 +375,11 @@ Partial Public Class frmSettings
             '  will reflect serial tilt ref.  This is OK for V 2.14 or earlier.
             '  Since the string response is a fixed length, the response to serial number reflects
             '  the reflected serial tilt values.
-            pubRes = comReadParam(Compass.eTNT_ID.tSendTiltRef_ID, CStr(0), pubLongRes)
+            pubRes = comReadParam(Compass.eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes)
             ' pubSendTiltRef changes only when the call reports success; otherwise it keeps its
             ' earlier value.
             If pubRes Then pubSendTiltRef = (pubLongRes = 1)
-            pubRes = comWriteParam(Compass.eTNT_ID.tSendTiltRef_ID, CStr(0), pubLongRes)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes)
             If pubRes Then pubSendTiltRef = (pubLongRes = 1)
             ' Pending window messages run here while pubSkipResetMsg is still True.
             Application.DoEvents()
@@ -411,7 +411,7 @@ Partial Public Class frmSettings
 
                 strOldSetting = CStr(chkRS485Multidrop.Tag)
                 strNewSetting = CStr(chkRS485Multidrop.Checked)
-                pubLongRes = comWriteParam(Compass.eTNT_ID.tRS485MultidropMode_ID, "Error writing RS-485 Multidrop Mode", lngSetting)
+                pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fRS485MultiDropMode, "Error writing RS-485 Multidrop Mode", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("RS485 MultidropMode", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -456,7 +456,7 @@ Partial Public Class frmSettings
                 ' With Option Strict Off the list item is converted to Long at run time, so every
                 ' item in the rate lists must be a number or numeric text.
                 lngSetting = cboCCDRate.Items(cboCCDRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.CCDMsg, "Error writing CCD Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_CCD, "Error writing CCD Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("CCD", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -503,7 +503,7 @@ Partial Public Class frmSettings
                 End If
                 strNewSetting = CStr(cboHDGRate.Items(cboHDGRate.SelectedIndex))
                 lngSetting = cboHDGRate.Items(cboHDGRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.HDGMsg, "Error writing HDG Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_HDG, "Error writing HDG Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("HDG", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -549,7 +549,7 @@ Partial Public Class frmSettings
                 End If
                 strNewSetting = CStr(cboHDTRate.Items(cboHDTRate.SelectedIndex))
                 lngSetting = cboHDTRate.Items(cboHDTRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.HDTMsg, "Error writing HDT Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_HDT, "Error writing HDT Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("HDT", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -595,7 +595,7 @@ Partial Public Class frmSettings
                 End If
                 strNewSetting = CStr(cboHTMRate.Items(cboHTMRate.SelectedIndex))
                 lngSetting = cboHTMRate.Items(cboHTMRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.HTMMsg, "Error writing HTM Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_HTM, "Error writing HTM Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("HTM", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -642,7 +642,7 @@ Partial Public Class frmSettings
                 End If
                 strNewSetting = CStr(cboNCDRate.Items(cboNCDRate.SelectedIndex))
                 lngSetting = cboNCDRate.Items(cboNCDRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.NCDMsg, "Error writing NCD Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_NCD, "Error writing NCD Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("NCD", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -688,7 +688,7 @@ Partial Public Class frmSettings
                 End If
                 strNewSetting = CStr(cboRCDRate.Items(cboRCDRate.SelectedIndex))
                 lngSetting = cboRCDRate.Items(cboRCDRate.SelectedIndex)
-                pubLongRes = comWriteRate(eRATEMSG.RCDMsg, "Error writing RCD Rate", lngSetting)
+                pubLongRes = comWriteRate(eNmeaType.QUERY_RCD, "Error writing RCD Rate", lngSetting)
 
                 If pubLongRes = -1 Then
                     pubSettingsLog.LogIt("RCD", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -738,10 +738,10 @@ Partial Public Class frmSettings
                 ' Both paths send the same XMsg rate message. Only the error text and the log name
                 ' differ.
                 If pubUnits.UsingJ1939 Then
-                    pubLongRes = comWriteRate(eRATEMSG.XMsg, "Error writing J1939 Rate", lngSetting)
+                    pubLongRes = comWriteRate(eNmeaType.QUERY_XDR, "Error writing J1939 Rate", lngSetting)
                     strSettingName = "J1939"
                 Else
-                    pubLongRes = comWriteRate(eRATEMSG.XMsg, "Error writing XDR Rate", lngSetting)
+                    pubLongRes = comWriteRate(eNmeaType.QUERY_XDR, "Error writing XDR Rate", lngSetting)
                     strSettingName = "XDR"
                 End If
 
@@ -788,7 +788,7 @@ Partial Public Class frmSettings
                     strOldSetting = CStr(cboBINRate.Tag)
                     strNewSetting = CStr(cboBINRate.SelectedIndex)
                     lngSetting = cboBINRate.Items(cboBINRate.SelectedIndex)
-                    pubLongRes = comWriteRate(eRATEMSG.BINMsg, "Error writing BIN Rate", lngSetting)
+                    pubLongRes = comWriteRate(eNmeaType.QUERY_BIN, "Error writing BIN Rate", lngSetting)
 
                     If pubLongRes = -1 Then
                         pubSettingsLog.LogIt("BIN", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -834,7 +834,7 @@ Partial Public Class frmSettings
                     strOldSetting = CStr(cboBNRRate.Tag)
                     strNewSetting = CStr(cboBNRRate.SelectedIndex)
                     lngSetting = cboBNRRate.Items(cboBNRRate.SelectedIndex)
-                    pubLongRes = comWriteRate(eRATEMSG.BNRMsg, "Error writing BNR Rate", lngSetting)
+                    pubLongRes = comWriteRate(eNmeaType.QUERY_BNR, "Error writing BNR Rate", lngSetting)
 
                     If pubLongRes = -1 Then
                         pubSettingsLog.LogIt("BNR", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -883,7 +883,7 @@ Partial Public Class frmSettings
 
             strOldSetting = CStr(chkXDRPitch.Tag)
             strNewSetting = CStr(chkXDRPitch.Checked)
-            pubLongRes = comWriteParam(Compass.eTNT_ID.tXDRPitch_ID, "Error writing XDR Has Pitch value", lngSetting)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fXDRhasPitch, "Error writing XDR Has Pitch value", lngSetting)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("XDR Has Pitch", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -928,7 +928,7 @@ Partial Public Class frmSettings
 
             strOldSetting = CStr(chkXDRRoll.Tag)
             strNewSetting = CStr(chkXDRRoll.Checked)
-            pubLongRes = comWriteParam(Compass.eTNT_ID.tXDRRoll_ID, "Error writing XDR Has Roll value", lngSetting)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fXDRhasRoll, "Error writing XDR Has Roll value", lngSetting)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("XDR Has Roll", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -971,7 +971,7 @@ Partial Public Class frmSettings
 
             strOldSetting = CStr(chkXDRMagX.Tag)
             strNewSetting = CStr(chkXDRMagX.Checked)
-            pubLongRes = comWriteParam(Compass.eTNT_ID.tXDRMagX_ID, "Error writing XDR Has MagX value", lngSetting)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fXDRhasMagX, "Error writing XDR Has MagX value", lngSetting)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("XDR Has MagX", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -1014,7 +1014,7 @@ Partial Public Class frmSettings
 
             strOldSetting = CStr(chkXDRMagY.Tag)
             strNewSetting = CStr(chkXDRMagY.Checked)
-            pubLongRes = comWriteParam(Compass.eTNT_ID.tXDRMagY_ID, "Error writing XDR Has MagY value", lngSetting)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fXDRhasMagY, "Error writing XDR Has MagY value", lngSetting)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("XDR Has MagY", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)
@@ -1057,7 +1057,7 @@ Partial Public Class frmSettings
 
             strOldSetting = CStr(chkXDRMagZ.Tag)
             strNewSetting = CStr(chkXDRMagZ.Checked)
-            pubLongRes = comWriteParam(Compass.eTNT_ID.tXDRMagZ_ID, "Error writing XDR Has MagZ value", lngSetting)
+            pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fXDRhasMagZ, "Error writing XDR Has MagZ value", lngSetting)
 
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("XDR Has MagZ", strOldSetting, strNewSetting, Now, "", pubUnits.SerialNum, bHasTimeStamp)

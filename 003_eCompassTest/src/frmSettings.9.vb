@@ -43,27 +43,27 @@ Partial Public Class frmSettings
         If Trim$(TheTextBox.Text) <> "" Then
             If IsNumeric(TheTextBox.Text) Then
                 Select Case ValidateCode
-                    Case VAL_NORMAL
+                    Case VALIDATE_NORMAL
                         SendVal = utilCSng(TheTextBox.Text)
-                    Case VAL_DEGS
+                    Case VALIDATE_X10
                         ' In tenths-of-degree mode both the value and the limits are multiplied by
                         ' 10, e.g. typed 12.5 sends 125 and limits 0..180 become 0..1800, so the
                         ' comparison stays in one unit.
-                        If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+                        If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                             SendVal = utilCSng(TheTextBox.Text * 10)
                             High = High * 10
                             Low = Low * 10
                         Else
                             SendVal = TheTextBox.Text
                             Select Case pubUnits.Angles
-                                Case eANGLE.DEGS
+                                Case ANGLES_DEGREES
                                     SendVal = utilCSng(TheTextBox.Text)
-                                Case eANGLE.GONS
+                                Case ANGLES_MILS
                                     ' In these units only the limits are converted, and CLng
                                     ' rounds them to whole numbers.
                                     High = CLng(High * 17.77777777777778)
                                     Low = CLng(Low * 17.77777777777778)
-                                Case eANGLE.RADS
+                                Case ANGLES_MILLIRAD
                                     High = CLng(High * 17.45277777777778)
                                     Low = CLng(Low * 17.45277777777778)
                                 Case Else
@@ -72,19 +72,19 @@ Partial Public Class frmSettings
                             End Select
                             SendVal = utilCSng(TheTextBox.Text)
                         End If
-                    Case VAL_UTS
+                    Case VALIDATE_SECONDS
                         ' For this code and the ones below, the limits are compared unscaled, so
                         ' callers pass them in device units. Example: 1.0 here gives 13.75, and
                         ' for VAL_AMPS 1.0 gives 27.5.
                         SendVal = utilCSng(TheTextBox.Text / 0.07272727272727272)
-                    Case VAL_AMPS
+                    Case VALIDATE_SECONDSFASTCOMPASS
                         SendVal = utilCSng(TheTextBox.Text / 0.03636363636363636)
-                    Case VAL_VOLTS
+                    Case VALIDATE_SCALEADJUST
                         ' Example: 1.5 gives 24576, and for VAL_CELSIUS 25 gives 16383.75.
                         SendVal = utilCSng(TheTextBox.Text * 16384.0)
-                    Case VAL_CELSIUS
+                    Case VALIDATE_ALARMLIMIT
                         SendVal = utilCSng(TheTextBox.Text * 655.35)
-                    Case VAL_ROGUE
+                    Case VALIDATE_DIFFGAIN
                         ' Values of 1 or more are clamped to 0.9999 and written back into the box.
                         ' Negative values are sent unscaled, and others are scaled by 65536, e.g.
                         ' 0.5 gives 32768.
@@ -97,7 +97,7 @@ Partial Public Class frmSettings
                 End Select
 
                 ' For HFE, &H7FFF (32767) is accepted even when it lies outside Low..High.
-                If TntID = eTNT_ID.HFE And SendVal = &H7FFF Then
+                If TntID = eTNT_ID.ID_wMagZreference And SendVal = &H7FFF Then
                     ValueOK = True
                 ElseIf SendVal >= Low And SendVal <= High Then
                     ValueOK = True
@@ -112,33 +112,33 @@ Partial Public Class frmSettings
             ' readable. Codes that did not scale on entry undo the device-unit scaling here
             ' instead.
             Select Case ValidateCode
-                Case VAL_NORMAL
-                Case VAL_DEGS
-                    If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+                Case VALIDATE_NORMAL
+                Case VALIDATE_X10
+                    If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         High = High / 10
                         Low = Low / 10
                     End If
-                Case VAL_UTS
+                Case VALIDATE_SECONDS
                     ' High keeps one decimal, while CLng rounds Low to a whole number. Example: a
                     ' High of 2750 shows as 200.
                     High = Val(Format$(High * 0.07272727272727272, "0.0"))
                     Low = CLng(Low * 0.07272727272727272)
-                Case VAL_AMPS
+                Case VALIDATE_SECONDSFASTCOMPASS
                     High = Val(Format$(High * 0.03636363636363636, "0.0"))
                     Low = CLng(Low * 0.03636363636363636)
-                Case VAL_VOLTS
+                Case VALIDATE_SCALEADJUST
                     ' RPY limits are shown to three decimals, others to one.
-                    If TntID = eTNT_ID.RPY Then
+                    If TntID = eTNT_ID.ID_wShakeMult Then
                         High = Val(Format$(High / 16384, "0.000"))
                         Low = Val(Format$(Low / 16384, "0.000"))
                     Else
                         High = Val(Format$(High / 16384, "0.0"))
                         Low = CLng(Low / 16384)
                     End If
-                Case VAL_CELSIUS
+                Case VALIDATE_ALARMLIMIT
                     High = CLng(High / 655.4)
                     Low = CLng(Low / 655.4)
-                Case VAL_ROGUE
+                Case VALIDATE_DIFFGAIN
                     Low = Math.Abs(CLng(Low / 655360))
                     High = Math.Abs(CLng(High / 655360))
             End Select
@@ -159,7 +159,7 @@ Partial Public Class frmSettings
             pubLongRes = -1
 
             ' Only IDs at or above FIRST_CMD with a non-empty ErrorStr are written to the device.
-            If TntID >= eTNT_ID.FIRST_CMD AndAlso ErrorStr <> "" Then
+            If TntID >= eTNT_ID.ID_fDoSoftIron AndAlso ErrorStr <> "" Then
                 pubLongRes = CLng(comWriteParam(TntID, ErrorStr, CLng(SendVal)))
                 ' Tag becomes the new baseline only on a nonzero result, so after a zero result
                 ' the field still differs from Tag.
@@ -286,7 +286,7 @@ Partial Public Class frmSettings
     ''' </summary>
     Private Sub txtVariation_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVariation.LostFocus
         ToggleEntry(txtVariation, btnApply, 0)
-        If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+        If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtVariation.Text = FormatNumber(Math.Round(utilCSng(txtVariation.Text), 1), 1, , , vbFalse)
         Else
             txtVariation.Text = FormatNumber(Math.Round(utilCSng(txtVariation.Text), 0), 0, , , vbFalse)
@@ -431,7 +431,7 @@ Partial Public Class frmSettings
 
     Private Sub txtResetLevel_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResetLevel.LostFocus
         ToggleEntry(txtResetLevel, btnApply, 0)
-        If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+        If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtResetLevel.Text = FormatNumber(Math.Round(utilCSng(txtResetLevel.Text), 1), 1, , , vbFalse)
         Else
             txtResetLevel.Text = FormatNumber(Math.Round(utilCSng(txtResetLevel.Text), 0), 0, , , vbFalse)
@@ -591,7 +591,7 @@ Partial Public Class frmSettings
 
     Private Sub txtKnee_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKnee.LostFocus
         ToggleEntry(txtKnee, btnApply, 0)
-        If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+        If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtKnee.Text = FormatNumber(Math.Round(utilCSng(txtKnee.Text), 1), 1, , , vbFalse)
         Else
             txtKnee.Text = FormatNumber(Math.Round(utilCSng(txtKnee.Text), 0), 0, , , vbFalse)
@@ -670,8 +670,8 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub txtPitch_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPitch.LostFocus
-        ToggleEntry(txtPitch, btnApply, VAL_DEGS)
-        If (pubUnits.AnglesX10 And pubUnits.Angles = eANGLE.DEGS) Then
+        ToggleEntry(txtPitch, btnApply, SETTINGS_TILTTAB)
+        If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtPitch.Text = FormatNumber(Math.Round(utilCSng(txtPitch.Text), 1), 1, , , vbFalse)
         Else
             txtPitch.Text = FormatNumber(Math.Round(utilCSng(txtPitch.Text), 0), 0, , , vbFalse)

@@ -98,10 +98,10 @@ Public Class frmSwitch
         ' write's result goes to pubBoolRes and never stops the mode write.
         saveSkipResetMsg = pubSkipResetMsg
         pubSkipResetMsg = True
-        pubBoolRes = comWriteParam(Compass.eTNT_ID.SendTiltRef, "Error setting SendTiltRef", 1)
+        pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
         pubSkipResetMsg = saveSkipResetMsg
 
-        If comWriteParam(Compass.eTNT_ID.OnboardCalibration, "Error enabling OnBoard calibration", calMode) Then
+        If comWriteParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error enabling OnBoard calibration", calMode) Then
             Call pubSettingsLog.LogIt("Onboard calibration", toStr, fromStr, Now, "", pubUnits.SerialNum, True)
             ' The cached mode must be set before mainEnableDisableForUnit so the feature refresh
             ' sees the new mode.

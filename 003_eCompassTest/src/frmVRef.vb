@@ -267,7 +267,7 @@ Public Class frmVRef
         pubCancel = False
 
         'Read current vertical reference
-        If comReadParam(Compass.eTNT_ID.V_REF, "Error reading Vertical Reference", LongRes) Then
+        If comReadParam(Compass.eTNT_ID.ID_wMagZreference, "Error reading Vertical Reference", LongRes) Then
             ' If the read fails, pubUnits.VRef keeps whatever it held before. ClearVRef and
             ' InitGraph below depend on this value, so the read must come first.
             pubUnits.VRef = LongRes
@@ -423,7 +423,7 @@ Public Class frmVRef
 
             Select Case ReqStatus
 
-                Case Compass.eReqStatus.VALUE_RETURNED
+                Case Compass.eReqStatus.TUNE_SUCCESS
 
                     myPane.YAxis.Scale.Min = pubCompass.mCCD.magZ - (pubVRefUnitsPerDiv * 5)
                     myPane.YAxis.Scale.Max = pubCompass.mCCD.magZ + (pubVRefUnitsPerDiv * 5)
@@ -685,7 +685,7 @@ Public Class frmVRef
         LongRes = Str(32767)
 
         'Write value
-        pubRes = comWriteParam(Compass.eTNT_ID.V_REF, "Error writing Vertical Reference", LongRes)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZreference, "Error writing Vertical Reference", LongRes)
         ' On a failed write the failure is logged and both the displayed and the stored VRef stay
         ' as they were.
         If Not pubRes Then
@@ -717,7 +717,7 @@ Public Class frmVRef
         LongRes = CLng(Trim(txtVRef.Text))
 
         'Write value
-        pubRes = comWriteParam(Compass.eTNT_ID.V_REF, "Error writing Vertical Reference", LongRes)
+        pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZreference, "Error writing Vertical Reference", LongRes)
         If Not pubRes Then
             pubSettingsLog.LogIt("Vertical Ref", Str(pubUnits.VRef), Str(LongRes), Now(), "FAILED", pubUnits.SerialNum, True)
             Return
@@ -731,14 +731,14 @@ Public Class frmVRef
         pubUnits.VRef = Val(txtVRef.Text)
 
         'Need to zero Zr (Zv), which is effectively -(Zr)
-        If comReadParam(Compass.eTNT_ID.ZT, "Error reading Mag Zr Offset", ZrOffset) Then
+        If comReadParam(Compass.eTNT_ID.ID_wMagZoffset2, "Error reading Mag Zr Offset", ZrOffset) Then
 
             ' Zr is zeroed only when it could be read. If the read fails, Zr is left as it is and
             ' the apply still completes.
             LongRes = 0
 
             'Setup request
-            pubRes = comWriteParam(Compass.eTNT_ID.ZT, "Error writing Mag Zr Offset", LongRes)
+            pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", LongRes)
             If Not pubRes Then
                 pubSettingsLog.LogIt("Zr", Str(ZrOffset), Str(LongRes), Now(), "FAILED", pubUnits.SerialNum, True)
                 Return
@@ -1008,7 +1008,7 @@ Public Class frmVRef
             Select Case pubMagCal.CalibrateState
 
                 'Problem occurred, including an aborted cal
-                Case Compass.eCalibrateStates.ERROR_ABORTED
+                Case Compass.eCalibrateStates.CAL_FAIL
 
                     ' Comparing with lblStatus.Tag, which is updated at the end of every call,
                     ' reports and logs each state once instead of on every notification.
@@ -1028,7 +1028,7 @@ Public Class frmVRef
                     pubExtFinishCalibResults = True
                     pubCalibAbort = True
 
-                Case Compass.eCalibrateStates.VREF_ONLY
+                Case Compass.eCalibrateStates.CAL_COLLECT
 
                     'Determine VRef only (stationary readings)
 
@@ -1275,9 +1275,9 @@ Public Class frmVRef
                     End If
 
                     'Ignore states
-                Case Compass.eCalibrateStates.FORCEQUIT_CONFIRM, Compass.eCalibrateStates.RECALC,
-                     Compass.eCalibrateStates.ERROR_RECALC, Compass.eCalibrateStates.ERROR_NO_ACTION,
-                     Compass.eCalibrateStates.ERROR_CLOSE_WINDOW, Compass.eCalibrateStates.ERROR_CONNECT_DATA_UNAVAILABLE
+                Case Compass.eCalibrateStates.CAL_DESTROYING_OBJECT, Compass.eCalibrateStates.CAL_CALCULATE,
+                     Compass.eCalibrateStates.CAL_CALCULATE, Compass.eCalibrateStates.CAL_READY,
+                     Compass.eCalibrateStates.CAL_DESTROYING_OBJECT, Compass.eCalibrateStates.CAL_NO_IO_OBJECT
 
                 Case Else
 
@@ -1345,6 +1345,58 @@ Public Class frmVRef
     End Sub
 
     ''' <summary>
+    ''' Starts a capture run: clears the counters, starts the VRef collection in the unit and leaves
+    ''' only the stop button enabled. VRefStop undoes it.
+    ''' </summary>
+    Public Sub VRefSetScreen()
+
+        Dim eState As Compass.eCalibrateStates
+
+        If Not calCCDRateOn() Then Exit Sub
+
+        'Start with no readings
+        pubHIStop = False
+        pubVRefCount = 0
+        ReDim pubCapNCD(pubVRefReadings)
+        pubVRefRange = 0
+        pubVRefFlood = 0
+        pubVRefFloodInc = 100 / pubVRefReadings
+        pubVRefNeedToStart = True
+        pubVRefDelayTimer = Now()
+        pubExtStartedToReceiveData = False
+        pubExtReceiveTimer = Now()
+
+        eState = pubCompass.StartCalibrate(Compass.eCalibrateModes.CAL_MODE_VREF)
+        frmLog.comGetLog(True)
+        pubMagCal = pubCompass.CalibObj
+        If eState <> Compass.eCalibrateStates.CAL_READY Then
+            pubCompass.CalibrateCmd(Compass.eCalibrateCmd.CAL_ABORT_CMD)
+            mainReportError("Unable to read the vertical reference:  " & comGeteCalibrateStateString(eState), "", REPORT_ERROR)
+            Exit Sub
+        End If
+
+        'Disable all controls, except for the stop button
+        btnReadData.Text = "Sto&p"
+        btnCancel.Enabled = False
+        btnApply.Enabled = False
+        btnClear.Enabled = False
+        txtReadings.Enabled = False
+        txtUnitsPerDiv.Enabled = False
+        txtVRefMaxTilt.Enabled = False
+        chkUpdate.Enabled = False
+        lblStatus.ForeColor = Color.Navy
+        lblStatus.Text = "Reading data from unit..."
+        lblVRefReadings.Text = "0"
+        lblIgnoreReadings.Text = "0"
+        pbrProgressBar.Value = 0
+
+        AddHandler pubMagCal.raiseMagCalProgress, AddressOf LocalProgressHandler
+        AddHandler pubMagCal.raiseMagCalResults, AddressOf LocalResultsHandler
+        AddHandler pubMagCal.raiseMagCalProgress, AddressOf frmLog.CalibProgress
+
+    End Sub
+
+    ''' <summary>
     ''' Called when a run completes, on Stop, and on cancel from the Cancel button or when the form
     ''' closes.
     ''' </summary>
@@ -1360,9 +1412,9 @@ Public Class frmVRef
         ' recovers from. If it does not recover, End stops the process at once without FormClosing
         ' or FormClosed running, so the settings saved there are not written.
         Do
-            eState = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.CALIBRATE_ABORT)
+            eState = pubCompass.CalibrateCmd(Compass.eCalibrateCmd.CAL_ABORT_CMD)
             frmLog.comGetLog(True)
-            If eState = Compass.eCalibrateStates.ERROR_DISCONNECTED Then
+            If eState = Compass.eCalibrateStates.CAL_THREAD_EXIT_ERROR Then
                 If utilRetryAfterDisconnect() Then
                     Continue Do
                 Else
@@ -1374,7 +1426,7 @@ Public Class frmVRef
 
         ' Any other state reports an error and returns before handlers are removed and controls
         ' re-enabled, leaving the screen in its capture state.
-        If eState <> Compass.eCalibrateStates.ERROR_CANCELED And eState <> Compass.eCalibrateStates.PROMPT_SAVE_CANCEL Then
+        If eState <> Compass.eCalibrateStates.CAL_DESTROYING_OBJECT And eState <> Compass.eCalibrateStates.CAL_READY Then
             Msg = "Unexpected return from Cal Abort command:  " & CStr(eState)
             mainReportError("", Msg, 2)
             Exit Sub

@@ -17,6 +17,12 @@ Public Class frmZip
     Public FORM_CAPTION = "Create Zip File"
 
     Private frmZipFileName As String
+
+    ' What btnOK_Click hands to the BackgroundWorker that writes the zip.
+    Private Class WorkerOptions
+        Public ZipName As String
+        Public Folder As String
+    End Class
     Private frmBackgroundWorker As BackgroundWorker
     Private frmSaveCanceled As Boolean
     Private frmFilesCompleted As Integer

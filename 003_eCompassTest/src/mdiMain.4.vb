@@ -109,6 +109,26 @@ Partial Public Class mdiMain
 
     End Sub
 
+    Private Sub mnuToolsMode_Click(ByVal sender As System.Object, _
+                                   ByVal e As System.EventArgs) _
+                                   Handles mnuToolsMode.Click
+
+        SetMessage(False, "")
+
+        If pubSkipClick Then Exit Sub
+
+        ' Switches between sample (strobe) mode, shown checked, and run mode.
+        Dim newMode As Integer = MODE_RUN
+        If pubUnits.OperatingMode = MODE_RUN Then newMode = MODE_STROBE
+        If comSetMode(newMode, 0, True) Then pubUnits.OperatingMode = newMode
+
+        ' The check mark and the icons follow pubUnits.OperatingMode.
+        If pubCnmea.IsIMUmode Then mainEnableDisableForIMU() Else mainEnableDisableForUnit()
+        If (pubForms And 16) = 16 Then frmCompass.SetQueryTimer()
+        updRates()
+
+    End Sub
+
     Private Sub mnuToolsRecord_Click(ByVal sender As System.Object, _
                                      ByVal e As System.EventArgs) _
                                      Handles mnuToolsRecord.Click
@@ -566,7 +586,7 @@ Partial Public Class mdiMain
     End Sub
 
     Public Sub SetMessage(ByVal ShowValue As Boolean, _
-                          ByVal TheText As String)
+                          Optional ByVal TheText As String = "")
         ' Displays a message on the screen
 
         Dim intLineCount As Integer

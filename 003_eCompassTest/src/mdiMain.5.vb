@@ -108,36 +108,36 @@ Partial Public Class mdiMain
 
         ' pubForms is a set of flags with one bit per open tool. Only the first conflict found is
         ' reported, in the order of this chain.
-        If (pubForms And clsCNMEAexpanded.MyForm.frmDisplay) = clsCNMEAexpanded.MyForm.frmDisplay Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             MessageBox.Show("Please close the Attitude Display before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmCrMsg) = clsCNMEAexpanded.MyForm.frmCrMsg Then
+        ElseIf (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmZip) = clsCNMEAexpanded.MyForm.frmZip Then
+        ElseIf (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSettings) = clsCNMEAexpanded.MyForm.frmSettings Then
+        ElseIf (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtProperty) = clsCNMEAexpanded.MyForm.frmExtProperty Then
+        ElseIf (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Properties dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmCalMag) = clsCNMEAexpanded.MyForm.frmCalMag Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRemoteMagCal) = clsCNMEAexpanded.MyForm.frmRemoteMagCal Then
+        ElseIf (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmVrtRef) = clsCNMEAexpanded.MyForm.frmVrtRef Then
+        ElseIf (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSaveCaption) = clsCNMEAexpanded.MyForm.frmSaveCaption Then
+        ElseIf (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmResetMagCal) = clsCNMEAexpanded.MyForm.frmResetMagCal Then
+        ElseIf (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtCal) = clsCNMEAexpanded.MyForm.frmExtCal Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the External Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOnboardCal) = clsCNMEAexpanded.MyForm.frmOnboardCal Then
+        ElseIf (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOrient) = clsCNMEAexpanded.MyForm.frmOrient Then
+        ElseIf (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
             ' The bit is set when the form is already open. In that case it is brought forward,
             ' and no second menu entry is added.
-            If (pubForms And clsCNMEAexpanded.MyForm.frmRestore) = clsCNMEAexpanded.MyForm.frmRestore Then
+            If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
                 frmRestore.Show()
                 frmRestore.Focus()
             Else
@@ -152,7 +152,7 @@ Partial Public Class mdiMain
                 ' Each newly opened tool adds a Windows menu entry. The Tag holds the tool's flag,
                 ' and MenuClick uses it to tell the entries apart.
                 pubMnuItem_Restore = Me.mnuWindows.DropDownItems.Add(frmRestore.FORM_CAPTION)
-                pubMnuItem_Restore.Tag = clsCNMEAexpanded.MyForm.frmRestore
+                pubMnuItem_Restore.Tag = FORM_RESTORE
                 AddHandler pubMnuItem_Restore.Click, AddressOf MenuClick
             End If
 
@@ -189,30 +189,30 @@ Partial Public Class mdiMain
 
         ' The Attitude Display and the Magnetic Calibration dialog are not checked here, so Zip
         ' Files can open alongside them.
-        If (pubForms And clsCNMEAexpanded.MyForm.frmCrMsg) = clsCNMEAexpanded.MyForm.frmCrMsg Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSettings) = clsCNMEAexpanded.MyForm.frmSettings Then
+        ElseIf (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtProperty) = clsCNMEAexpanded.MyForm.frmExtProperty Then
+        ElseIf (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Properties dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmVrtRef) = clsCNMEAexpanded.MyForm.frmVrtRef Then
+        ElseIf (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmResetMagCal) = clsCNMEAexpanded.MyForm.frmResetMagCal Then
+        ElseIf (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSaveCaption) = clsCNMEAexpanded.MyForm.frmSaveCaption Then
+        ElseIf (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRestore) = clsCNMEAexpanded.MyForm.frmRestore Then
+        ElseIf (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MsgBox("Please close the Restore Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtCal) = clsCNMEAexpanded.MyForm.frmExtCal Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the External Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRemoteMagCal) = clsCNMEAexpanded.MyForm.frmRemoteMagCal Then
+        ElseIf (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOnboardCal) = clsCNMEAexpanded.MyForm.frmOnboardCal Then
+        ElseIf (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOrient) = clsCNMEAexpanded.MyForm.frmOrient Then
+        ElseIf (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            If (pubForms And clsCNMEAexpanded.MyForm.frmZip) = clsCNMEAexpanded.MyForm.frmZip Then
+            If (pubForms And FORM_ZIP) = FORM_ZIP Then
                 frmZip.Show()
                 frmZip.Focus()
             Else
@@ -222,7 +222,7 @@ Partial Public Class mdiMain
 
                 Me.mnuWindowsSep2.Visible = True
                 pubMnuItem_Zip = Me.mnuWindows.DropDownItems.Add(frmZip.FORM_CAPTION)
-                pubMnuItem_Zip.Tag = clsCNMEAexpanded.MyForm.frmZip
+                pubMnuItem_Zip.Tag = FORM_ZIP
                 AddHandler pubMnuItem_Zip.Click, AddressOf MenuClick
             End If
             ' This runs on both paths, so pubMnuItem_Zip must have been assigned when the form was
@@ -239,7 +239,7 @@ Partial Public Class mdiMain
         ' There are no conflict checks for this window. Both the open test and the menu Tag use
         ' the frmCaps flag, and they must stay the same value for MenuClick and this test to
         ' agree.
-        If (pubForms And clsCNMEAexpanded.MyForm.frmCaps) = clsCNMEAexpanded.MyForm.frmCaps Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
             frmBNR.Show()
             frmBNR.Focus()
         Else
@@ -249,7 +249,7 @@ Partial Public Class mdiMain
 
             Me.mnuWindowsSep2.Visible = True
             pubMnuItem_BNR = Me.mnuWindows.DropDownItems.Add(frmBNR.FORM_CAPTION)
-            pubMnuItem_BNR.Tag = clsCNMEAexpanded.MyForm.frmCaps
+            pubMnuItem_BNR.Tag = FORM_BNR
             AddHandler pubMnuItem_BNR.Click, AddressOf MenuClick
         End If
         ' This runs on both paths, so pubMnuItem_BNR must have been assigned when the form was
@@ -264,30 +264,30 @@ Partial Public Class mdiMain
 
         ' A tool that is still open blocks message building, and the user is told which one to
         ' close first.
-        If (pubForms And clsCNMEAexpanded.MyForm.frmDisplay) = clsCNMEAexpanded.MyForm.frmDisplay Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             MessageBox.Show("Please close the Attitude Display before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmZip) = clsCNMEAexpanded.MyForm.frmZip Then
+        ElseIf (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtProperty) = clsCNMEAexpanded.MyForm.frmExtProperty Then
+        ElseIf (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmCalMag) = clsCNMEAexpanded.MyForm.frmCalMag Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRemoteMagCal) = clsCNMEAexpanded.MyForm.frmRemoteMagCal Then
+        ElseIf (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmResetMagCal) = clsCNMEAexpanded.MyForm.frmResetMagCal Then
+        ElseIf (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSaveCaption) = clsCNMEAexpanded.MyForm.frmSaveCaption Then
+        ElseIf (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRestore) = clsCNMEAexpanded.MyForm.frmRestore Then
+        ElseIf (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSettings) = clsCNMEAexpanded.MyForm.frmSettings Then
+        ElseIf (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmVrtRef) = clsCNMEAexpanded.MyForm.frmVrtRef Then
+        ElseIf (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOrient) = clsCNMEAexpanded.MyForm.frmOrient Then
+        ElseIf (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
-            If (pubForms And clsCNMEAexpanded.MyForm.frmCrMsg) = clsCNMEAexpanded.MyForm.frmCrMsg Then
+            If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
                 frmCreate.Show()
             Else
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -296,7 +296,7 @@ Partial Public Class mdiMain
 
                 Me.mnuWindowsSep2.Visible = True
                 pubMnuItem_CreateMessage = Me.mnuWindows.DropDownItems.Add(frmCreate.FORM_CAPTION)
-                pubMnuItem_CreateMessage.Tag = clsCNMEAexpanded.MyForm.frmCrMsg
+                pubMnuItem_CreateMessage.Tag = FORM_CREATEMESSAGE
                 AddHandler pubMnuItem_CreateMessage.Click, AddressOf MenuClick
             End If
 
@@ -320,33 +320,33 @@ Partial Public Class mdiMain
 
         ' Both the Attitude Display and this tool can be open at the same time, because frmDisplay
         ' is not checked.
-        If (pubForms And clsCNMEAexpanded.MyForm.frmCrMsg) = clsCNMEAexpanded.MyForm.frmCrMsg Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmZip) = clsCNMEAexpanded.MyForm.frmZip Then
+        ElseIf (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSettings) = clsCNMEAexpanded.MyForm.frmSettings Then
+        ElseIf (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtProperty) = clsCNMEAexpanded.MyForm.frmExtProperty Then
+        ElseIf (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Properties dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmCalMag) = clsCNMEAexpanded.MyForm.frmCalMag Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRemoteMagCal) = clsCNMEAexpanded.MyForm.frmRemoteMagCal Then
+        ElseIf (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmVrtRef) = clsCNMEAexpanded.MyForm.frmVrtRef Then
+        ElseIf (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmResetMagCal) = clsCNMEAexpanded.MyForm.frmResetMagCal Then
+        ElseIf (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmExtCal) = clsCNMEAexpanded.MyForm.frmExtCal Then
+        ElseIf (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the External Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmOnboardCal) = clsCNMEAexpanded.MyForm.frmOnboardCal Then
+        ElseIf (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmSaveCaption) = clsCNMEAexpanded.MyForm.frmSaveCaption Then
+        ElseIf (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
-        ElseIf (pubForms And clsCNMEAexpanded.MyForm.frmRestore) = clsCNMEAexpanded.MyForm.frmRestore Then
+        ElseIf (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Else
 
-            If (pubForms And clsCNMEAexpanded.MyForm.frmOrient) = clsCNMEAexpanded.MyForm.frmOrient Then
+            If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
                 frmOrient.Show()
                 frmOrient.Focus()
             Else
@@ -356,7 +356,7 @@ Partial Public Class mdiMain
 
                 Me.mnuWindowsSep2.Visible = True
                 pubMnuItem_Orient = Me.mnuWindows.DropDownItems.Add(frmOrient.FORM_CAPTION)
-                pubMnuItem_Orient.Tag = clsCNMEAexpanded.MyForm.frmOrient
+                pubMnuItem_Orient.Tag = FORM_ORIENT
                 AddHandler pubMnuItem_Orient.Click, AddressOf MenuClick
             End If
             ' This runs on both paths, so pubMnuItem_Orient must have been assigned when the form

@@ -24,54 +24,54 @@ Partial Public Class mdiMain
 		SetMessage(False, "")
 		' pubForms holds one bit for each open tool window. If any conflicting window is open,
 		' this one will not open, and only the first match is reported.
-		If (pubForms And FORM_BIT_MSG) = FORM_BIT_MSG Then
+		If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
 			Windows.Forms.MessageBox.Show("Please close the Create Message dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_ATT) = FORM_BIT_ATT Then
+		If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
 			Windows.Forms.MessageBox.Show("Please close the Attitude Display before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_REF) = FORM_BIT_REF Then
+		If (pubForms And FORM_VREF) = FORM_VREF Then
 			Windows.Forms.MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SET) = FORM_BIT_SET Then
+		If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
 			Windows.Forms.MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RST) = FORM_BIT_RST Then
+		If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
 			Windows.Forms.MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SAVE) = FORM_BIT_SAVE Then
+		If (pubForms And FORM_SAVE) = FORM_SAVE Then
 			MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RES) = FORM_BIT_RES Then
+		If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
 			Windows.Forms.MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_ORIENT) = FORM_BIT_ORIENT Then
+		If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
 			Windows.Forms.MessageBox.Show("Please close the Compass Orientation dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_ZIP) = FORM_BIT_ZIP Then
+		If (pubForms And FORM_ZIP) = FORM_ZIP Then
 			Windows.Forms.MessageBox.Show("Please close the Zip Files dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_EXT) = FORM_BIT_EXT Then
+		If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
 			Windows.Forms.MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_ORIENT) = FORM_BIT_ORIENT Then
+		If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
 			Windows.Forms.MessageBox.Show("Please close the Compass Orientation dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
 
 		' A set bit means the window is already open, so it is only brought forward and no second
 		' menu entry is made.
-		If (pubForms And FORM_BIT_EXT) = FORM_BIT_EXT Then
+		If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
 			frmRemoteMagCal.Show()
 			frmRemoteMagCal.Focus()
 		Else
@@ -82,7 +82,7 @@ Partial Public Class mdiMain
 			frmRemoteMagCal.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_RemoteCalMag = mnuWindows.DropDownItems.Add(frmRemoteMagCal.FORM_CAPTION)
-			pubMnuItem_RemoteCalMag.Tag = FORM_BIT_EXT
+			pubMnuItem_RemoteCalMag.Tag = FORM_REMOTEMAGCAL
 			AddHandler pubMnuItem_RemoteCalMag.Click, AddressOf MenuClick
 		End If
 
@@ -97,55 +97,55 @@ Partial Public Class mdiMain
 
 	Private Sub mnuToolsSaveSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsSaveSettings.Click
 		SetMessage(False, "")
-		If (pubForms And FORM_BIT_ATT) = FORM_BIT_ATT Then
+		If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
 			Windows.Forms.MessageBox.Show("Please close the Attitude Display before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_MSG) = FORM_BIT_MSG Then
+		If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
 			MsgBox("Please close the Create Message dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_ZIP) = FORM_BIT_ZIP Then
+		If (pubForms And FORM_ZIP) = FORM_ZIP Then
 			Windows.Forms.MessageBox.Show("Please close the Zip Files dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SET) = FORM_BIT_SET Then
+		If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
 			Windows.Forms.MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SET_EXT) = FORM_BIT_SET_EXT Then
+		If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
 			Windows.Forms.MessageBox.Show("Please close the Extended Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RMOTECAL) = FORM_BIT_RMOTECAL Then
+		If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
 			' The message uses the remote calibration window's current caption instead of a fixed
 			' name.
 			Windows.Forms.MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_REF) = FORM_BIT_REF Then
+		If (pubForms And FORM_VREF) = FORM_VREF Then
 			Windows.Forms.MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RST) = FORM_BIT_RST Then
+		If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
 			Windows.Forms.MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_EXT) = FORM_BIT_EXT Then
+		If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
 			Windows.Forms.MessageBox.Show("Please close the External Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_BRD) = FORM_BIT_BRD Then
+		If (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
 			Windows.Forms.MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RES) = FORM_BIT_RES Then
+		If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
 			MsgBox("Please close the Restore Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
 			Exit Sub
 		End If
 		' The same pattern applies: bring the window forward if it is open, or otherwise show it
 		' and add its Windows-menu entry.
-		If (pubForms And FORM_BIT_SAVE) = FORM_BIT_SAVE Then
+		If (pubForms And FORM_SAVE) = FORM_SAVE Then
 			frmSave.Show()
 			frmSave.Focus()
 		Else
@@ -153,7 +153,7 @@ Partial Public Class mdiMain
 			frmSave.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Save = mnuWindows.DropDownItems.Add("Save Compass Settings")
-			pubMnuItem_Save.Tag = FORM_BIT_SAVE
+			pubMnuItem_Save.Tag = FORM_SAVE
 			AddHandler pubMnuItem_Save.Click, AddressOf MenuClick
 		End If
 		' This must run after the If so the item exists on a first open.
@@ -169,7 +169,7 @@ Partial Public Class mdiMain
 	Private Sub mnuToolsEncodeDecodeSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsEncodeDecodeSettings.Click
 		SetMessage(False, "")
 
-		If (pubForms And FORM_BIT_CONVERT) = FORM_BIT_CONVERT Then
+		If (pubForms And FORM_CONVERT) = FORM_CONVERT Then
 			frmConvert.Show()
 			frmConvert.Focus()
 		Else
@@ -177,7 +177,7 @@ Partial Public Class mdiMain
 			frmConvert.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Convert = mnuWindows.DropDownItems.Add("Encode/Decode Settings File")
-			pubMnuItem_Convert.Tag = FORM_BIT_CONVERT
+			pubMnuItem_Convert.Tag = FORM_CONVERT
 			AddHandler pubMnuItem_Convert.Click, AddressOf MenuClick
 		End If
 		pubMnuItem_Convert.Checked = True
@@ -212,35 +212,35 @@ Partial Public Class mdiMain
 
 	Private Sub mnuToolsCustomlSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuToolsCustomlSettings.Click
 		SetMessage(False, "")
-		If (pubForms And FORM_BIT_SET) = FORM_BIT_SET Then
+		If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
 			Windows.Forms.MessageBox.Show("Please close the Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_REF) = FORM_BIT_REF Then
+		If (pubForms And FORM_VREF) = FORM_VREF Then
 			Windows.Forms.MessageBox.Show("Please close the Vertical Reference dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_EXT) = FORM_BIT_EXT Then
+		If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
 			Windows.Forms.MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RST) = FORM_BIT_RST Then
+		If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
 			Windows.Forms.MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SET_EXT) = FORM_BIT_SET_EXT Then
+		If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
 			Windows.Forms.MessageBox.Show("Please close the Extended Properties dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_SAVE) = FORM_BIT_SAVE Then
+		If (pubForms And FORM_SAVE) = FORM_SAVE Then
 			Windows.Forms.MessageBox.Show("Please close the Save Compass Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_RES) = FORM_BIT_RES Then
+		If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
 			Windows.Forms.MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			Exit Sub
 		End If
-		If (pubForms And FORM_BIT_CUSTOM) = FORM_BIT_CUSTOM Then
+		If (pubForms And FORM_CUSTOM) = FORM_CUSTOM Then
 			frmCustom.Show()
 			frmCustom.Focus()
 		Else
@@ -248,7 +248,7 @@ Partial Public Class mdiMain
 			frmCustom.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Custom = mnuWindows.DropDownItems.Add("Load Custom Settings")
-			pubMnuItem_Custom.Tag = FORM_BIT_SAVE
+			pubMnuItem_Custom.Tag = FORM_CUSTOM
 			AddHandler pubMnuItem_Custom.Click, AddressOf MenuClick
 		End If
 		pubMnuItem_Custom.Checked = True
@@ -309,7 +309,7 @@ Partial Public Class mdiMain
 	Private Sub mnuViewIMU_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuViewIMU.Click
 		SetMessage(False, "")
 
-		If (pubForms And FORM_BIT_IMU_DATA) = FORM_BIT_IMU_DATA Then
+		If (pubForms And FORM_IMU) = FORM_IMU Then
 			frmIMU.Show()
 			frmIMU.Focus()
 		Else
@@ -320,7 +320,7 @@ Partial Public Class mdiMain
 			frmIMU.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_IMU = mnuWindows.DropDownItems.Add(frmIMU.FORM_CAPTION)
-			pubMnuItem_IMU.Tag = FORM_BIT_IMU_DATA
+			pubMnuItem_IMU.Tag = FORM_IMU
 			AddHandler pubMnuItem_IMU.Click, AddressOf MenuClick
 		End If
 

@@ -24,7 +24,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_Deviation, "Error reading Deviation", lngValue) Then
+                If comReadParam(eTNT_ID.ID_wDeviation, "Error reading Deviation", lngValue) Then
                     If frmSettings.txtDeviation.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtDeviation.ForeColor = System.Drawing.Color.Black
                     ' pubSkipClick stays True only while this code itself changes control values.
                     pubSkipClick = True
@@ -64,7 +64,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_Variation, "Error reading Variation", lngValue) Then
+                If comReadParam(eTNT_ID.ID_wVariation, "Error reading Variation", lngValue) Then
                     If frmSettings.txtVariation.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtVariation.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
                     If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
@@ -175,7 +175,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_EnableLEDUser, "Error reading Enable LED", lngValue) Then
+                If comReadParam(eTNT_ID.ID_fLEDEnable, "Error reading Enable LED", lngValue) Then
                     If frmSettings.chkEnableLED.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkEnableLED.ForeColor = System.Drawing.Color.Navy
                     pubSkipClick = True
                     ' Only a device value of 1 checks the box. Any other successfully read value
@@ -210,7 +210,7 @@ Partial Module modSettings
         If pubUnits.IsLowPower Then
             Select Case ReadValues
                 Case 0 '---READ VALUE---
-                    If comReadParam(eTNT_ID.mid_SendHTMOnWakeup, "Error reading Send HTM on Wakeup", lngValue) Then
+                    If comReadParam(eTNT_ID.ID_fSendHTMonWakeUp, "Error reading Send HTM on Wakeup", lngValue) Then
                         If frmSettings.chkSendHTMonWakeup.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkSendHTMonWakeup.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
                         If lngValue = 1 Then
@@ -244,7 +244,7 @@ Partial Module modSettings
 
             Select Case ReadValues
                 Case 0 '---READ VALUE---
-                    If comReadParam(eTNT_ID.ark_VerticalMount, "Error reading Vertical Mount", lngValue) Then
+                    If comReadParam(eTNT_ID.ID_fVerticalMount, "Error reading Vertical Mount", lngValue) Then
                         If frmSettings.chkVerticalMount.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkVerticalMount.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
                         If lngValue = 1 Then
@@ -273,7 +273,7 @@ Partial Module modSettings
 
             Select Case ReadValues
                 Case 0 '---READ VALUE---
-                    If comReadParam(eTNT_ID.ark_EnableAngles, "Error reading Enable Heading Complementary Filter", lngValue) Then
+                    If comReadParam(eTNT_ID.ID_fEnableZ_Gyro, "Error reading Enable Heading Complementary Filter", lngValue) Then
                         If frmSettings.chkHGyroEnabled.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkHGyroEnabled.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
                         If lngValue = 1 Then
@@ -303,7 +303,7 @@ Partial Module modSettings
             Select Case ReadValues
 
                 Case 0 '---READ VALUE---
-                    If comReadParam(eTNT_ID.ark_GyrohCrossoverTC, "Error reading Heading Crossover TC", lngValue) Then
+                    If comReadParam(eTNT_ID.ID_cGyroH_TC, "Error reading Heading Crossover TC", lngValue) Then
                         If frmSettings.txtGyroHTC.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtGyroHTC.ForeColor = System.Drawing.Color.Black
                         pubSkipClick = True
                         ' The raw value is scaled by 60/825 and rounded to one place. For example,
@@ -342,7 +342,7 @@ Partial Module modSettings
         End If
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.ark_SampleModeCount, "Error reading Sample Mode Count", lngValue) Then
+                If comReadParam(eTNT_ID.ID_cStrobeModeCount, "Error reading Sample Mode Count", lngValue) Then
                     If frmSettings.txtSample.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtSample.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
                     ' Sample count uses the same 60/825 scale and tenths trackbar as the heading
@@ -374,7 +374,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_DiffKnee, "Error reading Difference Knee", lngValue) Then
+                If comReadParam(eTNT_ID.ID_wL, "Error reading Difference Knee", lngValue) Then
                     If frmSettings.txtKnee.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtKnee.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
                     If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
@@ -408,7 +408,7 @@ Partial Module modSettings
         Select Case ReadValues
 
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_ResetLevel, "Error reading Reset Level", lngValue) Then
+                If comReadParam(eTNT_ID.ID_wSLResetDiff, "Error reading Reset Level", lngValue) Then
                     ' Reset level is grayed and its tooltip flagged while the knee is 0. This
                     ' block runs after the knee block, so txtKnee.Text already holds this pass's
                     ' value.
@@ -461,7 +461,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0 '---READ VALUE---
-                If comReadParam(eTNT_ID.mid_DiffGain, "Error reading Difference Gain", lngValue) Then
+                If comReadParam(eTNT_ID.ID_wS, "Error reading Difference Gain", lngValue) Then
                     ' Same knee rule as reset level: gain is shown gray while knee is 0.
                     If utilCSng(frmSettings.txtKnee.Text) = 0 Then
                         lngColor = System.Drawing.Color.DarkGray

@@ -24,10 +24,10 @@ Partial Module modSettings
         'Tilt Offsets
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
+            Case SETTINGS_READ
                 ' comReadParam returns True on success, with the raw value in lngTemp. On failure
                 ' the field turns red and keeps its previous Text and Tag.
-                If comReadParam(Compass.eTNT_ID.id_UsePitchOffset, "Error reading Pitch Offset", lngTemp) Then
+                If comReadParam(Compass.eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", lngTemp) Then
                     If frmSettings.txtPitch.ForeColor <> Color.Black Then frmSettings.txtPitch.ForeColor = Color.Black
                     ' pubSkipClick is raised around every write made from code and lowered
                     ' straight after. New writes to these controls belong inside such a pair.
@@ -51,14 +51,14 @@ Partial Module modSettings
                 ' The units label is refreshed even when the read fails.
                 frmSettings.lblPitchUnits.Text = comGetAnglesString(pubUnits.Angles)
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtPitch.ForeColor = Color.Black
                 frmSettings.txtPitch.Tag = ""
                 frmSettings.txtPitch.Text = ""
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtPitch.Text = frmSettings.txtPitch.Tag
                 frmSettings.txtPitch.ForeColor = Color.Black
@@ -68,8 +68,8 @@ Partial Module modSettings
 
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
-                If comReadParam(Compass.eTNT_ID.id_UseRollOffset, "Error reading Roll Offset", lngTemp) Then
+            Case SETTINGS_READ
+                If comReadParam(Compass.eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", lngTemp) Then
                     If frmSettings.txtRoll.ForeColor <> Color.Black Then frmSettings.txtRoll.ForeColor = Color.Black
                     pubSkipClick = True
                     If pubUnits.AnglesX10 And (pubUnits.Angles = 0) Then
@@ -86,14 +86,14 @@ Partial Module modSettings
                 End If
                 frmSettings.lblRollUnits.Text = comGetAnglesString(pubUnits.Angles)
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtRoll.ForeColor = Color.Black
                 frmSettings.txtRoll.Tag = ""
                 frmSettings.txtRoll.Text = ""
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtRoll.Text = frmSettings.txtRoll.Tag
                 frmSettings.txtRoll.ForeColor = Color.Black
@@ -109,10 +109,10 @@ Partial Module modSettings
 
                 Select Case ReadValues
 
-                    Case Compass.eModeType.UseDegrees
+                    Case SETTINGS_READ
                         ' Only a raw value of 1 counts as enabled; any other value clears the
                         ' check box.
-                        If comReadParam(Compass.eTNT_ID.id_UseGyros, "Error reading Enable Gyros", lngTemp) Then
+                        If comReadParam(Compass.eTNT_ID.ID_fEnableGyros, "Error reading Enable Gyros", lngTemp) Then
                             If frmSettings.chkEnableGyros.ForeColor <> Color.Navy Then frmSettings.chkEnableGyros.ForeColor = Color.Navy
                             pubSkipClick = True
                             If lngTemp = 1 Then
@@ -127,14 +127,14 @@ Partial Module modSettings
                             If frmSettings.chkEnableGyros.ForeColor <> Color.Red Then frmSettings.chkEnableGyros.ForeColor = Color.Red
                         End If
 
-                    Case Compass.eModeType.UseBlank
+                    Case SETTINGS_CLEAR
                         pubSkipClick = True
                         frmSettings.chkEnableGyros.ForeColor = Color.Navy
                         frmSettings.chkEnableGyros.Tag = ""
                         frmSettings.chkEnableGyros.Checked = False
                         pubSkipClick = False
 
-                    Case Compass.eModeType.UseTag
+                    Case SETTINGS_RESET
                         pubSkipClick = True
                         frmSettings.chkEnableGyros.Checked = frmSettings.chkEnableGyros.Tag
                         frmSettings.chkEnableGyros.ForeColor = Color.Navy
@@ -147,11 +147,11 @@ Partial Module modSettings
             'Gyro Time Constant
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
+                Case SETTINGS_READ
                     ' Left$ drops the last character of the caption, so "Gyro Time Constant:"
                     ' gives "Gyro Time Constant". The caption is set further down, so this message
                     ' uses the caption left by the previous refresh or by the designer.
-                    If comReadParam(Compass.eTNT_ID.id_GyroTC, "Error reading " & Left$(frmSettings.lblGyroTC.Text, frmSettings.lblGyroTC.Text.Length - 1), lngTemp) Then
+                    If comReadParam(Compass.eTNT_ID.ID_cGyroTC, "Error reading " & Left$(frmSettings.lblGyroTC.Text, frmSettings.lblGyroTC.Text.Length - 1), lngTemp) Then
                         If frmSettings.txtGyroTC.ForeColor <> Color.Black Then frmSettings.txtGyroTC.ForeColor = Color.Black
                         pubSkipClick = True
                         ' Raw counts are scaled by 64/880, so 275 gives 20.0 and 100 gives 7.3.
@@ -172,7 +172,7 @@ Partial Module modSettings
                         pubSkipClick = False
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.txtGyroTC.ForeColor = Color.Black
                     frmSettings.txtGyroTC.Tag = ""
@@ -181,7 +181,7 @@ Partial Module modSettings
                     frmSettings.trkGyroTC.Value = frmSettings.trkGyroTC.Minimum
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.txtGyroTC.Text = frmSettings.txtGyroTC.Tag
                     frmSettings.txtGyroTC.ForeColor = Color.Black
@@ -197,10 +197,10 @@ Partial Module modSettings
 
                 Select Case ReadValues
 
-                    Case Compass.eModeType.UseDegrees
+                    Case SETTINGS_READ
                         ' Older AV revisions hold a single flag. A value of 1 selects the
                         ' accelerometer option, and any other value selects the electrolytic one.
-                        If comReadParam(Compass.eTNT_ID.id_UseAccelForTilt, "Error reading UseAccelForTilt", lngTemp) Then
+                        If comReadParam(Compass.eTNT_ID.ID_fUseAccelForTilt, "Error reading UseAccelForTilt", lngTemp) Then
                             If frmSettings.optAVAccel.ForeColor <> Color.Navy Then
                                 frmSettings.optAVAccel.ForeColor = Color.Navy
                                 frmSettings.optAVeTilt.ForeColor = Color.Navy
@@ -226,7 +226,7 @@ Partial Module modSettings
                             End If
                         End If
 
-                    Case Compass.eModeType.UseBlank
+                    Case SETTINGS_CLEAR
                         pubSkipClick = True
 
                         frmSettings.optAVAccel.ForeColor = Color.Navy
@@ -238,7 +238,7 @@ Partial Module modSettings
 
                         pubSkipClick = False
 
-                    Case Compass.eModeType.UseTag
+                    Case SETTINGS_RESET
                         pubSkipClick = True
 
                         ' A blanked Tag is the empty string, which does not convert to Boolean, so
@@ -264,10 +264,10 @@ Partial Module modSettings
 
                 Select Case ReadValues
 
-                    Case Compass.eModeType.UseDegrees
+                    Case SETTINGS_READ
                         'Use Accel & Bubble for Tilt
-                        blnAccel = comReadParam(Compass.eTNT_ID.id_UseAccelForTilt, "Error reading UseAccelForTilt", lngAccel)
-                        blnBubble = comReadParam(Compass.eTNT_ID.id_UseBubbleForTilt, "Error reading UsebubbleForTilt", lngBubble)
+                        blnAccel = comReadParam(Compass.eTNT_ID.ID_fUseAccelForTilt, "Error reading UseAccelForTilt", lngAccel)
+                        blnBubble = comReadParam(Compass.eTNT_ID.ID_fUseBubbleForTilt, "Error reading UsebubbleForTilt", lngBubble)
                         If Not (blnAccel And blnBubble) Then
                             If frmSettings.optAVAccel.ForeColor <> Color.Red Then
                                 frmSettings.optAVAccel.ForeColor = Color.Red
@@ -302,7 +302,7 @@ Partial Module modSettings
                             pubSkipClick = False
                         End If
 
-                    Case Compass.eModeType.UseBlank
+                    Case SETTINGS_CLEAR
                         pubSkipClick = True
 
                         frmSettings.optAVAccel.ForeColor = Color.Navy
@@ -317,7 +317,7 @@ Partial Module modSettings
 
                         pubSkipClick = False
 
-                    Case Compass.eModeType.UseTag
+                    Case SETTINGS_RESET
                         pubSkipClick = True
 
                         If frmSettings.optAVAccel.Tag = "" Then
@@ -348,10 +348,10 @@ Partial Module modSettings
             'Gyro Time Constant
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
+                Case SETTINGS_READ
                     ' Same scaling and track bar rules as the gyro time constant above, but read
                     ' from the AV parameter.
-                    If comReadParam(Compass.eTNT_ID.id_AVGyroTC, "Error reading " & Left$(frmSettings.lblGyroTC.Text, frmSettings.lblGyroTC.Text.Length - 1), lngTemp) Then
+                    If comReadParam(Compass.eTNT_ID.ID_cGyro_TC, "Error reading " & Left$(frmSettings.lblGyroTC.Text, frmSettings.lblGyroTC.Text.Length - 1), lngTemp) Then
                         If frmSettings.txtGyroTC.ForeColor <> Color.Black Then frmSettings.txtGyroTC.ForeColor = Color.Black
                         pubSkipClick = True
                         strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
@@ -368,7 +368,7 @@ Partial Module modSettings
                         pubSkipClick = False
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.txtGyroTC.ForeColor = Color.Black
                     frmSettings.txtGyroTC.Tag = ""
@@ -376,7 +376,7 @@ Partial Module modSettings
                     frmSettings.trkGyroTC.Value = frmSettings.trkGyroTC.Minimum
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.txtGyroTC.Text = frmSettings.txtGyroTC.Tag
                     frmSettings.txtGyroTC.ForeColor = Color.Black
@@ -388,10 +388,10 @@ Partial Module modSettings
             'Enable Pitch & Roll Complementary Filters
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
+                Case SETTINGS_READ
                     ' Only a raw value of 1 ticks the box. The crossover controls further down are
                     ' enabled from this box, so it must be loaded first.
-                    If comReadParam(Compass.eTNT_ID.id_UseOneTiltCoeff, "Error reading Enable Pitch & Roll Complementary Filters", lngTemp) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fEnablePR_Gyros, "Error reading Enable Pitch & Roll Complementary Filters", lngTemp) Then
                         If frmSettings.chkPRGyrosEnabled.ForeColor <> Color.Navy Then frmSettings.chkPRGyrosEnabled.ForeColor = Color.Navy
                         pubSkipClick = True
                         If lngTemp = 1 Then
@@ -406,14 +406,14 @@ Partial Module modSettings
                         If frmSettings.chkPRGyrosEnabled.ForeColor <> Color.Red Then frmSettings.chkPRGyrosEnabled.ForeColor = Color.Red
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.chkPRGyrosEnabled.ForeColor = Color.Navy
                     frmSettings.chkPRGyrosEnabled.Tag = ""
                     frmSettings.chkPRGyrosEnabled.Checked = False
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.chkPRGyrosEnabled.Checked = frmSettings.chkPRGyrosEnabled.Tag
                     frmSettings.chkPRGyrosEnabled.ForeColor = Color.Navy
@@ -424,8 +424,8 @@ Partial Module modSettings
             'Pitch Crossover Time Constant
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
-                    If comReadParam(Compass.eTNT_ID.id_PitchGyroTC, "Error reading Pitch Crossover TC", lngTemp) Then
+                Case SETTINGS_READ
+                    If comReadParam(Compass.eTNT_ID.ID_cGyroP_TC, "Error reading Pitch Crossover TC", lngTemp) Then
                         If frmSettings.txtGyroPTC.ForeColor <> Color.Black Then frmSettings.txtGyroPTC.ForeColor = Color.Black
                         pubSkipClick = True
                         ' Same 64/880 scaling and tenths track bar as the other time constants.
@@ -443,7 +443,7 @@ Partial Module modSettings
                         pubSkipClick = False
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.txtGyroPTC.ForeColor = Color.Black
                     frmSettings.txtGyroPTC.Tag = ""
@@ -451,7 +451,7 @@ Partial Module modSettings
                     frmSettings.trkGyroPTC.Value = frmSettings.trkGyroPTC.Minimum
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.txtGyroPTC.Text = frmSettings.txtGyroPTC.Tag
                     frmSettings.txtGyroPTC.ForeColor = Color.Black
@@ -462,8 +462,8 @@ Partial Module modSettings
 
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
-                    If comReadParam(Compass.eTNT_ID.id_GyroRTC, "Error reading Roll Crossover TC", lngTemp) Then
+                Case SETTINGS_READ
+                    If comReadParam(Compass.eTNT_ID.ID_cGyroR_TC, "Error reading Roll Crossover TC", lngTemp) Then
                         If frmSettings.txtGyroRTC.ForeColor <> Color.Black Then frmSettings.txtGyroRTC.ForeColor = Color.Black
                         pubSkipClick = True
                         strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
@@ -480,7 +480,7 @@ Partial Module modSettings
                         pubSkipClick = False
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.txtGyroRTC.ForeColor = Color.Black
                     frmSettings.txtGyroRTC.Tag = ""
@@ -488,7 +488,7 @@ Partial Module modSettings
                     frmSettings.trkGyroRTC.Value = frmSettings.trkGyroRTC.Minimum
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.txtGyroRTC.Text = frmSettings.txtGyroRTC.Tag
                     frmSettings.txtGyroRTC.ForeColor = Color.Black
@@ -504,8 +504,8 @@ Partial Module modSettings
 
                 ' This read happens only for units that are neither gyro nor AV, and the check box
                 ' is shown only for them further down.
-                Case Compass.eModeType.UseDegrees
-                    If comReadParam(Compass.eTNT_ID.id_UseRateLimiting, "Error reading Enable Rate Limiting", lngTemp) Then
+                Case SETTINGS_READ
+                    If comReadParam(Compass.eTNT_ID.ID_fRateLimitTilt, "Error reading Enable Rate Limiting", lngTemp) Then
                         If frmSettings.chkRateLimiting.ForeColor <> Color.Navy Then frmSettings.chkRateLimiting.ForeColor = Color.Navy
                         pubSkipClick = True
                         If lngTemp = 1 Then
@@ -520,14 +520,14 @@ Partial Module modSettings
                         If frmSettings.chkRateLimiting.ForeColor <> Color.Red Then frmSettings.chkRateLimiting.ForeColor = Color.Red
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.chkRateLimiting.ForeColor = Color.Navy
                     frmSettings.chkRateLimiting.Tag = ""
                     frmSettings.chkRateLimiting.Checked = False
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.chkRateLimiting.Checked = frmSettings.chkRateLimiting.Tag
                     frmSettings.chkRateLimiting.ForeColor = Color.Navy
@@ -541,10 +541,10 @@ Partial Module modSettings
         'Tilt Time Constant
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
+            Case SETTINGS_READ
                 ' Read for every unit type, with the same 64/880 scaling and tenths track bar as
                 ' the gyro time constants.
-                If comReadParam(Compass.eTNT_ID.id_TtCmmnTC, "Error reading Tilt Time Constant", lngTemp) Then
+                If comReadParam(Compass.eTNT_ID.ID_cTiltTC, "Error reading Tilt Time Constant", lngTemp) Then
                     If frmSettings.txtTiltTC.ForeColor <> Color.Black Then frmSettings.txtTiltTC.ForeColor = Color.Black
                     pubSkipClick = True
                     strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
@@ -559,7 +559,7 @@ Partial Module modSettings
                     pubSkipClick = False
                 End If
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtTiltTC.ForeColor = Color.Black
                 frmSettings.txtTiltTC.Tag = ""
@@ -567,7 +567,7 @@ Partial Module modSettings
                 frmSettings.trkTiltTC.Value = frmSettings.trkTiltTC.Minimum
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtTiltTC.Text = frmSettings.txtTiltTC.Tag
                 frmSettings.txtTiltTC.ForeColor = Color.Black
@@ -581,8 +581,8 @@ Partial Module modSettings
 
             Select Case ReadValues
 
-                Case Compass.eModeType.UseDegrees
-                    If comReadParam(Compass.eTNT_ID.id_EnableTiltAlarms, "Error reading Enable Tilt Alarms", lngTemp) Then
+                Case SETTINGS_READ
+                    If comReadParam(Compass.eTNT_ID.ID_fEnableTiltAlarms, "Error reading Enable Tilt Alarms", lngTemp) Then
                         If frmSettings.chkEnableTiltAlarms.ForeColor <> Color.Navy Then frmSettings.chkEnableTiltAlarms.ForeColor = Color.Navy
                         pubSkipClick = True
                         If lngTemp = 1 Then
@@ -597,14 +597,14 @@ Partial Module modSettings
                         If frmSettings.chkEnableTiltAlarms.ForeColor <> Color.Red Then frmSettings.chkEnableTiltAlarms.ForeColor = Color.Red
                     End If
 
-                Case Compass.eModeType.UseBlank
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.chkEnableTiltAlarms.ForeColor = Color.Navy
                     frmSettings.chkEnableTiltAlarms.Tag = ""
                     frmSettings.chkEnableTiltAlarms.Checked = False
                     pubSkipClick = False
 
-                Case Compass.eModeType.UseTag
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     frmSettings.chkEnableTiltAlarms.Checked = frmSettings.chkEnableTiltAlarms.Tag
                     frmSettings.chkEnableTiltAlarms.ForeColor = Color.Navy
@@ -617,8 +617,8 @@ Partial Module modSettings
         'Tilt Alarm
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
-                If comReadParam(Compass.eTNT_ID.id_TiltAlarm, "Error reading Tilt Alarm", lngTemp) Then
+            Case SETTINGS_READ
+                If comReadParam(Compass.eTNT_ID.ID_wTiltMax, "Error reading Tilt Alarm", lngTemp) Then
                     If frmSettings.txtAlarm.ForeColor <> Color.Black Then
                         frmSettings.txtAlarm.ForeColor = Color.Black
                     End If
@@ -641,14 +641,14 @@ Partial Module modSettings
                 End If
                 frmSettings.lblAlarmUnits.Text = comGetAnglesString(pubUnits.Angles)
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtAlarm.ForeColor = Color.Black
                 frmSettings.txtAlarm.Tag = ""
                 frmSettings.txtAlarm.Text = ""
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtAlarm.Text = frmSettings.txtAlarm.Tag
                 frmSettings.txtAlarm.ForeColor = Color.Black
@@ -658,8 +658,8 @@ Partial Module modSettings
 
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
-                If comReadParam(Compass.eTNT_ID.id_TiltWarning, "Error reading Tilt Warning", lngTemp) Then
+            Case SETTINGS_READ
+                If comReadParam(Compass.eTNT_ID.ID_wTiltHigh, "Error reading Tilt Warning", lngTemp) Then
                     If frmSettings.txtWarn.ForeColor <> Color.Black Then
                         frmSettings.txtWarn.ForeColor = Color.Black
                     End If
@@ -680,14 +680,14 @@ Partial Module modSettings
                 End If
                 frmSettings.lblWarnUnits.Text = comGetAnglesString(pubUnits.Angles)
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtWarn.ForeColor = Color.Black
                 frmSettings.txtWarn.Tag = ""
                 frmSettings.txtWarn.Text = ""
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtWarn.Text = frmSettings.txtWarn.Tag
                 frmSettings.txtWarn.ForeColor = Color.Black
@@ -698,8 +698,8 @@ Partial Module modSettings
         'Scale Adjust
         Select Case ReadValues
 
-            Case Compass.eModeType.UseDegrees
-                If comReadParam(Compass.eTNT_ID.id_UseScaleAdjust, "Error reading Scale Adjust", lngTemp) Then
+            Case SETTINGS_READ
+                If comReadParam(Compass.eTNT_ID.ID_wShakeMult, "Error reading Scale Adjust", lngTemp) Then
                     If frmSettings.txtScaleAdjust.ForeColor <> Color.Black Then frmSettings.txtScaleAdjust.ForeColor = Color.Black
                     pubSkipClick = True
                     ' A raw value of 16384 is 1.000, so 20480 shows as "1.250". The track bar runs
@@ -717,7 +717,7 @@ Partial Module modSettings
                     pubSkipClick = False
                 End If
 
-            Case Compass.eModeType.UseBlank
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtScaleAdjust.ForeColor = Color.Black
                 frmSettings.txtScaleAdjust.Tag = ""
@@ -726,7 +726,7 @@ Partial Module modSettings
                 frmSettings.trkScaleAdjust.Value = CInt((frmSettings.trkScaleAdjust.Maximum - frmSettings.trkScaleAdjust.Minimum) / 2 + frmSettings.trkScaleAdjust.Minimum)
                 pubSkipClick = False
 
-            Case Compass.eModeType.UseTag
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 ' FormatNumber with grouping off keeps separators out of the text, so the next
                 ' line can parse it back with CDbl. The restored value shows three decimals, the

@@ -26,7 +26,7 @@ Partial Module modSettings
                 ' 2 copies it back into Text. pubSkipClick is held True only while the control is
                 ' changed from code. On a failed read the old text stays and only a color turns
                 ' red.
-                If comReadParam(eTNT_ID.MagOffsetX, "Error reading Mag X Offset", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagXoffset, "Error reading Mag X Offset", lValue) Then
                     If frmSettings.txtX.ForeColor <> Color.Black Then frmSettings.txtX.ForeColor = Color.Black
                     pubSkipClick = True
                     frmSettings.txtX.Tag = lValue.ToString()
@@ -51,7 +51,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagOffsetY, "Error reading Mag Y Offset", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagYoffset, "Error reading Mag Y Offset", lValue) Then
                     If frmSettings.txtY.ForeColor <> Color.Black Then frmSettings.txtY.ForeColor = Color.Black
                     pubSkipClick = True
                     frmSettings.txtY.Tag = lValue.ToString()
@@ -74,7 +74,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagOffsetZ, "Error reading Mag Z Offset", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagZoffset, "Error reading Mag Z Offset", lValue) Then
                     If frmSettings.lblZ.ForeColor <> Color.Black Then frmSettings.lblZ.ForeColor = Color.Black
                     pubSkipClick = True
                     frmSettings.lblZ.Tag = lValue.ToString()
@@ -97,7 +97,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagOffsetZr, "Error reading Mag Zr Offset", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagZoffset2, "Error reading Mag Zr Offset", lValue) Then
                     If frmSettings.txtZr.ForeColor <> Color.Black Then frmSettings.txtZr.ForeColor = Color.Black
                     pubSkipClick = True
                     frmSettings.txtZr.Tag = lValue.ToString()
@@ -121,7 +121,7 @@ Partial Module modSettings
         Dim sValue As String
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalXGain, "Error reading X Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrXgain, "Error reading X Gain", lValue) Then
                     If frmSettings.txtXGain.ForeColor <> Color.Black Then frmSettings.txtXGain.ForeColor = Color.Black
                     pubSkipClick = True
                     ' Gains arrive as fixed point with 16384 (2^14) as 1. Raw 16384 shows 1.0000,
@@ -149,7 +149,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalXYGain, "Error reading Xy Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrXYgain, "Error reading Xy Gain", lValue) Then
                     If frmSettings.txtXyGain.ForeColor <> Color.Black Then frmSettings.txtXyGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = Format(Math.Round(lValue / 16384.0#, 4), "0.0000")
@@ -173,7 +173,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalXZGain, "Error reading Xz Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrXZgain, "Error reading Xz Gain", lValue) Then
                     If frmSettings.txtXzGain.ForeColor <> Color.Black Then frmSettings.txtXzGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = Format(Math.Round(lValue / 16384.0#, 4), "0.0000")
@@ -197,7 +197,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalYGain, "Error reading Y Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrYgain, "Error reading Y Gain", lValue) Then
                     If frmSettings.txtYGain.ForeColor <> Color.Black Then frmSettings.txtYGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = Format(Math.Round(lValue / 16384.0#, 4), "0.0000")
@@ -221,7 +221,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalYXGain, "Error reading Yx Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrYXgain, "Error reading Yx Gain", lValue) Then
                     If frmSettings.txtYxGain.ForeColor <> Color.Black Then frmSettings.txtYxGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = Format(Math.Round(lValue / 16384.0#, 4), "0.0000")
@@ -245,7 +245,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalYZGain, "Error reading Yz Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrYZgain, "Error reading Yz Gain", lValue) Then
                     If frmSettings.txtYzGain.ForeColor <> Color.Black Then frmSettings.txtYzGain.ForeColor = Color.Black
                     pubSkipClick = True
                     ' This uses the same 1/16384 scale as the gains above, formatted with
@@ -271,7 +271,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalZGain, "Error reading Z Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrZgain, "Error reading Z Gain", lValue) Then
                     If frmSettings.txtZGain.ForeColor <> Color.Black Then frmSettings.txtZGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = FormatNumber(Math.Round(lValue / 16384.0#, 4), 4, , , TriState.False)
@@ -295,7 +295,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalZXGain, "Error reading Zx Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrZXgain, "Error reading Zx Gain", lValue) Then
                     If frmSettings.txtZxGain.ForeColor <> Color.Black Then frmSettings.txtZxGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = FormatNumber(Math.Round(lValue / 16384.0#, 4), 4, , , TriState.False)
@@ -319,7 +319,7 @@ Partial Module modSettings
         End Select
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagCalZYGain, "Error reading Zy Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_wUsrZYgain, "Error reading Zy Gain", lValue) Then
                     If frmSettings.txtZyGain.ForeColor <> Color.Black Then frmSettings.txtZyGain.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = FormatNumber(Math.Round(lValue / 16384.0#, 4), 4, , , TriState.False)
@@ -347,7 +347,7 @@ Partial Module modSettings
         If pubUnits.IsGyro Or pubUnits.IsAV Then
             Select Case ReadValues
                 Case 0
-                    If comReadParam(eTNT_ID.OnboardMagCal, "Error reading OnboardMagCal", lValue) Then
+                    If comReadParam(eTNT_ID.ID_fOnBoardMagCal, "Error reading OnboardMagCal", lValue) Then
                         ' Both option buttons are recolored together, keyed on the first one, so
                         ' they always share a color.
                         If frmSettings.optCalOnboard.ForeColor <> Color.Navy Then
@@ -405,7 +405,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.DoSoftIron, "Error reading Do Soft Iron", lValue) Then
+                If comReadParam(eTNT_ID.ID_fDoSoftIron, "Error reading Do Soft Iron", lValue) Then
                     If frmSettings.chkDoSoftIron.ForeColor <> Color.Navy Then frmSettings.chkDoSoftIron.ForeColor = Color.Navy
 
                     pubSkipClick = True
@@ -439,7 +439,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.Do3DSoftIron, "Error reading 3D Soft Iron", lValue) Then
+                If comReadParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error reading 3D Soft Iron", lValue) Then
                     If frmSettings.chk3DSoftIron.ForeColor <> Color.Navy Then frmSettings.chk3DSoftIron.ForeColor = Color.Navy
 
                     pubSkipClick = True
@@ -470,7 +470,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagGain, "Error reading Mag Gain", lValue) Then
+                If comReadParam(eTNT_ID.ID_cMagGainPot, "Error reading Mag Gain", lValue) Then
                     If frmSettings.lblGain.ForeColor <> Color.Black Then frmSettings.lblGain.ForeColor = Color.Black
                     pubSkipClick = True
                     ' The shown gain is 100*(288-raw)/(262.4-raw), rounded by CInt to the nearest
@@ -507,7 +507,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagVref, "Error reading V Reference", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagZreference, "Error reading V Reference", lValue) Then
                     If frmSettings.txtVRef.ForeColor <> Color.Black Then frmSettings.txtVRef.ForeColor = Color.Black
                     pubSkipClick = True
                     ' 32767, the largest Int16, is shown as dashes instead of a number. The dashes
@@ -538,7 +538,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagTC, "Error reading Magnetic Time Constant", lValue) Then
+                If comReadParam(eTNT_ID.ID_cMagTC, "Error reading Magnetic Time Constant", lValue) Then
                     If frmSettings.txtMagTC.ForeColor <> Color.Black Then frmSettings.txtMagTC.ForeColor = Color.Black
                     pubSkipClick = True
                     ' Raw counts scale by 400/5500 and are rounded to one decimal: raw 5500 shows
@@ -579,7 +579,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagAlarmMagTC, "Error reading AlarmTC", lValue) Then
+                If comReadParam(eTNT_ID.ID_cMagAlarmTC, "Error reading AlarmTC", lValue) Then
                     If frmSettings.txtAlarmTC.ForeColor <> Color.Black Then frmSettings.txtAlarmTC.ForeColor = Color.Black
                     pubSkipClick = True
                     sValue = Format(Math.Round(lValue * (400.0# / 5500.0#), 1), "0.0")
@@ -610,7 +610,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagAcquireTime, "Error reading Acquire Time", lValue) Then
+                If comReadParam(eTNT_ID.ID_cMagAlarmAcquire, "Error reading Acquire Time", lValue) Then
                     If frmSettings.txtAcquireTime.ForeColor <> Color.Black Then frmSettings.txtAcquireTime.ForeColor = Color.Black
                     pubSkipClick = True
                     ' Fast compasses use half the scale, so raw 1100 gives 40.0 instead of 80.0.
@@ -647,7 +647,7 @@ Partial Module modSettings
 
         Select Case ReadValues
             Case 0
-                If comReadParam(eTNT_ID.MagAlarmLimit, "Error reading Alarm Limit", lValue) Then
+                If comReadParam(eTNT_ID.ID_wMagAlarmLim, "Error reading Alarm Limit", lValue) Then
                     If frmSettings.txtAlarmLimit.ForeColor <> Color.Black Then frmSettings.txtAlarmLimit.ForeColor = Color.Black
                     pubSkipClick = True
                     ' The value is raw / 655.4, rounded to one decimal and then shown with no

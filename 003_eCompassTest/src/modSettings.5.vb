@@ -60,7 +60,7 @@ Partial Module modSettings
 		'----------- Baud Rate for RJ12 ----------------
 		Select Case ReadValues
 			Case 0
-				If comReadParam(Compass.eTNT_ID.PortBaud_Rj12, "Error reading Baud Rate of RJ12 port", L) Then
+				If comReadParam(Compass.eTNT_ID.ID_cBaudIndex, "Error reading Baud Rate of RJ12 port", L) Then
 					If frmSettings.cboBaudRJ12.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboBaudRJ12.ForeColor = System.Drawing.Color.Black
 					End If
@@ -108,7 +108,7 @@ Partial Module modSettings
 			Select Case ReadValues
 				Case 0
 					' The J2 baud uses the same pubBaudRates table and index rule as RJ12.
-					If comReadParam(Compass.eTNT_ID.CarbonIvBaud, "Error reading Baud Rate of J2 port", L) Then
+					If comReadParam(Compass.eTNT_ID.ID_cBaudIndexJ2, "Error reading Baud Rate of J2 port", L) Then
 						If frmSettings.cboBaudJ2.ForeColor <> System.Drawing.Color.Black Then
 							frmSettings.cboBaudJ2.ForeColor = System.Drawing.Color.Black
 						End If
@@ -144,7 +144,7 @@ Partial Module modSettings
 			'------------ Autodata for RJ12 ------------
 			Select Case ReadValues
 				Case 0
-					If comReadParam(Compass.eTNT_ID.EnableAutoData_Rj12, "Error reading Enable Auto Data on RJ12 port", L) Then
+					If comReadParam(Compass.eTNT_ID.ID_fEnableAutoDataOnRJ12, "Error reading Enable Auto Data on RJ12 port", L) Then
 						' lblAutoData is shared with the J2 auto-data read below, so whichever
 						' read runs last decides its final colour.
 						If frmSettings.lblAutoData.ForeColor <> System.Drawing.Color.Navy Then
@@ -184,7 +184,7 @@ Partial Module modSettings
 			'------------ Autodata for J2 --------------
 			Select Case ReadValues
 				Case 0
-					If comReadParam(Compass.eTNT_ID.EnableAutoData_J2, "Error reading Enable Auto Data on J2 port", L) Then
+					If comReadParam(Compass.eTNT_ID.ID_fEnableAutoDataOnJ2, "Error reading Enable Auto Data on J2 port", L) Then
 						If frmSettings.lblAutoData.ForeColor <> System.Drawing.Color.Navy Then
 							frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
 						End If
@@ -220,7 +220,7 @@ Partial Module modSettings
 		If pubUnits.IsLowPower = False Then
 			Select Case ReadValues
 				Case 0
-					If comReadParam(Compass.eTNT_ID.RS485Multidrop, "Error reading RS-485 Multidrop Mode", L) Then
+					If comReadParam(Compass.eTNT_ID.ID_fRS485MultiDropMode, "Error reading RS-485 Multidrop Mode", L) Then
 						If frmSettings.lblRS485Multidrop.ForeColor <> System.Drawing.Color.Navy Then
 							frmSettings.lblRS485Multidrop.ForeColor = System.Drawing.Color.Navy
 						End If
@@ -258,7 +258,7 @@ Partial Module modSettings
 		'-------------- CCDRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.CCD, "Error reading CCD Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_CCD, "Error reading CCD Rate", L) Then
 					' The device value is stored in pubUnits before matching, so pubUnits holds it
 					' even when no combo entry matches.
 					pubUnits.CCDRate = L
@@ -300,7 +300,7 @@ Partial Module modSettings
 		'-------------- HDGRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.HDG, "Error reading HDG Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_HDG, "Error reading HDG Rate", L) Then
 					pubUnits.HDGRate = L
 					If frmSettings.cboHDGRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboHDGRate.ForeColor = System.Drawing.Color.Black
@@ -336,7 +336,7 @@ Partial Module modSettings
 		'-------------- HDTRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.HDT, "Error reading HDT Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_HDT, "Error reading HDT Rate", L) Then
 					pubUnits.HDTRate = L
 					If frmSettings.cboHDTRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboHDTRate.ForeColor = System.Drawing.Color.Black
@@ -373,7 +373,7 @@ Partial Module modSettings
 		'-------------- HTMRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.HTM, "Error reading HTM Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_HTM, "Error reading HTM Rate", L) Then
 					pubUnits.HTMRate = L
 					If frmSettings.cboHTMRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboHTMRate.ForeColor = System.Drawing.Color.Black
@@ -409,7 +409,7 @@ Partial Module modSettings
 		'-------------- NCDRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.NCD, "Error reading NCD Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_NCD, "Error reading NCD Rate", L) Then
 					pubUnits.NCDRate = L
 					If frmSettings.cboNCDRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboNCDRate.ForeColor = System.Drawing.Color.Black
@@ -445,7 +445,7 @@ Partial Module modSettings
 		'-------------- RCDRate ------
 		Select Case ReadValues
 			Case 0
-				If comReadRate(Compass.eRATE_MSG.RCD, "Error reading RCD Rate", L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_RCD, "Error reading RCD Rate", L) Then
 					pubUnits.RCDRate = L
 					If frmSettings.cboRCDRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboRCDRate.ForeColor = System.Drawing.Color.Black
@@ -487,7 +487,7 @@ Partial Module modSettings
 				Else
 					ErrMsg = "Error reading XDR Rate"
 				End If
-				If comReadRate(Compass.eRATE_MSG.XDR, ErrMsg, L) Then
+				If comReadRate(Compass.eNmeaType.QUERY_XDR, ErrMsg, L) Then
 					pubUnits.XDRRate = L
 					If frmSettings.cboXDRRate.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboXDRRate.ForeColor = System.Drawing.Color.Black
@@ -524,7 +524,7 @@ Partial Module modSettings
 		If pubUnits.IsGyro Then
 			Select Case ReadValues
 				Case 0
-					If comReadRate(Compass.eRATE_MSG.BIN, "Error reading BIN Rate", L) Then
+					If comReadRate(Compass.eNmeaType.QUERY_BIN, "Error reading BIN Rate", L) Then
 						pubUnits.BINRate = L
 						If frmSettings.cboBINRate.ForeColor <> System.Drawing.Color.Black Then
 							frmSettings.cboBINRate.ForeColor = System.Drawing.Color.Black
@@ -565,7 +565,7 @@ Partial Module modSettings
 		If pubUnits.IsAV Then
 			Select Case ReadValues
 				Case 0
-					If comReadRate(Compass.eRATE_MSG.BNR, "Error reading BNR Rate", L) Then
+					If comReadRate(Compass.eNmeaType.QUERY_BNR, "Error reading BNR Rate", L) Then
 						pubUnits.BNRRate = L
 						If frmSettings.cboBNRRate.ForeColor <> System.Drawing.Color.Black Then
 							frmSettings.cboBNRRate.ForeColor = System.Drawing.Color.Black
@@ -605,7 +605,7 @@ Partial Module modSettings
 			Case 0
 				' The XDR field checkboxes turn Navy after a good read and red after a failed one.
 				' Modes 1 and 2 set them Black instead.
-				If (comReadParam(Compass.eTNT_ID.XdrHasPitch, "Error reading XDR Has Pitch value", L)) Then
+				If (comReadParam(Compass.eTNT_ID.ID_fXDRhasPitch, "Error reading XDR Has Pitch value", L)) Then
 					If frmSettings.chkXDRPitch.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRPitch.ForeColor = System.Drawing.Color.Navy
 					End If
@@ -639,7 +639,7 @@ Partial Module modSettings
 		End Select
 		Select Case ReadValues
 			Case 0
-				If comReadParam(Compass.eTNT_ID.XdrHasRoll, "Error reading XDR Has Roll value", L) Then
+				If comReadParam(Compass.eTNT_ID.ID_fXDRhasRoll, "Error reading XDR Has Roll value", L) Then
 					If frmSettings.chkXDRRoll.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRRoll.ForeColor = System.Drawing.Color.Navy
 					End If
@@ -671,7 +671,7 @@ Partial Module modSettings
 		End Select
 		Select Case ReadValues
 			Case 0
-				If comReadParam(Compass.eTNT_ID.XdrHasMagX, "Error reading XDR Has MagX value", L) Then
+				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagX, "Error reading XDR Has MagX value", L) Then
 					If frmSettings.chkXDRMagX.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagX.ForeColor = System.Drawing.Color.Navy
 					End If
@@ -703,7 +703,7 @@ Partial Module modSettings
 		End Select
 		Select Case ReadValues
 			Case 0
-				If comReadParam(Compass.eTNT_ID.XdrHasMagY, "Error reading XDR Has MagY value", L) Then
+				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagY, "Error reading XDR Has MagY value", L) Then
 					If frmSettings.chkXDRMagY.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagY.ForeColor = System.Drawing.Color.Navy
 					End If
@@ -735,7 +735,7 @@ Partial Module modSettings
 		End Select
 		Select Case ReadValues
 			Case 0
-				If comReadParam(Compass.eTNT_ID.XdrHasMagZ, "Error reading XDR Has MagZ value", L) Then
+				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagZ, "Error reading XDR Has MagZ value", L) Then
 					If frmSettings.chkXDRMagZ.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagZ.ForeColor = System.Drawing.Color.Navy
 					End If

@@ -50,7 +50,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardUseVRef, "Error reading OnBoardUseVRef", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardUseVref, "Error reading OnBoardUseVRef", tmpVal) Then
 
                         If .optGeo2D.ForeColor <> Color.Navy Then
                             .optGeo2D.ForeColor = Color.Navy
@@ -117,7 +117,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardIs3D, "Error reading OnBoardIs3D", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error reading OnBoardIs3D", tmpVal) Then
 
                         If .optGeo3D.ForeColor <> Color.Navy Then .optGeo3D.ForeColor = Color.Navy
                         pubSkipClick = True 'disable click events
@@ -162,7 +162,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardIsTimed, "Error reading OnBoardIsTimed", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardIsTimed, "Error reading OnBoardIsTimed", tmpVal) Then
 
                         If .optColContinuousAngle.ForeColor <> Color.Navy Then
                             .optColContinuousAngle.ForeColor = Color.Navy
@@ -223,7 +223,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardIsMultiStep, "Error reading OnBoardIsMultiStep", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error reading OnBoardIsMultiStep", tmpVal) Then
 
                         If .optColMultiStep.ForeColor <> Color.Navy Then .optColMultiStep.ForeColor = Color.Navy
                         pubSkipClick = True 'disable click events
@@ -297,7 +297,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardSampleCount, "Error reading OnBoardSampleCount", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_cOnBoardSampleCount, "Error reading OnBoardSampleCount", tmpVal) Then
 
                         If .txtNumReadings.ForeColor <> Color.Black Then .txtNumReadings.ForeColor = Color.Black
                         pubSkipClick = True 'disable click events
@@ -334,7 +334,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardNoCALMsg, "Error reading OnBoardNoCALMsg", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardNoCALmsg, "Error reading OnBoardNoCALMsg", tmpVal) Then
 
                         If .chkProgSampleCompletion.ForeColor <> Color.Navy Then .chkProgSampleCompletion.ForeColor = Color.Navy
                         pubSkipClick = True 'disable click events
@@ -373,7 +373,7 @@ Partial Module modSettings
             Select Case ReadValues
                 Case 0
                     'read values from sensor
-                    If comReadParam(Compass.eTNT_ID.OnBoardAutoApply, "Error reading OnBoardAutoApply", tmpVal) Then
+                    If comReadParam(Compass.eTNT_ID.ID_fOnBoardAutoApply, "Error reading OnBoardAutoApply", tmpVal) Then
 
                         If .chkCompAuto.ForeColor <> Color.Navy Then .chkCompAuto.ForeColor = Color.Navy
                         pubSkipClick = True 'disable click events

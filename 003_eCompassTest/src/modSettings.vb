@@ -12,39 +12,39 @@ Partial Module modSettings
         On Error Resume Next
 
         ' With no flag equal to 1, Angles stays None and no warning is raised.
-        pubUnits.Angles = eAngles.eAngleNone
+        pubUnits.Angles = ANGLES_16BIT
 
         invalid = ""
         valid = ""
 
         ' A failed read returns False with Angles possibly set from flags read earlier.
-        If Not comReadParam(eTNT_ID.tntMillirad, "Error reading Angles In Millirad value", value) Then Exit Function
+        If Not comReadParam(eTNT_ID.ID_fAnglesInMilliRad, "Error reading Angles In Millirad value", value) Then Exit Function
         If value = 1 Then
-            pubUnits.Angles = eAngles.eAngleMillirad
+            pubUnits.Angles = ANGLES_MILLIRAD
             valid = "Millirad = 1"
         End If
 
-        If Not comReadParam(eTNT_ID.tntMils, "Error reading Angles In Mils value", value) Then Exit Function
+        If Not comReadParam(eTNT_ID.ID_fAnglesInMils, "Error reading Angles In Mils value", value) Then Exit Function
         If value = 1 Then
             ' The last flag read wins the unit and names itself in invalid. With Millirad and
             ' Degrees both 1, Angles ends as Degrees and the message lists "Degrees = 1, Millirad
             ' = 1" and defaults to Degrees.
-            If pubUnits.Angles <> eAngles.eAngleNone Then invalid = "Mils"
-            pubUnits.Angles = eAngles.eAngleMils
+            If pubUnits.Angles <> ANGLES_16BIT Then invalid = "Mils"
+            pubUnits.Angles = ANGLES_MILS
             If valid <> "" Then valid = ", " & valid
             valid = "Mils = 1" & valid
         End If
 
-        If Not comReadParam(eTNT_ID.tntDegrees, "Error reading Angles In Degrees value", value) Then Exit Function
+        If Not comReadParam(eTNT_ID.ID_fAnglesInDegrees, "Error reading Angles In Degrees value", value) Then Exit Function
         If value = 1 Then
-            If pubUnits.Angles <> eAngles.eAngleNone Then invalid = "Degrees"
-            pubUnits.Angles = eAngles.eAngleDegrees
+            If pubUnits.Angles <> ANGLES_16BIT Then invalid = "Degrees"
+            pubUnits.Angles = ANGLES_DEGREES
             If valid <> "" Then valid = ", " & valid
             valid = "Degrees = 1" & valid
         End If
 
         If invalid <> "" Then
-            If (pubForms And eForms.frmExtendedProperties) = eForms.frmExtendedProperties Then
+            If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
                 ' While the extended properties form is updating angles, a conflict is not
                 ' reported and the function returns True.
                 If frmExtendedProperties.UpdatingAngles Then
@@ -73,35 +73,35 @@ Partial Module modSettings
         holdCursor = System.Windows.Forms.Cursor.Current
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
-        If Not comReadRate(eRATE_NUM.eCCD_Rate, "Error reading CCD Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_CCD, "Error reading CCD Rate", value) Then GoTo Leave
         pubUnits.CCDRate = value
 
-        If Not comReadRate(eRATE_NUM.eHDG_Rate, "Error reading HDG Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_HDG, "Error reading HDG Rate", value) Then GoTo Leave
         pubUnits.HDGRate = value
 
-        If Not comReadRate(eRATE_NUM.eHDT_Rate, "Error reading HDT Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_HDT, "Error reading HDT Rate", value) Then GoTo Leave
         pubUnits.HDTRate = value
 
-        If Not comReadRate(eRATE_NUM.eHTM_Rate, "Error reading HTM Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_HTM, "Error reading HTM Rate", value) Then GoTo Leave
         pubUnits.HTMRate = value
 
-        If Not comReadRate(eRATE_NUM.eNCD_Rate, "Error reading NCD Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_NCD, "Error reading NCD Rate", value) Then GoTo Leave
         pubUnits.NCDRate = value
 
-        If Not comReadRate(eRATE_NUM.eRCD_Rate, "Error reading RCD Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_RCD, "Error reading RCD Rate", value) Then GoTo Leave
         pubUnits.RCDRate = value
 
-        If Not comReadRate(eRATE_NUM.eXDR_Rate, "Error reading XDR Rate", value) Then GoTo Leave
+        If Not comReadRate(eNmeaType.QUERY_XDR, "Error reading XDR Rate", value) Then GoTo Leave
         pubUnits.XDRRate = value
 
         ' The BIN rate is read only for gyro units, and the BNR rate only for AV units.
         If pubUnits.IsGyro Then
-            If Not comReadRate(eRATE_NUM.eBIN_Rate, "Error reading BIN Rate", value) Then GoTo Leave
+            If Not comReadRate(eNmeaType.QUERY_BIN, "Error reading BIN Rate", value) Then GoTo Leave
             pubUnits.BINRate = value
         End If
 
         If pubUnits.IsAV Then
-            If Not comReadRate(eRATE_NUM.eBNR_Rate, "Error reading BNR Rate", value) Then GoTo Leave
+            If Not comReadRate(eNmeaType.QUERY_BNR, "Error reading BNR Rate", value) Then GoTo Leave
             pubUnits.BNRRate = value
         End If
 
@@ -124,43 +124,43 @@ Leave:
         ' A negative rate skips that entry, and a rate equal to the stored one is not written. The
         ' stored value changes only after a successful write.
         If CCDRate >= 0 And CCDRate <> pubUnits.CCDRate Then
-            If comWriteRate(eRATE_NUM.eCCD_Rate, "Error reading CCD Rate", CCDRate) Then pubUnits.CCDRate = CCDRate
+            If comWriteRate(eNmeaType.QUERY_CCD, "Error reading CCD Rate", CCDRate) Then pubUnits.CCDRate = CCDRate
         End If
 
         If HDGRate >= 0 And HDGRate <> pubUnits.HDGRate Then
-            If comWriteRate(eRATE_NUM.eHDG_Rate, "Error reading HDG Rate", HDGRate) Then pubUnits.HDGRate = HDGRate
+            If comWriteRate(eNmeaType.QUERY_HDG, "Error reading HDG Rate", HDGRate) Then pubUnits.HDGRate = HDGRate
         End If
 
         If HDTRate >= 0 And HDTRate <> pubUnits.HDTRate Then
-            If comWriteRate(eRATE_NUM.eHDT_Rate, "Error reading HDT Rate", HDTRate) Then pubUnits.HDTRate = HDTRate
+            If comWriteRate(eNmeaType.QUERY_HDT, "Error reading HDT Rate", HDTRate) Then pubUnits.HDTRate = HDTRate
         End If
 
         If HTMRate >= 0 And HTMRate <> pubUnits.HTMRate Then
-            If comWriteRate(eRATE_NUM.eHTM_Rate, "Error reading HTM Rate", HTMRate) Then pubUnits.HTMRate = HTMRate
+            If comWriteRate(eNmeaType.QUERY_HTM, "Error reading HTM Rate", HTMRate) Then pubUnits.HTMRate = HTMRate
         End If
 
         If NCDRate >= 0 And NCDRate <> pubUnits.NCDRate Then
-            If comWriteRate(eRATE_NUM.eNCD_Rate, "Error reading NCD Rate", NCDRate) Then pubUnits.NCDRate = NCDRate
+            If comWriteRate(eNmeaType.QUERY_NCD, "Error reading NCD Rate", NCDRate) Then pubUnits.NCDRate = NCDRate
         End If
 
         If RCDRate >= 0 And RCDRate <> pubUnits.RCDRate Then
-            If comWriteRate(eRATE_NUM.eRCD_Rate, "Error reading RCD Rate", RCDRate) Then pubUnits.RCDRate = RCDRate
+            If comWriteRate(eNmeaType.QUERY_RCD, "Error reading RCD Rate", RCDRate) Then pubUnits.RCDRate = RCDRate
         End If
 
         If XDRRate >= 0 And XDRRate <> pubUnits.XDRRate Then
-            If comWriteRate(eRATE_NUM.eXDR_Rate, "Error reading XDR Rate", XDRRate) Then pubUnits.XDRRate = XDRRate
+            If comWriteRate(eNmeaType.QUERY_XDR, "Error reading XDR Rate", XDRRate) Then pubUnits.XDRRate = XDRRate
         End If
 
         ' BINRate and BNRRate are ignored unless the unit is a gyro or AV unit.
         If pubUnits.IsGyro Then
             If BINRate >= 0 And BINRate <> pubUnits.BINRate Then
-                If comWriteRate(eRATE_NUM.eBIN_Rate, "Error reading BIN Rate", BINRate) Then pubUnits.BINRate = BINRate
+                If comWriteRate(eNmeaType.QUERY_BIN, "Error reading BIN Rate", BINRate) Then pubUnits.BINRate = BINRate
             End If
         End If
 
         If pubUnits.IsAV Then
             If BNRRate >= 0 And BNRRate <> pubUnits.BNRRate Then
-                If comWriteRate(eRATE_NUM.eBNR_Rate, "Error reading BNR Rate", BNRRate) Then pubUnits.BNRRate = BNRRate
+                If comWriteRate(eNmeaType.QUERY_BNR, "Error reading BNR Rate", BNRRate) Then pubUnits.BNRRate = BNRRate
             End If
         End If
 
@@ -178,7 +178,7 @@ Leave:
         On Error Resume Next
 
         ' See if properties form is loaded
-        If (pubForms And eForms.frmProperties) <> eForms.frmProperties Then Exit Sub
+        If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then Exit Sub
 
         ' Only tabs 0 to 3 exist, and any other index is reported as an error.
         Select Case TabIndex
