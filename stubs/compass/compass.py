@@ -603,6 +603,7 @@ def main():
     radio = Radio() if args.radio else None
     signal.signal(signal.SIGTERM, lambda *a: sys.exit(0))
     signal.signal(signal.SIGHUP, lambda *a: unit.raise_flag(64))
+    signal.signal(signal.SIGUSR1, lambda *a: ports[0].write(unit.sentence('HTM')[:-4] + b'ZZ\r\n'))
     print('compass %s (%s) on %s -> %s%s' % (unit.name, args.kind, ports[0].link, ports[0].name,
           ', GPS on %s' % ports[1].link if len(ports) > 1 else ''), file=sys.stderr, flush=True)
     line, gps_due = b'', 0.0
