@@ -1,0 +1,83 @@
+' Test fixture: the program as a user starts it. It starts the compass stand-in (stubs/compass) on /dev/ttyS<Port>,
+' lays out a fresh program folder (the shipped INI and settings XML, with the XML remembering that port, as after a
+' first start), then runs mdiMain, the startup form, on a UI thread of its own, so mdiMain_Load and Main connect.
+' Tests call the program on that thread through OnUi. One program per test run: every VB test class joins the
+' "Program" collection. ECT_TEST_PORT moves the port (default 61).
+Imports System.Xml
+
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
+
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public ReadOnly Port As Integer = CInt(If(Environment.GetEnvironmentVariable("ECT_TEST_PORT"), "61"))
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "ect-" & Process.GetCurrentProcess().Id)
+    Public Main As mdiMain
+    Private StandIn As Process
+
+    Public Sub New()
+        StartStandIn("gyro")
+        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Directory.CreateDirectory(Folder)
+        For Each f As String In {"eCompassTest.INI", "eCompassTest Settings.XML"}
+            File.Copy(Path.Combine(bin, f), Path.Combine(Folder, f), True)
+        Next
+        Dim xml As New XmlDocument()
+        xml.Load(Path.Combine(Folder, "eCompassTest Settings.XML"))
+        xml.SelectSingleNode("Config/Application/Port").InnerText = CStr(Port)
+        xml.Save(Path.Combine(Folder, "eCompassTest Settings.XML"))
+        Environment.CurrentDirectory = bin
+        APP_PATH = Folder
+
+        Dim ready As New ManualResetEventSlim()
+        Dim ui As New Thread(Sub()
+                                 Main = Global.eCompassTest.My.MyProject.Forms.mdiMain
+                                 AddHandler Main.Shown, Sub() ready.Set()
+                                 Application.Run(Main)
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        If Not ready.Wait(60000) Then Throw New TimeoutException("the program did not start")
+    End Sub
+
+    ' Starts (or restarts) the stand-in on the fixture's port as a plain, gyro or av unit.
+    Public Sub StartStandIn(kind As String, ParamArray options() As String)
+        StopStandIn()
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(root, "stubs", "compass", "compass.py"))
+            root = Path.GetDirectoryName(root.TrimEnd("/"c))
+        Loop
+        Dim si As New ProcessStartInfo("python3", Path.Combine(root, "stubs", "compass", "compass.py") &
+                                       " --port " & Port & " --kind " & kind & " " & String.Join(" ", options))
+        si.UseShellExecute = False
+        si.RedirectStandardError = True
+        Dim up As New ManualResetEventSlim()
+        StandIn = Process.Start(si)
+        AddHandler StandIn.ErrorDataReceived, Sub(s, e) If e.Data IsNot Nothing AndAlso e.Data.Contains("/dev/ttyS" & Port) Then up.Set()
+        StandIn.BeginErrorReadLine()
+        up.Wait(10000)
+    End Sub
+
+    Public Sub StopStandIn()
+        If StandIn Is Nothing OrElse StandIn.HasExited Then Return
+        Process.Start("kill", CStr(StandIn.Id)).WaitForExit()
+        StandIn.WaitForExit(3000)
+    End Sub
+
+    ' Runs f on the program's UI thread and gives back its result.
+    Public Function OnUi(Of T)(f As Func(Of T)) As T
+        Return CType(Main.Invoke(f), T)
+    End Function
+
+    Public Sub OnUi(a As Action)
+        Main.Invoke(a)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopStandIn()
+    End Sub
+End Class
