@@ -776,6 +776,17 @@ Partial Public Class frmBIN
     Public Sub TheCancelButton()
         Close()
     End Sub
+
+    Private Sub btnQuery_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuery.Click
+        Dim Result As Compass.eReqStatus
+
+        mdiMain.SetMessage(False, "")
+        Me.Focus()
+        Result = pubCompass.GetBIN()
+        If Result <> Compass.eReqStatus.TUNE_SUCCESS Then
+            mainReportError("Unable to query BIN.", "Error:  " & Result.ToString, REPORT_ERROR)
+        End If
+    End Sub
 #End Region
 
 

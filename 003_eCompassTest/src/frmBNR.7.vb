@@ -251,6 +251,28 @@ Partial Public Class frmBNR
 
   End Sub
 
+  Private Sub btnQuery_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnQuery.Click
+    Dim Result As Compass.eReqStatus
+
+    mdiMain.SetMessage(False, "")
+    Call Focus()
+
+    pubCancel = False
+    lblLabelQueriesTaken.Visible = True
+    lblQueriesTaken.Visible = True
+    lblQueriesTaken.Text = "0"
+    For pubBNRQueryIndex = 1 To pubBNRQueryCount
+      Result = pubCompass.GetBNR()
+      If Result <> Compass.eReqStatus.TUNE_SUCCESS Then
+        Call mainReportError("Unable to query BNR.", "Error:  " & Result.ToString, REPORT_ERROR)
+        Exit For
+      End If
+      lblQueriesTaken.Text = CStr(pubBNRQueryIndex)
+      If pubBNRQueryIndex < pubBNRQueryCount Then Call utilPause(CInt(pubBNRQueryPause), SPANTYPE.Milliseconds)
+      If pubCancel Then Exit For
+    Next
+  End Sub
+
   Private Sub lblLabelRawGyroBridge_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLabelRawGyroBridge.Click
     mdiMain.SetMessage(False, "")
     Call Focus()

@@ -155,6 +155,20 @@ Public Class frmCompass
         End If
         timQuery.Enabled = True      ''Turn the timer on
     End Sub
+
+    Private Sub timQuery_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timQuery.Tick
+        timQuery.Enabled = False
+        If pubCompass.GetHTM() = Compass.eReqStatus.TUNE_SUCCESS Then
+            frmCommErrorCount = 0
+        Else
+            frmCommErrorCount = frmCommErrorCount + 1
+            If frmCommErrorCount >= pubMaxConsecCommErrors Then
+                mainReportError("Unable to read HTM from the compass.", "Error reading HTM", REPORT_ERROR)
+                Exit Sub
+            End If
+        End If
+        timQuery.Enabled = True
+    End Sub
     Private Sub panHeading_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles panHeading.Click
         mdiMain.SetMessage(False, "")
         Me.Focus()

@@ -38,8 +38,7 @@ Partial Public Class frmExternal
                 frmCurrentOffsetY = lblOldOffsetY.Text
             End If
         End If
-        ' Both branches write the same module parameter. They differ only in which saved Z value
-        ' is compared with the current one.
+        ' 3D writes the saved Z offset back to Z, and 2D the saved Zr offset back to Zr.
         If optGeo3D.Checked Then
             If frmOldOffsetZ <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
@@ -55,7 +54,7 @@ Partial Public Class frmExternal
         Else ' 2 systems need to know which zr or z_3d to use
             If frmOldOffsetZr <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
-                pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Error writing Mag Zr Offset", temp)
+                pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", temp)
                 If Not pubRes Then
                     pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblOldOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                     GoTo BadExit

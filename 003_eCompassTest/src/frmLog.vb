@@ -144,7 +144,7 @@ Public Class frmLog
     ''' a form that is only hidden also loses its Windows menu entry and click handler.
     ''' </summary>
     Private Sub frmLog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        RemoveHandler pubMnuItem_Log.Click, AddressOf MenuClick
+        If Not IsNothing(pubMnuItem_Log) Then RemoveHandler pubMnuItem_Log.Click, AddressOf MenuClick
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_Log)
         ' The separator stays visible only while more than 7 entries remain in the Windows menu
         ' after the removal. For example, 8 entries keep it visible and 7 hide it.
@@ -196,6 +196,7 @@ Public Class frmLog
         ' handlers, which test it, do not toggle them again or save settings.
         pubSkipClick = True
         mnuOptionsShowRecent.Checked = CBool(pubLogCode And LOG_ALWAYSSHOWRECENT)
+        pubCompass.SetLogAll(CBool(pubLogCode And LOG_SENTENCES))
         mnuOptionsLogNMEA.Checked = pubCompass.GetLogAll()
         pubSkipClick = False
         Dim TempFont As String = pubXmlApplicationNode("CommLogFontSize").InnerText

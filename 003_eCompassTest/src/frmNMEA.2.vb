@@ -244,6 +244,56 @@ Partial Public Class frmNMEA
         TheCancelButton()
     End Sub
 
+    Private Sub btnHDG_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnHDG.Click
+
+        QuerySentence(pubCompass.GetHDG(), "HDG")
+    End Sub
+
+    Private Sub btnHDT_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnHDT.Click
+
+        QuerySentence(pubCompass.GetHDT(), "HDT")
+    End Sub
+
+    Private Sub btnXDR_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnXDR.Click
+
+        QuerySentence(pubCompass.GetXDR(), "XDR")
+    End Sub
+
+    Private Sub btnHTM_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnHTM.Click
+
+        QuerySentence(pubCompass.GetHTM(), "HTM")
+    End Sub
+
+    Private Sub btnRCD_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnRCD.Click
+
+        QuerySentence(pubCompass.GetRCD(), "RCD")
+    End Sub
+
+    Private Sub btnCCD_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnCCD.Click
+
+        QuerySentence(pubCompass.GetCCD(), "CCD")
+    End Sub
+
+    Private Sub btnNCD_Click(ByVal sender As System.Object, _
+        ByVal e As System.EventArgs) Handles btnNCD.Click
+
+        QuerySentence(pubCompass.GetNCD(), "NCD")
+    End Sub
+
+    Private Sub QuerySentence(ByVal Result As Compass.eReqStatus, ByVal Sentence As String)
+
+        mdiMain.SetMessage(False, "")
+        If Result <> Compass.eReqStatus.TUNE_SUCCESS Then
+            mainReportError("Unable to query " & Sentence & ".", "Error:  " & Result.ToString, REPORT_ERROR)
+        End If
+    End Sub
+
 #End Region
 
 #Region "Controls"

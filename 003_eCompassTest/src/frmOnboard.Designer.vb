@@ -695,6 +695,7 @@ Partial Class frmOnboard
         Me.KeyPreview = True
         Me.Name = "frmOnboard"
         Me.HelpProvider.SetShowHelp(Me, True)
+        Me.Tag = "4096"
         Me.Text = "Demonstrate Onboard Calibrate Magnetics"
         Me.panHidden.ResumeLayout(False)
         Me.panStatus.ResumeLayout(False)

@@ -244,6 +244,73 @@ Partial Public Class frmSettings
             Me.txtRoll.ForeColor = Color.Black
         End If
     End Sub
+    ''' <summary>
+    ''' Averages the pitch and roll the unit reports now and takes them off the ticked offsets, so
+    ''' the present tilt reads zero. Each new offset is written and logged as Apply does.
+    ''' </summary>
+    Private Sub btnAutoZero_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAutoZero.Click
+        Const SAMPLES As Integer = 10
+        Dim i, n As Integer
+        Dim PITCH, ROLL As Single
+        Dim NewE As Boolean = True
+        Dim PrevL, NewT As String
+        Call mdiMain.SetMessage(False, "")
+        Call Focus()
+        Me.lblAutoZeroWait.Visible = True
+        Cursor.Current = Cursors.WaitCursor
+        Application.DoEvents()
+        For i = 1 To SAMPLES
+            If pubCompass.GetHTM() = eReqStatus.TUNE_SUCCESS Then
+                PITCH = PITCH + pubCompass.mHTM.pitch
+                ROLL = ROLL + pubCompass.mHTM.roll
+                n = n + 1
+            End If
+        Next
+        Me.lblAutoZeroWait.Visible = False
+        Cursor.Current = Cursors.Default
+        If n = 0 Then
+            Call mainReportError("Error reading the tilt of the unit", "", REPORT_ERROR)
+            Exit Sub
+        End If
+        If Me.chkPitch.Checked Then
+            PrevL = CStr(Me.txtPitch.Tag)
+            If pubUnits.Angles = 0 Then
+                Me.txtPitch.Text = FormatNumber(Math.Round(utilCSng(PrevL) - PITCH / n, 1), 1, , , TriState.False)
+            Else
+                Me.txtPitch.Text = Math.Round(utilCSng(PrevL) - PITCH / n, 0)
+            End If
+            NewT = Me.txtPitch.Text
+            If NewT <> PrevL Then
+                If ValidateTextBox(Me.txtPitch, "Pitch", -90, 90, eTNT_ID.ID_wPitchOffset, "Error writing Pitch Offset", 1) = -1 Then
+                    pubSettingsLog.LogIt("Pitch", PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                Else
+                    pubSettingsLog.LogIt("Pitch", PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    Me.txtPitch.Text = PrevL
+                End If
+                NewE = False
+            End If
+            Me.txtPitch.ForeColor = Color.Black
+        End If
+        If Me.chkRoll.Checked Then
+            PrevL = CStr(Me.txtRoll.Tag)
+            If pubUnits.Angles = 0 Then
+                Me.txtRoll.Text = FormatNumber(Math.Round(utilCSng(PrevL) - ROLL / n, 1), 1, , , TriState.False)
+            Else
+                Me.txtRoll.Text = Math.Round(utilCSng(PrevL) - ROLL / n, 0)
+            End If
+            NewT = Me.txtRoll.Text
+            If NewT <> PrevL Then
+                If ValidateTextBox(Me.txtRoll, "Roll", -90, 90, eTNT_ID.ID_wRollOffset, "Error writing Roll Offset", 1) = -1 Then
+                    pubSettingsLog.LogIt("Roll", PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                Else
+                    pubSettingsLog.LogIt("Roll", PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    Me.txtRoll.Text = PrevL
+                End If
+            End If
+            Me.txtRoll.ForeColor = Color.Black
+        End If
+        Me.btnApply.Enabled = DirtyAll()
+    End Sub
     Private Sub txtRecCCDReadings_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRecCCDReadings.LostFocus
         Call txtRecReadingsLostFocus(0)
     End Sub

@@ -100,7 +100,7 @@ Public Class frmSettingsLog
         '******** Procedure: frmSettingsLog_FormClosing
         '******** Purpose: Save the form's settings.
         '********
-        RemoveHandler pubMnuItem_SettingsLog.Click, AddressOf MenuClick
+        If Not IsNothing(pubMnuItem_SettingsLog) Then RemoveHandler pubMnuItem_SettingsLog.Click, AddressOf MenuClick
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_SettingsLog)
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
         pubXmlApplicationNode.Item("SettingsLogFontSize").InnerText = CStr(lstLog.Font.Size)

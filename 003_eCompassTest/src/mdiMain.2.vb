@@ -291,6 +291,9 @@ Partial Public Class mdiMain
         ' make sure forms get set up as not dirty
         Main()
         Me.Visible = True
+        ' Mono shows the MDI children shown before their parent, so the log forms are hidden again.
+        frmLog.Visible = False
+        frmSettingsLog.Visible = False
 
         frmSplash.Close()
 

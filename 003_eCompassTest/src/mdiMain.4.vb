@@ -535,12 +535,14 @@ Partial Public Class mdiMain
                     frmOptions.RestoreForm()
                 Case 2048
                     frmExternal.RestoreForm()
+                Case 4096
+                    frmOnboard.RestoreForm()
                 Case 32768
                     frmRemoteMagCal.RestoreForm()
                 Case 262144
                     frmRestore.RestoreForm()
                 Case 33554432
-                    frmRestore.RestoreForm()
+                    frmSave.RestoreForm()
                 Case 67108864
                     frmConvert.RestoreForm()
                 Case 524288

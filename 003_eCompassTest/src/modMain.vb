@@ -2616,12 +2616,32 @@ Module modMain
                 thisform = frmZip
             Case FORM_IMU
                 thisform = frmIMU
+            Case FORM_VREF
+                thisform = frmVRef
+            Case FORM_EXTERNAL
+                thisform = frmExternal
+            Case FORM_ONBOARD
+                thisform = frmOnboard
+            Case FORM_REMOTEMAGCAL
+                thisform = frmRemoteMagCal
+            Case FORM_RESTORE
+                thisform = frmRestore
+            Case FORM_SAVE
+                thisform = frmSave
+            Case FORM_CONVERT
+                thisform = frmConvert
+            Case FORM_CUSTOM
+                thisform = frmCustom
+            Case FORM_CREATEMESSAGE
+                thisform = frmCreate
+            Case FORM_ORIENT
+                thisform = frmOrient
         End Select
 
         If Not IsNothing(thisform) Then
             Cursor.Current = Cursors.WaitCursor
             thisform.Show()
-            thisform.Focus()
+            thisform.Activate()
             ' A minimized form is restored so that Show and Focus make it visible.
             If thisform.WindowState = FormWindowState.Minimized Then thisform.WindowState = FormWindowState.Normal
         End If
@@ -2795,6 +2815,40 @@ Module modMain
             calExternalStop(False)
             Exit Sub
         End If
+
+        ' The unit's values before this run (read by the calibration's setup): Use Old writes them
+        ' back, and Use New writes only what differs from them.
+        With frmExternal
+            .frmOldOffsetX = CStr(pubMagCal.OldXoffset)
+            .frmOldOffsetY = CStr(pubMagCal.OldYoffset)
+            .frmOldOffsetZ = CStr(pubMagCal.OldZoffset)
+            .frmOldOffsetZr = CStr(pubMagCal.OldZrefOffset)
+            .frmOldUsrMagXGain = CStr(pubMagCal.OldXgain / 16384)
+            .frmOldUsrMagXyGain = CStr(pubMagCal.OldXYgain / 16384)
+            .frmOldUsrMagXzGain = CStr(pubMagCal.OldXZgain / 16384)
+            .frmOldUsrMagYGain = CStr(pubMagCal.OldYgain / 16384)
+            .frmOldUsrMagYxGain = CStr(pubMagCal.OldYXgain / 16384)
+            .frmOldUsrMagYzGain = CStr(pubMagCal.OldYZgain / 16384)
+            .frmOldUsrMagZGain = CStr(pubMagCal.OldZgain / 16384)
+            .frmOldUsrMagZxGain = CStr(pubMagCal.OldZXgain / 16384)
+            .frmOldUsrMagZyGain = CStr(pubMagCal.OldZYgain / 16384)
+            .frmOldDoSoftIron = CStr(pubMagCal.OldDoSoftIron)
+            .frmOld3DSoftIron = CStr(pubMagCal.Old3DSoftIron)
+            .frmCurrentOffsetX = .frmOldOffsetX
+            .frmCurrentOffsetY = .frmOldOffsetY
+            If pubExternal2D <> CALEXTERNAL_3D Then .frmCurrentOffsetZ = .frmOldOffsetZr Else .frmCurrentOffsetZ = .frmOldOffsetZ
+            .frmCurrentUsrMagXGain = .frmOldUsrMagXGain
+            .frmCurrentUsrMagXyGain = .frmOldUsrMagXyGain
+            .frmCurrentUsrMagXzGain = .frmOldUsrMagXzGain
+            .frmCurrentUsrMagYGain = .frmOldUsrMagYGain
+            .frmCurrentUsrMagYxGain = .frmOldUsrMagYxGain
+            .frmCurrentUsrMagYzGain = .frmOldUsrMagYzGain
+            .frmCurrentUsrMagZGain = .frmOldUsrMagZGain
+            .frmCurrentUsrMagZxGain = .frmOldUsrMagZxGain
+            .frmCurrentUsrMagZyGain = .frmOldUsrMagZyGain
+            .frmCurrentDoSoftIron = .frmOldDoSoftIron
+            .frmCurrent3DSoftIron = .frmOld3DSoftIron
+        End With
 
         AddHandler pubMagCal.raiseMagCalProgress, AddressOf frmExternal.LocalProgressHandler
         AddHandler pubMagCal.raiseMagCalResults, AddressOf frmExternal.LocalResultsHandler

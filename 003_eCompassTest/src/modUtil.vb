@@ -8,7 +8,8 @@ Imports Compass
 Module modUtil
 
     ' Fills pubPorts from the serial ports the system reports and returns how many there are.
-    ' A port is known by the trailing digits of its name (COM9, /dev/ttyS9 -> 9).
+    ' A port is known by the trailing digits of its name (COM9, /dev/ttyS9 -> 9). Number 0 means
+    ' "no port" to CompassCom, so /dev/ttyS0 is left out.
     Public Function utilGetPortList() As Integer
         Dim count As Integer = 0
         Dim portName As String
@@ -22,7 +23,7 @@ Module modUtil
             Do While pos > 0 AndAlso Char.IsDigit(portName(pos - 1))
                 pos = pos - 1
             Loop
-            If pos < Len(portName) Then
+            If pos < Len(portName) AndAlso Val(portName.Substring(pos)) > 0 Then
                 pubPorts(count).PortNumber = CInt(portName.Substring(pos))
                 pubPorts(count).DisplayName = portName
                 pubPorts(count).PortName = pubCompass.FTDINameList(i)

@@ -26,7 +26,7 @@ KINDS = {  # name, firmware rev, features, flags set at start
 }
 DEFAULTS = {'ID_fRunStop': 1, 'ID_fDecimalHex': 1, 'ID_fAnglesInDegrees': 1, 'ID_fEnableMagZ': 1, 'ID_NotIMUmode': 1,
             'ID_cHTMrate': 8, 'ID_cCalCCDRate': 13, 'ID_cXDRcontentFlags': 31, 'ID_cBinFlags': 128, 'ID_cBNRflags': 128,
-            'ID_cTiltTC': 3, 'ID_cMagTC': 3, 'ID_wTiltHigh': 500, 'ID_wTiltMax': 800, 'ID_wMagAlarmLim': 100,
+            'ID_cBaudIndex': 4, 'ID_cBaudIndexJ2': 4, 'ID_cTiltTC': 3, 'ID_cMagTC': 3, 'ID_wTiltHigh': 500, 'ID_wTiltMax': 800, 'ID_wMagAlarmLim': 100,
             'ID_cOnBoardSampleCount': 5, 'ID_wInputMilliVoltGain': 1000, 'ID_wAmbientRef': 250}
 SENTENCES = ['HDG', 'HDT', 'XDR', 'HTM', 'CCD', 'NCD', 'RCD', 'BIN', 'BNR']
 FIELD = 5000.0          # total field in mag counts
@@ -151,8 +151,8 @@ class Unit:
     def now(self):
         t = time.monotonic() - self.t0
         hdg = (self.args.heading + self.args.turn * t) % 360.0
-        pitch = self.args.pitch * math.sin(2 * math.pi * t / 17.0)
-        roll = self.args.roll * math.sin(2 * math.pi * t / 11.0)
+        pitch = self.args.pitch0 + self.args.pitch * math.sin(2 * math.pi * t / 17.0)
+        roll = self.args.roll0 + self.args.roll * math.sin(2 * math.pi * t / 11.0)
         rates = (self.args.pitch * 2 * math.pi / 17.0 * math.cos(2 * math.pi * t / 17.0),
                  self.args.roll * 2 * math.pi / 11.0 * math.cos(2 * math.pi * t / 11.0), self.args.turn)
         return t, hdg, pitch, roll, rates
@@ -183,11 +183,22 @@ class Unit:
         grav = (-st, ct * sf, ct * cf)
         temp = 23.5 + 1.5 * math.sin(t / 300.0)
         tilt_max = self.get('ID_wTiltMax') / 10.0
-        return dict(t=t, hdg=(mhdg + dev) % 360.0, rawhdg=mhdg, dev=dev, var=var, pitch=th, roll=ph,
+        po, ro = th + self.deg(self.get('ID_wPitchOffset')), ph + self.deg(self.get('ID_wRollOffset'))
+        return dict(t=t, hdg=(mhdg + dev) % 360.0, rawhdg=mhdg, dev=dev, var=var, pitch=po, roll=ro,
                     dip=math.degrees(math.atan2(zv, magh)), magh=magh, mag=mag, raw=raw, body=body,
                     total=math.sqrt(sum(m * m for m in mag)), grav=grav, rates=rates, temp=temp,
-                    tanP=math.tan(math.radians(th)) * self.tan45, tanR=math.tan(math.radians(ph)) * self.tan45,
+                    tanP=-math.tan(math.radians(po)) / math.cos(math.radians(ro)) * self.tan45, tanR=math.tan(math.radians(ro)) * self.tan45,
                     nohdg=max(abs(th), abs(ph)) > tilt_max > 0)
+
+    def deg(self, v):
+        """Degrees of an angle parameter held in the unit's angle units (the pitch and roll offsets)."""
+        if self.get('ID_fAnglesInDegrees'):
+            return v / 10.0
+        if self.get('ID_fAnglesInMils'):
+            return v * 360.0 / 6400
+        if self.get('ID_fAnglesInMilliRad'):
+            return math.degrees(v / 1000.0)
+        return v * 360.0 / 65536
 
     def ang(self, deg, heading=False):
         """An angle in the unit's angle units, as the sentences send it."""
@@ -310,6 +321,12 @@ class Unit:
         vals = [1000 * x for x in s['grav']] + [2 * x for x in s['mag']] + [100 * x for x in s['rates']] + [100 * s['temp']]
         body = bytes([26]) + struct.pack('<H', self.imu_count) + b''.join(struct.pack('<h', s16(v)) for v in vals)
         return b'\xA5\x5A' + body + bytes([sum(body) & 0xFF])
+
+    def etilt_status(self):
+        """eTilt status flags the host reads as @F23.2? (data), .3 (settled), .4 (timed out): byte 0x23."""
+        data = self.get('ID_fBubbleInstalled') and self.get('ID_fUseBubbleForTilt')
+        settled = data and max(abs(r) for r in self.now()[4][:2]) < 2.0
+        self.mem[0x23] = (self.mem[0x23] & ~0x1C) | (4 if data else 0) | (8 if settled else 0)
 
     # ---- serial flags and reset ----
     def raise_flag(self, bit):
@@ -492,6 +509,7 @@ class Unit:
             self.do_reset(now)
         if now < self.quiet_until:
             return b''
+        self.etilt_status()
         out += self.pending_err(now)
         if not self.get('ID_NotIMUmode'):
             if now >= self.imu_due:
@@ -590,6 +608,8 @@ def main():
     ap.add_argument('--turn', type=float, default=6.0, help='turn rate, degrees per second')
     ap.add_argument('--pitch', type=float, default=8.0, help='pitch swing amplitude, degrees')
     ap.add_argument('--roll', type=float, default=12.0, help='roll swing amplitude, degrees')
+    ap.add_argument('--pitch0', type=float, default=0.0, help='mean pitch (fixed tilt of the unit), degrees')
+    ap.add_argument('--roll0', type=float, default=0.0, help='mean roll (fixed tilt of the unit), degrees')
     ap.add_argument('--lat', type=float, default=44.5)
     ap.add_argument('--lon', type=float, default=-69.1)
     ap.add_argument('--set', action='append', default=[], metavar='ID=VALUE', help='start value of a parameter')
