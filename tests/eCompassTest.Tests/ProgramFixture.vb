@@ -20,7 +20,7 @@ Public Class ProgramFixture
 
     Public Sub New()
         StartStandIn("gyro")
-        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim bin As String = Path.GetDirectoryName(GetType(ProgramFixture).Assembly.Location)
         Directory.CreateDirectory(Folder)
         For Each f As String In {"eCompassTest.INI", "eCompassTest Settings.XML"}
             File.Copy(Path.Combine(bin, f), Path.Combine(Folder, f), True)
@@ -47,7 +47,7 @@ Public Class ProgramFixture
     ' Starts (or restarts) the stand-in on the fixture's port as a plain, gyro or av unit.
     Public Sub StartStandIn(kind As String, ParamArray options() As String)
         StopStandIn()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim root As String = Path.GetDirectoryName(GetType(ProgramFixture).Assembly.Location)
         Do Until File.Exists(Path.Combine(root, "stubs", "compass", "compass.py"))
             root = Path.GetDirectoryName(root.TrimEnd("/"c))
         Loop
@@ -77,7 +77,12 @@ Public Class ProgramFixture
         Main.Invoke(a)
     End Sub
 
+    ' Closes the port and ends the program's message loop (mainShutdown would end the test process).
     Public Sub Dispose() Implements IDisposable.Dispose
+        OnUi(Sub()
+                 pubCompass.SetCommPort(0)
+                 Application.ExitThread()
+             End Sub)
         StopStandIn()
     End Sub
 End Class
