@@ -129,6 +129,7 @@ namespace Compass
 
         private BlockingCollection<FireMsg> fireQueue = new BlockingCollection<FireMsg>();
         private Thread dispatcher;
+        private SynchronizationContext uiContext;
 
         private SerialPort gpsPort;
         private Thread gpsReader;
@@ -241,6 +242,7 @@ namespace Compass
                 IsIMUmode = false;
                 if (dispatcher == null)
                 {
+                    uiContext = SynchronizationContext.Current;
                     dispatcher = new Thread(DispatchLoop);
                     dispatcher.IsBackground = true;
                     dispatcher.Name = "CNmea dispatcher";
@@ -770,6 +772,9 @@ namespace Compass
             }
         }
 
+        // The sentence being parsed; a query it answers leaves it in NmeaTextIn.
+        private string queryLine;
+
         private void TextLine(string line)
         {
             int star = line.LastIndexOf('*');
@@ -793,6 +798,7 @@ namespace Compass
             {
                 Log(eNmeaLog.LOG_NMEA_RECV, line);
             }
+            queryLine = line;
             string[] f = body.Split(',');
             string adr = f[0];
             string kind = adr.Length >= 3 ? adr.Substring(adr.Length - 3) : adr;
@@ -926,17 +932,21 @@ namespace Compass
             }
         }
 
-        private void QueryDone(eReqStatus pending)
+        // True when the sentence answers the pending query: its event is raised even while that sentence's output is off.
+        private bool QueryDone(eReqStatus pending)
         {
             lock (replyLock)
             {
                 if (!replyDone && NmeaResult == pending)
                 {
+                    NmeaTextIn = queryLine;
                     NmeaResult = eReqStatus.TUNE_SUCCESS;
                     replyDone = true;
                     Monitor.PulseAll(replyLock);
+                    return true;
                 }
             }
+            return false;
         }
 
         private void Fire(eFireMsgType type, int arg)
@@ -967,8 +977,7 @@ namespace Compass
             comObj.mHDG.variationDir = f[5].Length == 0 ? ' ' : f[5][0];
             comObj.mHDG.count++;
             comObj.mHDG.timeRcvd = DateTime.Now;
-            QueryDone(eReqStatus.GET_HDG);
-            if (!NoHDGevent)
+            if (QueryDone(eReqStatus.GET_HDG) || !NoHDGevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_HDG, 0);
             }
@@ -980,8 +989,7 @@ namespace Compass
             comObj.mHDT.heading = comObj.mHDT.noHeading ? 0 : Angle(f[1]);
             comObj.mHDT.count++;
             comObj.mHDT.timeRcvd = DateTime.Now;
-            QueryDone(eReqStatus.GET_HDT);
-            if (!NoHDTevent)
+            if (QueryDone(eReqStatus.GET_HDT) || !NoHDTevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_HDT, 0);
             }
@@ -1005,8 +1013,7 @@ namespace Compass
             }
             comObj.mXDR.count++;
             comObj.mXDR.timeRcvd = DateTime.Now;
-            QueryDone(eReqStatus.GET_XDR);
-            if (!NoXDRevent)
+            if (QueryDone(eReqStatus.GET_XDR) || !NoXDRevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_XDR, 0);
             }
@@ -1024,8 +1031,7 @@ namespace Compass
             comObj.mHTM.magH = Int(f[8]);
             comObj.mHTM.count++;
             comObj.mHTM.timeRcvd = DateTime.Now;
-            QueryDone(eReqStatus.GET_HTM);
-            if (!NoHTMevent)
+            if (QueryDone(eReqStatus.GET_HTM) || !NoHTMevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_HTM, 0);
             }
@@ -1051,8 +1057,7 @@ namespace Compass
                 cal.Collect();
                 Fire(eFireMsgType.MSG_FIRE_COLLECT, 0);
             }
-            QueryDone(eReqStatus.GET_CCD);
-            if (!NoCCDevent)
+            if (QueryDone(eReqStatus.GET_CCD) || !NoCCDevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_CCD, 0);
             }
@@ -1072,8 +1077,7 @@ namespace Compass
             comObj.mNCD.timeRcvd = DateTime.Now;
             Accumulate(eNmeaType.DATA_NCD, new int[] { comObj.mNCD.tanP, comObj.mNCD.tanR, comObj.mNCD.magN,
                 comObj.mNCD.magE, comObj.mNCD.magH, comObj.mNCD.magV });
-            QueryDone(eReqStatus.GET_NCD);
-            if (!NoNCDevent)
+            if (QueryDone(eReqStatus.GET_NCD) || !NoNCDevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_NCD, 0);
             }
@@ -1099,8 +1103,7 @@ namespace Compass
             comObj.mRCD.count++;
             comObj.mRCD.timeRcvd = DateTime.Now;
             Accumulate(eNmeaType.DATA_RCD, v);
-            QueryDone(eReqStatus.GET_RCD);
-            if (!NoRCDevent)
+            if (QueryDone(eReqStatus.GET_RCD) || !NoRCDevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_RCD, 0);
             }
@@ -1154,6 +1157,7 @@ namespace Compass
             {
                 Log(eNmeaLog.LOG_NMEA_RECV, "$PTNT" + (binIsBNR ? "BNR" : "BIN") + " flags " + binFlags + ", " + binLen + " bytes");
             }
+            queryLine = "$PTNT" + (binIsBNR ? "BNR" : "BIN") + " flags " + binFlags + ", " + binLen + " bytes";
             if (binIsBNR)
             {
                 ParseBNR();
@@ -1244,8 +1248,7 @@ namespace Compass
             m.timeRcvd = DateTime.Now;
             comObj.mBIN = m;
             Accumulate(eNmeaType.DATA_BIN, stat.ToArray());
-            QueryDone(eReqStatus.GET_BIN);
-            if (!NoBINevent)
+            if (QueryDone(eReqStatus.GET_BIN) || !NoBINevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_BIN, fl);
             }
@@ -1334,8 +1337,7 @@ namespace Compass
             m.timeRcvd = DateTime.Now;
             comObj.mBNR = m;
             Accumulate(eNmeaType.DATA_BNR, stat.ToArray());
-            QueryDone(eReqStatus.GET_BNR);
-            if (!NoBNRevent)
+            if (QueryDone(eReqStatus.GET_BNR) || !NoBNRevent)
             {
                 Fire(eFireMsgType.MSG_FIRE_BNR, fl);
             }
@@ -1478,12 +1480,33 @@ namespace Compass
             {
                 try
                 {
-                    Dispatch(msg);
+                    if (uiContext != null)
+                    {
+                        FireMsg m = msg;
+                        uiContext.Post(delegate { DispatchOnUi(m); }, null);
+                    }
+                    else
+                    {
+                        Dispatch(msg);
+                    }
                 }
                 catch (Exception e)
                 {
                     Log(eNmeaLog.LOG_NMEA_ERROR, "Event handler failed: " + e.Message);
                 }
+            }
+        }
+
+        // The handlers pump messages (Application.DoEvents); under Mono that is safe on the UI thread only.
+        private void DispatchOnUi(FireMsg msg)
+        {
+            try
+            {
+                Dispatch(msg);
+            }
+            catch (Exception e)
+            {
+                Log(eNmeaLog.LOG_NMEA_ERROR, "Event handler failed: " + e.Message);
             }
         }
 

@@ -293,8 +293,10 @@ namespace Compass
              * we weren't previously set, the NmeaObj is constructed.
              **/
 
-            // CommPortSet was not true (no port selection) or port selection changed
-            if ((!CommPortSet) || (CommPort != nNewValue))
+            // CommPortSet was not true (no port selection) or port selection changed, or the link
+            // on the port has ended (the port was lost), so it is opened again
+            if ((!CommPortSet) || (CommPort != nNewValue) ||
+                (NmeaObj != null && NmeaObj.NmeaSts >= eNmeaSts.NMEA_THREAD_INITING))
             {
                 CommPort = nNewValue;
                 CommPortSet = true;
@@ -1806,8 +1808,8 @@ namespace Compass
                     cs = eCalibrateStates.CAL_SETUP_ERROR;
                 }
 
-                // Clean up files for both cases (no problem if no file named)
-                if (eCalibrateStates.CAL_READY == cs)
+                // Clean up files when the setup failed (no problem if no file named)
+                if (eCalibrateStates.CAL_SETUP_ERROR == cs)
                 {
                     if (null != CalResults)
                     {
@@ -1857,7 +1859,8 @@ namespace Compass
                 return eCalibrateStates.CAL_THREAD_EXIT_ERROR;
             }
 
-            if (null == CalibObj)
+            // Only an abort may find no calibration (a second abort), which it reports as done.
+            if (null == CalibObj && eCalibrateCmd.CAL_ABORT_CMD != command)
             {
                 return eCalibrateStates.CAL_NO_IO_OBJECT;
             }

@@ -199,8 +199,9 @@ namespace Compass
 			// Convert angle to capture at sample from degrees to encoder pulses
 			captureAngle = (int)
 				Math.Round(comObj.CaptureAngle * 65536.0f / 360.0f);
+			// and the total rotation from revolutions
 			totalRotation = (int)
-				Math.Round(comObj.TotalRotation * 65536.0f / 360.0f);
+				Math.Round(comObj.TotalRotation * 65536.0f);
 
 			isSampleMode = captureSample = captureDone = false;
 			is3DCapture = isTimedCapture = rotationStarted = false;
@@ -737,10 +738,10 @@ namespace Compass
 				!comObj.mCCD.noHeading)
 			{
 				// For a compass cal with a valid heading, the device's own heading replaces the
-				// CORDIC angle; angleConvertToInt turns its units into encoder counts, and 0.5
-				// rounds.
+				// CORDIC angle; angleConvertToInt turns its units (tenths when the angles are
+				// scaled by 10) into encoder counts, and 0.5 rounds.
 				curHdgCount = 
-					(int)(comObj.mCCD.heading*angleConvertToInt+0.5);
+					(int)(comObj.mCCD.heading*(comObj.GetAnglesX10() ? 10 : 1)*angleConvertToInt+0.5);
 			}
 
 			if (eCalibrateStates.CAL_COLLECT == CalibrateState)
@@ -765,9 +766,8 @@ namespace Compass
 	// Only evaluate skipping points on mag comp cal
 			if (isFirstData) lastHeading = curHdgCount;
 			isFirstData = false;
-			// diffAngle is a plain int difference and is not wrapped, so crossing the 0/65536
-			// heading boundary gives a large jump.
-			int diffAngle = curHdgCount - lastHeading;
+			// diffAngle wraps to 16 bits, so crossing the 0/65536 heading boundary is a small step.
+			int diffAngle = (short)(curHdgCount - lastHeading);
 	
 			// We ignore data immediately after collection begins
 			// so allow time for device to stabilize from user starting
@@ -1267,10 +1267,10 @@ if (comObj.CalIs2DwithReference)
 	double sumDot = 0.0;
 	double sumP = 0.0;
 	double sumR = 0.0;
-	// CalTiltMaxForV is in tenths of a degree, since 572.957795 is 10*180/pi; Vratio is that
+	// CalTiltMaxForV is in degrees (the VRef max tilt), since 57.2957795 is 180/pi; Vratio is that
 	// tilt's tangent in raw counts.
 	short Vratio = (short)(tan45*Math.Tan(comObj.CalTiltMaxForV/
-		572.957795));
+		57.2957795));
 	numGoodVrefMeas = 0;
 	for (int iv=0; iv<NumVectors; iv++)
 	{

@@ -76,7 +76,7 @@ Public Class clsSettingsLog
 
         ' Append creates the file if it is missing and places writes at the end, so a Length of 0
         ' means a new or emptied file.
-        LogFileStream = New FileStream(FileName, FileMode.Append, FileAccess.Write)
+        LogFileStream = New FileStream(FileName, FileMode.Append, FileAccess.Write, FileShare.Read)
 
         If Err.Number <> 0 And Err.Number <> FileDoesntExist Then
             MessageBox.Show("Unable to create settings log file" & vbCrLf & "Error:  " & CStr(Err.Number) & ", " & Err.Description, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

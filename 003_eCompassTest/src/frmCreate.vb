@@ -228,7 +228,7 @@ Public Class frmCreate
             End Select
             frmLog.comGetLog(True)
             If res = Compass.eReqStatus.TUNE_SUCCESS Then
-                lblStatus.Text = "Sent " & lblStdPreview.Text
+                lblStatus.Text = "Reply:  " & pubCompass.NmeaObj.NmeaTextIn
             Else
                 lblStatus.Text = "No reply to " & lblStdPreview.Text & " (" & res.ToString & ")"
             End If

@@ -29,6 +29,7 @@ Partial Public Class frmExternal
             ' when it runs, not the state at the time it was queued.
             Dim objCallProgress As New ProgressDelegate(AddressOf ShowProgress) 'Get the address of the Sub we want to call
             Me.BeginInvoke(objCallProgress, iPort) 'Switch control to the GUI thread, then callback in this routine
+            Exit Sub
         Else
             'This code runs with GUI permissions
             Select Case pubMagCal.CalibrateState

@@ -26,10 +26,11 @@ Partial Public Class frmExternal
         Dim dblVar As Double
 
         ' When called from another thread, the call is queued to the UI thread and returns at
-        ' once. The code after End If then runs on both the calling thread and the UI thread.
+        ' once.
         If InvokeRequired Then
             Dim Results As New ResultsDelegate(AddressOf ShowResults)
             BeginInvoke(Results, New Object() {iPort})
+            Exit Sub
         Else
             pubExtStartedToReceiveData = False
             pubExtFinishCalibResults = True
@@ -92,10 +93,10 @@ Partial Public Class frmExternal
                 .AvgRoll = pubMagCal.AvgRoll
             End With
 
-            ' The Use Old and Use New buttons are re-shown only when the results panel was
-            ' hidden. The special no-unit view in Load shows the panel with the buttons
-            ' hidden, so they stay hidden here.
-            If panResultsFrame.Visible = False Then
+            ' The Use Old and Use New buttons are re-shown when the results panel was hidden
+            ' or a unit is connected to take results read from a file. The special no-unit
+            ' view in Load shows the panel with the buttons hidden, so they stay hidden here.
+            If panResultsFrame.Visible = False Or pubUnits.Valid Then
                 btnUseOld.Visible = True
                 btnUseNew.Visible = True
             End If
@@ -113,7 +114,7 @@ Partial Public Class frmExternal
             lblOldOffsetY.Text = CStr(pubExtCompensationData.OldYOffset)
             ' Outside 3D geometry the old Z column shows the Zref offset, so it matches the
             ' new Z column.
-            If optGeo3D.Checked Then
+            If pubExternal2D = 0 Then
                 lblOldOffsetZ.Text = CStr(pubExtCompensationData.OldZOffset)
             Else
                 lblOldOffsetZ.Text = CStr(pubExtCompensationData.OldZrefOffset)
@@ -300,8 +301,6 @@ Partial Public Class frmExternal
             Cursor.Current = Cursors.Default
 
         End If
-        ' Reached on both paths, so it runs once on the caller's thread and again when the
-        ' queued call executes.
         calRemoveMagCalHandlers()
         System.Windows.Forms.Application.DoEvents()
     End Sub

@@ -266,6 +266,7 @@ Partial Public Class frmExternal
         pubCompass.MinDiff = pubExtMinDiff
 
         pubCompass.CalTiltMaxForV = pubVRefMaxTilt     'limit use of V-Ref
+        pubCompass.CalIs2DwithReference = (pubExternal2D = 2)
 
         ' GetMode reads pubExternal2D, pubExternalFile and pubExternalMode, so those must be set
         ' before this call. btnRead passes the result to StartCalibrate.
@@ -543,6 +544,7 @@ Partial Public Class frmExternal
         ' mode reads.
         pubCompass.CalDataFileName = txtFile.Text   'use this file in file mode
         pubCalibAbort = False
+        If pubUnits.Valid Then calReadOldValues(Me, 16384, pubExternal2D = CALEXTERNAL_3D)
         ' pubExtCalMode is the value GetFormData took from GetMode.
         CalStatus = pubCompass.StartCalibrate(pubExtCalMode)
         pubMagCal = pubCompass.CalibObj

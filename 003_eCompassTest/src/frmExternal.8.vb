@@ -39,7 +39,7 @@ Partial Public Class frmExternal
             End If
         End If
         ' 3D writes the saved Z offset back to Z, and 2D the saved Zr offset back to Zr.
-        If optGeo3D.Checked Then
+        If pubExternal2D = 0 Then
             If frmOldOffsetZ <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
                 pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Error writing Mag Z Offset", temp)

@@ -44,13 +44,13 @@ Public Class frmGains
         Else
             lblXGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         End If
-        If Not calGainWithinLimits(pubExtCompensationData.UsrYXGain, 1, pubExtGainThreshold) Then
+        If Not calGainWithinLimits(pubExtCompensationData.UsrYXGain, 0, pubExtGainThreshold) Then
             lblYxGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Else
             lblYxGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         End If
 
-        If Not calGainWithinLimits(pubExtCompensationData.UsrXYGain, 1, pubExtGainThreshold) Then
+        If Not calGainWithinLimits(pubExtCompensationData.UsrXYGain, 0, pubExtGainThreshold) Then
             lblXyGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Else
             lblXyGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -64,23 +64,23 @@ Public Class frmGains
         ' This must use the same test as the text block above, so that only the entries that were
         ' filled get checked.
         If pubExternal2D = 0 Then
-            If Not calGainWithinLimits(pubExtCompensationData.UsrXZGain, 1, pubExtGainThreshold) Then
+            If Not calGainWithinLimits(pubExtCompensationData.UsrXZGain, 0, pubExtGainThreshold) Then
                 lblXzGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Else
                 lblXzGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             End If
-            If Not calGainWithinLimits(pubExtCompensationData.UsrYZGain, 1, pubExtGainThreshold) Then
+            If Not calGainWithinLimits(pubExtCompensationData.UsrYZGain, 0, pubExtGainThreshold) Then
                 lblYzGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Else
                 lblYzGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             End If
 
-            If Not calGainWithinLimits(pubExtCompensationData.UsrZXGain, 1, pubExtGainThreshold) Then
+            If Not calGainWithinLimits(pubExtCompensationData.UsrZXGain, 0, pubExtGainThreshold) Then
                 lblZxGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Else
                 lblZxGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             End If
-            If Not calGainWithinLimits(pubExtCompensationData.UsrZYGain, 1, pubExtGainThreshold) Then
+            If Not calGainWithinLimits(pubExtCompensationData.UsrZYGain, 0, pubExtGainThreshold) Then
                 lblZyGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Else
                 lblZyGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))

@@ -221,13 +221,14 @@ Public Class frmIntro
 
             ' Update config file
             pubXmlApplicationNode.Item("Port").InnerText = CStr(pubCommPort)
-            ' The port is always saved; the baud index goes to the XML file only when wireless is
-            ' not allowed, otherwise the link mode goes to the INI file as "1" or "0".
+            ' The port is always saved; the baud index goes to the XML file for a direct link, and
+            ' when wireless is allowed the link mode goes to the INI file as "1" or "0".
             pubXmlFile.Save(pubXmlFileName)
-            If pubAllowWireless = False Then
+            If Not pubUsingWireless Then
                 pubXmlApplicationNode.Item("BaudIndex").InnerText = CStr(pubBaudIndex)
                 pubXmlFile.Save(pubXmlFileName)
-            Else
+            End If
+            If pubAllowWireless Then
                 If pubUsingWireless Then
                     strRes = "1"
                 Else

@@ -131,7 +131,7 @@ Public Class frmLog
     End Sub
 
     Private Sub frmLog_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
-        pubMnuItem_Log.Checked = False
+        If Not IsNothing(pubMnuItem_Log) Then pubMnuItem_Log.Checked = False
     End Sub
 
     Private Sub frmLog_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed

@@ -487,11 +487,21 @@ Public Class frmRemoteMagCal
     End Sub
 
     ''' <summary>
-    ''' This only clears the results message.
+    ''' Clears the results message and gives the library the calibration files and settings, as
+    ''' the external calibration does.
     ''' </summary>
     Public Sub GetFormData()
 
         lblResults.Text = ""
+
+        pubCompass.CalProgressFileName = pubExtProgressFile
+        pubCompass.CalResultFileName = pubExtResultsFile
+        pubCompass.MagTC = pubExtMagTC
+        pubCompass.NumAvg2Dtilt = pubExtNumAvg2DTilt
+        pubCompass.Soft3dMaxIter = pubExtSoft3DMaxIter
+        pubCompass.MaxRatio = pubExtMaxRatio
+        pubCompass.MinDiff = pubExtMinDiff
+        pubCompass.CalTiltMaxForV = pubVRefMaxTilt
 
     End Sub
 
@@ -629,6 +639,9 @@ Public Class frmRemoteMagCal
 
         pubCompass.CalDataFileName = txtFile.Text
         pubCalibAbort = False
+        If pubUnits.Valid Then calReadOldValues(Me, 1, False)
+        ' The data comes from a recorded file, read in 3D or 2D as last chosen.
+        If pubExternal2D = 0 Then pubExtCalMode = eCalibrateModes.CAL_MODE_3D_FROM_FILE Else pubExtCalMode = eCalibrateModes.CAL_MODE_2D_FROM_FILE
         ' The state returned here is checked below, after the run.
         calMode = pubCompass.StartCalibrate(pubExtCalMode)
         pubMagCal = pubCompass.CalibObj
@@ -660,6 +673,50 @@ Public Class frmRemoteMagCal
 
         ' This only resets pubCalMagGoodCount. The results frame keeps what ShowResults wrote.
         EnableOptions(True)
+
+    End Sub
+
+    ''' <summary>
+    ''' Clears the results so that another data file can be read. Unsaved recommended offsets need
+    ''' confirmation first, and No (the default) leaves everything as it is.
+    ''' </summary>
+    Private Sub btnRestart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRestart.Click
+
+        If frmNeedToApply Then
+            pubDialogRes = MessageBox.Show("Recommended offsets have not been saved." & vbNewLine & vbNewLine & "Discard recommended offsets?", _
+                Application.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            If pubDialogRes <> DialogResult.Yes Then Exit Sub
+            frmNeedToApply = False
+        End If
+
+        EnableOptions(True)
+
+        lblOldOffsetX.Text = ""
+        lblOldOffsetY.Text = ""
+        lblOldOffsetZ.Text = ""
+        lblNewOffsetX.Text = ""
+        lblNewOffsetY.Text = ""
+        lblNewOffsetZ.Text = ""
+        chkUseZOffset.Checked = False
+        chkUseSoftIron.Checked = False
+        lblOldVariation.Text = ""
+        lblNewVariation.Text = ""
+        lblOldEllipse.Text = ""
+        lblEllipse.Text = ""
+        lblPitch.Text = ""
+        lblRoll.Text = ""
+        lblResults.Text = ""
+
+        lblTimedOutResults.Visible = False
+        lblLabelDiscardedMag.Visible = False
+        lblDiscardedMag.Visible = False
+        pubExtDiscardedMag = 0
+        lblLabelDiscardedTilt.Visible = False
+        lblDiscardedTilt.Visible = False
+        pubExtDiscardedTilt = 0
+
+        panResultsFrame.Visible = False
+        If btnRead.Enabled Then btnRead.Focus()
 
     End Sub
 
@@ -972,7 +1029,7 @@ Finished:
 
         If frmOldOffsetZr <> frmCurrentOffsetZ Then
             NewOffset = CInt(Trim(lblOldOffsetZ.Text))
-            pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset, "Error writing Mag Zr Offset", NewOffset)
+            pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset2, "Error writing Mag Zr Offset", NewOffset)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Z Offset", frmCurrentOffsetZ, lblOldOffsetZ.Text, Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished

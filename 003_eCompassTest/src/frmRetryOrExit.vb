@@ -49,7 +49,7 @@ Public Class frmRetryOrExit
         Me.Close()
     End Sub
 
-    Private Sub frmRetryOrExit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmRetryOrExit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = Application.ProductName
         pubRes = -1
     End Sub

@@ -77,7 +77,7 @@ Public Class frmSettingsLog
         '******** Procedure: frmSettingsLog_Deactivate
         '******** Purpose: Show form is not active.
         '********
-        pubMnuItem_SettingsLog.Checked = False
+        If Not IsNothing(pubMnuItem_SettingsLog) Then pubMnuItem_SettingsLog.Checked = False
     End Sub
 
     ''' <summary>

@@ -1354,6 +1354,13 @@ Public Class frmVRef
 
         If Not calCCDRateOn() Then Exit Sub
 
+        'Take the entries on the form
+        pubVRefReadings = Val(txtReadings.Text)
+        pubVRefUnitsPerDiv = Val(txtUnitsPerDiv.Text)
+        pubVRefUpdate = chkUpdate.Checked
+        pubVRefMaxTilt = Val(txtVRefMaxTilt.Text)
+        pubVRefMaxTiltCCD = utilAngle2CCD(pubVRefMaxTilt)
+
         'Start with no readings
         pubHIStop = False
         pubVRefCount = 0

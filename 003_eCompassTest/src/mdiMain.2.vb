@@ -276,10 +276,12 @@ Partial Public Class mdiMain
 
         ' Show raises each form's Load and creates its handle. The form is then hidden so it stays
         ' loaded without being seen.
+        frmLog.MdiParent = Me
         frmLog.Show()
         frmLog.Visible = False
 
         ' Loaded hidden, the same way as frmLog.
+        frmSettingsLog.MdiParent = Me
         frmSettingsLog.Show()
         frmSettingsLog.Visible = False
 

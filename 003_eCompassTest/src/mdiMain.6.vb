@@ -150,6 +150,7 @@ Partial Public Class mdiMain
 			frmSave.Focus()
 		Else
 			Cursor.Current = Cursors.WaitCursor
+			frmSave.MdiParent = Me
 			frmSave.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Save = mnuWindows.DropDownItems.Add("Save Compass Settings")
@@ -174,6 +175,7 @@ Partial Public Class mdiMain
 			frmConvert.Focus()
 		Else
 			Cursor.Current = Cursors.WaitCursor
+			frmConvert.MdiParent = Me
 			frmConvert.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Convert = mnuWindows.DropDownItems.Add("Encode/Decode Settings File")
@@ -245,6 +247,7 @@ Partial Public Class mdiMain
 			frmCustom.Focus()
 		Else
 			Cursor.Current = Cursors.WaitCursor
+			frmCustom.MdiParent = Me
 			frmCustom.Show()
 			mnuWindowsSep2.Visible = True
 			pubMnuItem_Custom = mnuWindows.DropDownItems.Add("Load Custom Settings")

@@ -83,6 +83,17 @@ Module modComm
         propGetAngles()
         pubUnits.AnglesX10 = pubCompass.GetAnglesX10()
         propGetUpdateRates()
+        ' Rates written as plain parameters (restore, custom settings) leave the event switches of
+        ' PutNmeaRate behind, so they are set again from the rates just read.
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_CCD, pubUnits.CCDRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_HDG, pubUnits.HDGRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_HDT, pubUnits.HDTRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_HTM, pubUnits.HTMRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_NCD, pubUnits.NCDRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_RCD, pubUnits.RCDRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_XDR, pubUnits.XDRRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_BIN, pubUnits.BINRate = 0)
+        pubCompass.SetEnableNmeaEvent(eNmeaType.QUERY_BNR, pubUnits.BNRRate = 0)
         pubVRefMaxTiltCCD = utilAngle2CCD(pubVRefMaxTilt)
         frmLog.comGetLog(True)
 

@@ -118,9 +118,8 @@ End Function
 '
 Public Sub fileIncExtFileSeries()
 
-	' FileLen raises an error when the progress file does not exist, and this routine has no
-	' handler. The series advances only once the current progress file holds data.
-	If FileLen(pubExtProgressFile) _
+	' The series advances only once the current progress file exists and holds data.
+	If My.Computer.FileSystem.FileExists(pubExtProgressFile) AndAlso FileLen(pubExtProgressFile) _
       > 0 Then
         ' The counter wraps from pubExtMaxFiles back to 1, so with a maximum of 5 it runs 1, 2, 3,
         ' 4, 5, 1.

@@ -1644,6 +1644,9 @@ Module modMain
         Else
             pubGPSDelay = DEFAULT_TIMEOUT
         End If
+        pubCompass.GPSPortNum = pubGPSPort
+        pubCompass.GPSbaud = pubBaudRates(pubGPSBaudIndex).Rate
+        pubCompass.WantGPSinput = pubGPSPort >= 0
 
         ' Wireless
         iniSection = "Wireless"
@@ -2697,7 +2700,7 @@ Module modMain
                 If pubRes Then
                     pubSendTiltRef = False
                 End If
-                utilPause(100, SPANTYPE.Seconds)
+                utilPause(100, SPANTYPE.Milliseconds)
                 ' The error exit waits until SendTiltRef has been reset and the pause is over.
                 If cerr = True Then Exit Function
             End If
@@ -2807,6 +2810,7 @@ Module modMain
         pubCompass.IgnoreCount = pubExtIgnoreCount
         pubExtReceiveTimer = Now
 
+        calReadOldValues(frmExternal, 16384, pubExternal2D = CALEXTERNAL_3D)
         calstate = pubCompass.StartCalibrate(pubExtCalMode)
         frmLog.comGetLog(True)
         pubMagCal = pubCompass.CalibObj
@@ -2816,44 +2820,57 @@ Module modMain
             Exit Sub
         End If
 
-        ' The unit's values before this run (read by the calibration's setup): Use Old writes them
-        ' back, and Use New writes only what differs from them.
-        With frmExternal
-            .frmOldOffsetX = CStr(pubMagCal.OldXoffset)
-            .frmOldOffsetY = CStr(pubMagCal.OldYoffset)
-            .frmOldOffsetZ = CStr(pubMagCal.OldZoffset)
-            .frmOldOffsetZr = CStr(pubMagCal.OldZrefOffset)
-            .frmOldUsrMagXGain = CStr(pubMagCal.OldXgain / 16384)
-            .frmOldUsrMagXyGain = CStr(pubMagCal.OldXYgain / 16384)
-            .frmOldUsrMagXzGain = CStr(pubMagCal.OldXZgain / 16384)
-            .frmOldUsrMagYGain = CStr(pubMagCal.OldYgain / 16384)
-            .frmOldUsrMagYxGain = CStr(pubMagCal.OldYXgain / 16384)
-            .frmOldUsrMagYzGain = CStr(pubMagCal.OldYZgain / 16384)
-            .frmOldUsrMagZGain = CStr(pubMagCal.OldZgain / 16384)
-            .frmOldUsrMagZxGain = CStr(pubMagCal.OldZXgain / 16384)
-            .frmOldUsrMagZyGain = CStr(pubMagCal.OldZYgain / 16384)
-            .frmOldDoSoftIron = CStr(pubMagCal.OldDoSoftIron)
-            .frmOld3DSoftIron = CStr(pubMagCal.Old3DSoftIron)
-            .frmCurrentOffsetX = .frmOldOffsetX
-            .frmCurrentOffsetY = .frmOldOffsetY
-            If pubExternal2D <> CALEXTERNAL_3D Then .frmCurrentOffsetZ = .frmOldOffsetZr Else .frmCurrentOffsetZ = .frmOldOffsetZ
-            .frmCurrentUsrMagXGain = .frmOldUsrMagXGain
-            .frmCurrentUsrMagXyGain = .frmOldUsrMagXyGain
-            .frmCurrentUsrMagXzGain = .frmOldUsrMagXzGain
-            .frmCurrentUsrMagYGain = .frmOldUsrMagYGain
-            .frmCurrentUsrMagYxGain = .frmOldUsrMagYxGain
-            .frmCurrentUsrMagYzGain = .frmOldUsrMagYzGain
-            .frmCurrentUsrMagZGain = .frmOldUsrMagZGain
-            .frmCurrentUsrMagZxGain = .frmOldUsrMagZxGain
-            .frmCurrentUsrMagZyGain = .frmOldUsrMagZyGain
-            .frmCurrentDoSoftIron = .frmOldDoSoftIron
-            .frmCurrent3DSoftIron = .frmOld3DSoftIron
-        End With
-
         AddHandler pubMagCal.raiseMagCalProgress, AddressOf frmExternal.LocalProgressHandler
         AddHandler pubMagCal.raiseMagCalResults, AddressOf frmExternal.LocalResultsHandler
         AddHandler pubMagCal.raiseMagCalProgress, AddressOf frmLog.CalibProgress
         frmExternal.btnSample.Enabled = True
+
+        ' The run goes on while the window handles its events, until it is finished or aborted. A
+        ' run that the calibration ended itself (too few samples, range too low, timeout) is
+        ' aborted here, which closes its files.
+        Do While Not pubExtFinishCalibResults And Not (pubCompass.CalibObj Is Nothing)
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        If pubCalibAbort And Not (pubCompass.CalibObj Is Nothing) Then calExternalStop(False)
+    End Sub
+
+    Public Sub calReadOldValues(ByVal TheForm As Object, ByVal GainUnit As Double, ByVal Is3D As Boolean)
+        ' Reads the unit's offsets, user gains and soft iron flags into the calibration form's
+        ' frmOld* and frmCurrent* values: Use Old writes them back, and Use New writes only what
+        ' differs from them. Gains are kept in units of GainUnit (16384 = 1.0).
+        Dim v As Long
+
+        comReadParam(eTNT_ID.ID_wMagXoffset, "Error reading Mag X Offset", v) : TheForm.frmOldOffsetX = CStr(v)
+        comReadParam(eTNT_ID.ID_wMagYoffset, "Error reading Mag Y Offset", v) : TheForm.frmOldOffsetY = CStr(v)
+        comReadParam(eTNT_ID.ID_wMagZoffset, "Error reading Mag Z Offset", v) : TheForm.frmOldOffsetZ = CStr(v)
+        comReadParam(eTNT_ID.ID_wMagZoffset2, "Error reading Mag Zr Offset", v) : TheForm.frmOldOffsetZr = CStr(v)
+        comReadParam(eTNT_ID.ID_wUsrXgain, "Error reading X Gain", v) : TheForm.frmOldUsrMagXGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrXYgain, "Error reading Xy Gain", v) : TheForm.frmOldUsrMagXyGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrXZgain, "Error reading Xz Gain", v) : TheForm.frmOldUsrMagXzGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrYgain, "Error reading Y Gain", v) : TheForm.frmOldUsrMagYGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrYXgain, "Error reading Yx Gain", v) : TheForm.frmOldUsrMagYxGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrYZgain, "Error reading Yz Gain", v) : TheForm.frmOldUsrMagYzGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrZgain, "Error reading Z Gain", v) : TheForm.frmOldUsrMagZGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrZXgain, "Error reading Zx Gain", v) : TheForm.frmOldUsrMagZxGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_wUsrZYgain, "Error reading Zy Gain", v) : TheForm.frmOldUsrMagZyGain = CStr(v / GainUnit)
+        comReadParam(eTNT_ID.ID_fDoSoftIron, "Error reading Do Soft Iron", v) : TheForm.frmOldDoSoftIron = CStr(v)
+        comReadParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error reading 3D Soft Iron", v) : TheForm.frmOld3DSoftIron = CStr(v)
+
+        TheForm.frmCurrentOffsetX = TheForm.frmOldOffsetX
+        TheForm.frmCurrentOffsetY = TheForm.frmOldOffsetY
+        If Is3D Then TheForm.frmCurrentOffsetZ = TheForm.frmOldOffsetZ Else TheForm.frmCurrentOffsetZ = TheForm.frmOldOffsetZr
+        TheForm.frmCurrentUsrMagXGain = TheForm.frmOldUsrMagXGain
+        TheForm.frmCurrentUsrMagXyGain = TheForm.frmOldUsrMagXyGain
+        TheForm.frmCurrentUsrMagXzGain = TheForm.frmOldUsrMagXzGain
+        TheForm.frmCurrentUsrMagYGain = TheForm.frmOldUsrMagYGain
+        TheForm.frmCurrentUsrMagYxGain = TheForm.frmOldUsrMagYxGain
+        TheForm.frmCurrentUsrMagYzGain = TheForm.frmOldUsrMagYzGain
+        TheForm.frmCurrentUsrMagZGain = TheForm.frmOldUsrMagZGain
+        TheForm.frmCurrentUsrMagZxGain = TheForm.frmOldUsrMagZxGain
+        TheForm.frmCurrentUsrMagZyGain = TheForm.frmOldUsrMagZyGain
+        TheForm.frmCurrentDoSoftIron = TheForm.frmOldDoSoftIron
+        TheForm.frmCurrent3DSoftIron = TheForm.frmOld3DSoftIron
     End Sub
 
     Public Sub calRemoveMagCalHandlers()

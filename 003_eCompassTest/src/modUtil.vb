@@ -103,8 +103,11 @@ Module modUtil
 
     ' Asks the user to retry the lost connection or exit. True means the port was reopened.
     Public Function utilRetryAfterDisconnect() As Boolean
+        Dim dialog As New frmRetryOrExit
+
         pubRes = 0
-        frmRetryOrExit.ShowDialog()
+        dialog.ShowDialog()
+        dialog.Dispose()
         Return pubRes <> 0
     End Function
 

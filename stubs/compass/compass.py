@@ -27,7 +27,8 @@ KINDS = {  # name, firmware rev, features, flags set at start
 DEFAULTS = {'ID_fRunStop': 1, 'ID_fDecimalHex': 1, 'ID_fAnglesInDegrees': 1, 'ID_fEnableMagZ': 1, 'ID_NotIMUmode': 1,
             'ID_cHTMrate': 8, 'ID_cCalCCDRate': 13, 'ID_cXDRcontentFlags': 31, 'ID_cBinFlags': 128, 'ID_cBNRflags': 128,
             'ID_cBaudIndex': 4, 'ID_cBaudIndexJ2': 4, 'ID_cTiltTC': 3, 'ID_cMagTC': 3, 'ID_wTiltHigh': 500, 'ID_wTiltMax': 800, 'ID_wMagAlarmLim': 100,
-            'ID_cOnBoardSampleCount': 5, 'ID_wInputMilliVoltGain': 1000, 'ID_wAmbientRef': 250}
+            'ID_cOnBoardSampleCount': 5, 'ID_wAxisOrient': 0x421, 'ID_wShakeMult': 16384,
+            'ID_wUsrXgain': 16384, 'ID_wUsrYgain': 16384, 'ID_wUsrZgain': 16384, 'ID_wInputMilliVoltGain': 1000, 'ID_wAmbientRef': 250}
 SENTENCES = ['HDG', 'HDT', 'XDR', 'HTM', 'CCD', 'NCD', 'RCD', 'BIN', 'BNR']
 FIELD = 5000.0          # total field in mag counts
 DIP = 60.0              # dip angle, degrees
@@ -372,12 +373,12 @@ class Unit:
             r = re.match(r'(\d*)([HT]?)$', rest)
             if not r:
                 return self.err(6)
-            n = int(r.group(1) or 1)
+            n = int(r.group(1) or '1', 16 if radix1 == 'H' else 10)
             if n > 20:
                 return self.err(2)
             if n < 1:
                 return self.err(8)
-            radix = r.group(2) or radix1 or ('T' if self.get('ID_fDecimalHex') else 'H')
+            radix = r.group(2) or (radix1 if not r.group(1) else '') or ('T' if self.get('ID_fDecimalHex') else 'H')
             vals = [self.fmt(t, self.mget(t, (a + i * size) & 0xFFFF, bit), radix) for i in range(n)]
             return frame(b'@', ','.join(vals))
         items = rest.split(',')
@@ -418,6 +419,10 @@ class Unit:
                 self.obc = dict(samples=[], ticks=0, last=None, due=now, status='R')
             elif not self.get('ID_fOnBoardMagCal'):
                 self.obc = None
+        if self.is_id('ID_fGyroCalibrateMode', t, a, bit) and self.get('ID_fOnBoardMagCal'):
+            # in onboard mode the calibrate-mode flag starts (1) or cancels (0) a calibration run
+            self.obc = dict(samples=[], ticks=0, last=None, due=now, status='R') if self.get(
+                'ID_fGyroCalibrateMode') else None
         if self.is_id('ID_fOnBoardTriggerSample', t, a, bit) and self.get('ID_fOnBoardTriggerSample'):
             self.put('ID_fOnBoardTriggerSample', 0)
             if self.obc is not None:
@@ -447,10 +452,12 @@ class Unit:
         m, quiet = s['mag'], self.get('ID_fOnBoardNoCALmsg')
         if o.pop('finish', False):
             self.obc = None
-            self.put('ID_fOnBoardMagCal', 0)
+            self.put('ID_fGyroCalibrateMode', 0)
             return self.cal_result(s, o['samples'])
         status = o.pop('status', None)
         if status is None:
+            if not self.get('ID_fGyroCalibrateMode'):
+                return b''      # onboard mode on, but no calibration started: nothing to sample
             take = False
             if self.get('ID_fOnBoardIsMultiStep'):
                 take = o.pop('trigger', False)
@@ -458,7 +465,7 @@ class Unit:
                 o['ticks'] += 1
                 take = o['ticks'] >= max(1, self.get('ID_cOnBoardSampleCount'))
             else:
-                take = o['last'] is None or abs((s['hdg'] - o['last'] + 180) % 360 - 180) >= 15
+                take = o['last'] is None or abs((s['hdg'] - o['last'] + 180) % 360 - 180) >= 3
             if not take:
                 return b''
             if not 1024 <= s['total'] <= 16639:
@@ -624,6 +631,7 @@ def main():
     signal.signal(signal.SIGTERM, lambda *a: sys.exit(0))
     signal.signal(signal.SIGHUP, lambda *a: unit.raise_flag(64))
     signal.signal(signal.SIGUSR1, lambda *a: ports[0].write(unit.sentence('HTM')[:-4] + b'ZZ\r\n'))
+    signal.signal(signal.SIGUSR2, lambda *a: ports[-1].write(gps_sentence(unit)[:-4] + b'ZZ\r\n'))
     print('compass %s (%s) on %s -> %s%s' % (unit.name, args.kind, ports[0].link, ports[0].name,
           ', GPS on %s' % ports[1].link if len(ports) > 1 else ''), file=sys.stderr, flush=True)
     line, gps_due = b'', 0.0
