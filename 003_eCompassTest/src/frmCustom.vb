@@ -354,6 +354,7 @@ Public Class frmCustom
                 mainReportError("One or more settings were not written because they are invalid or write protected.", "See the Settings Log for details.", 5)
             End If
         End If
+        DoCustomSettings = True
 
 ' Reached after an empty file, a cancel or a full pass. pubCancel is always cleared here so the
 ' next load starts clean.

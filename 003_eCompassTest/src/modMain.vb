@@ -2075,6 +2075,7 @@ Module modMain
             mdiMain.tsbRecord.Enabled = unitAttached And Not pubCDOnly
 
             mdiMain.mnuToolsOptions.Enabled = Not pubCDOnly
+            mdiMain.mnuToolsZip.Enabled = Not pubCDOnly
 
             mdiMain.mnuToolsSaveSettings.Visible = unitAttached And Not pubCDOnly
             mdiMain.mnuToolsSaveSettings.Enabled = unitAttached And Not pubCDOnly
@@ -2196,7 +2197,6 @@ Module modMain
 
             mdiMain.mnuToolsCustomlSettings.Enabled = Not pubCnmea.IsIMUmode And pubSpecial
 
-            ' Zip is set only here, not in mainEnableDisableForUnit.
             mdiMain.mnuToolsZip.Enabled = Not pubCnmea.IsIMUmode And Not pubCDOnly
 
             pubRestoreFileSpec = APPDATA_PATH & pubUnits.SerialNum & " Restore Settings.bin"
