@@ -47,7 +47,7 @@ Partial Public Class mdiMain
         ' item is added, so the item list holds one entry per form.
         If (pubForms And 16) = 16 Then
             frmCompass.Show()
-            frmCompass.Focus()
+            frmCompass.Activate()
         Else
             ' The wait cursor covers the first Show, while the form loads.
             Cursor.Current = Cursors.WaitCursor
@@ -76,7 +76,7 @@ Partial Public Class mdiMain
 
         If (pubForms And 32) = 32 Then
             frmNMEA.Show()
-            frmNMEA.Focus()
+            frmNMEA.Activate()
         Else
             Cursor.Current = Cursors.WaitCursor
             frmNMEA.MdiParent = Me
@@ -98,7 +98,7 @@ Partial Public Class mdiMain
 
         If (pubForms And 64) = 64 Then
             frmBIN.Show()
-            frmBIN.Focus()
+            frmBIN.Activate()
         Else
             Cursor.Current = Cursors.WaitCursor
             frmBIN.MdiParent = Me

@@ -241,7 +241,7 @@ Partial Public Class mdiMain
         ' agree.
         If (pubForms And FORM_BNR) = FORM_BNR Then
             frmBNR.Show()
-            frmBNR.Focus()
+            frmBNR.Activate()
         Else
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             frmBNR.MdiParent = Me

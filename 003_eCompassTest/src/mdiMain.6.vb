@@ -314,7 +314,7 @@ Partial Public Class mdiMain
 
 		If (pubForms And FORM_IMU) = FORM_IMU Then
 			frmIMU.Show()
-			frmIMU.Focus()
+			frmIMU.Activate()
 		Else
 			Windows.Forms.Cursor.Current = Cursors.WaitCursor
 			' Like the remote calibration window, this window is made an MDI child before Show.
