@@ -11,47 +11,6 @@ Public Class CalibrationTests
         P = fixture
     End Sub
 
-    ' Restarts the stand-in as another unit and connects the program to it again.
-    Private Sub Unit(kind As String, ParamArray options() As String)
-        P.StartStandIn(kind, options)
-        P.OnUi(Sub()
-                   pubCompass.NmeaObj.setCommHandle(pubCompass.CommPort, pubCompass.CommBaud)
-                   comInit(False, True)
-                   mainEnableDisableForUnit()
-               End Sub)
-    End Sub
-
-    Private Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 20000)
-        Dim limit As Date = Now.AddMilliseconds(ms)
-        Do Until P.OnUi(cond)
-            If Now > limit Then Assert.True(False, "timed out")
-            Thread.Sleep(100)
-        Loop
-    End Sub
-
-    Private Function Param(id As eTNT_ID) As Long
-        Dim v As Long
-        Assert.True(P.OnUi(Function() comReadParam(id, "", v)))
-        Return v
-    End Function
-
-    ' Runs a on the UI thread without waiting for it, gives the message box it shows the answer and returns its text.
-    Private Function Answer(a As Action, reply As DialogResult) As String
-        Dim text As String = Nothing
-        P.Main.BeginInvoke(a)
-        Until(Function()
-                  For Each f As Form In Application.OpenForms
-                      If f.GetType().Name = "MessageBoxForm" Then
-                          text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                          f.DialogResult = reply
-                          Return True
-                      End If
-                  Next
-                  Return False
-              End Function)
-        Return text
-    End Function
-
     ' Closes the windows a failed test left open, answering Yes to what closing them asks.
     Private Sub CloseAll()
         P.Main.BeginInvoke(New Action(Sub()
@@ -70,12 +29,6 @@ Public Class CalibrationTests
         Loop
     End Sub
 
-    Private ReadOnly Property Win As Global.eCompassTest.My.MyProject.MyForms
-        Get
-            Return Global.eCompassTest.My.MyProject.Forms
-        End Get
-    End Property
-
     ' A recorded 2D calibration data file (the CalData format MagCal writes): a level turn of a unit whose
     ' hard iron is (100, -50).
     Private Function DataFile() As String
@@ -93,36 +46,36 @@ Public Class CalibrationTests
 
     <Fact>
     Public Sub VRefReadDataAveragesTheVerticalFieldAndApplyAndClearWriteIt()
-        Unit("gyro", "--pitch 1", "--roll 1", "--set ID_cCalCCDRate=15")
+        P.Unit("gyro", "--pitch 1", "--roll 1", "--set ID_cCalCCDRate=15")
         Try
             P.OnUi(Sub() P.Main.mnuToolsVRef.PerformClick())
-            Dim f As frmVRef = P.OnUi(Function() Win.frmVRef)
+            Dim f As frmVRef = P.OnUi(Function() P.Win.frmVRef)
             P.OnUi(Sub() f.txtReadings.Text = "20")
             P.OnUi(Sub() f.btnReadData.PerformClick())
-            Until(Function() f.btnReadData.Text = "&Read Data" AndAlso f.btnApply.Enabled)
+            P.Until(Function() f.btnReadData.Text = "&Read Data" AndAlso f.btnApply.Enabled)
             ' The unit's vertical field is 4330 plus its own Z hard iron of 90.
             Dim v As Long = CLng(P.OnUi(Function() f.txtVRef.Text))
             Assert.InRange(v, 4380L, 4460L)
             Assert.Equal("20", P.OnUi(Function() f.lblVRefReadings.Text))
             P.OnUi(Sub() f.btnApply.PerformClick())
-            Assert.Equal(v, Param(eTNT_ID.ID_wMagZreference))
-            Assert.Equal("Are you sure that you want to clear the V Reference?", Answer(Sub() f.btnClear.PerformClick(), DialogResult.Yes))
-            Until(Function() Not f.btnClear.Enabled)
-            Assert.Equal(32767L, Param(eTNT_ID.ID_wMagZreference))
+            Assert.Equal(v, P.Param(eTNT_ID.ID_wMagZreference))
+            Assert.Equal("Are you sure that you want to clear the V Reference?", P.Answer(Sub() f.btnClear.PerformClick(), DialogResult.Yes))
+            P.Until(Function() Not f.btnClear.Enabled)
+            Assert.Equal(32767L, P.Param(eTNT_ID.ID_wMagZreference))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     <Fact>
     Public Sub External2DRunWritesTheOffsetsAndGainsMagCalComputedAndUseOldPutsThemBack()
-        Unit("gyro", "--pitch 1", "--roll 1", "--turn 60", "--set ID_cCalCCDRate=15")
+        P.Unit("gyro", "--pitch 1", "--roll 1", "--turn 60", "--set ID_cCalCCDRate=15")
         Dim threshold As Double = P.OnUi(Function() pubExtGainThreshold)
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Dim f As frmExternal = P.OnUi(Function() Win.frmExternal)
+            Dim f As frmExternal = P.OnUi(Function() P.Win.frmExternal)
             Dim data As String = P.OnUi(Function()
                                             f.optGeo3D.Checked = True
                                             f.optGeo2D.Checked = True
@@ -131,7 +84,7 @@ Public Class CalibrationTests
                                             Return pubExtDataFile
                                         End Function)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            Until(Function() f.panResultsFrame.Visible, 40000)
+            P.Until(Function() f.panResultsFrame.Visible, 40000)
             ' The stand-in's hard iron is (180, -120).
             Dim x As Long = CLng(P.OnUi(Function() f.lblNewOffsetX.Text))
             Dim y As Long = CLng(P.OnUi(Function() f.lblNewOffsetY.Text))
@@ -145,52 +98,52 @@ Public Class CalibrationTests
                        f.chkUseSoftIron.Checked = True
                    End Sub)
             P.Main.BeginInvoke(New Action(Sub() f.btnUseNew.PerformClick()))
-            Until(Function() Win.frmGains.Visible)
-            P.OnUi(Sub() Win.frmGains.btnYes.PerformClick())
-            Until(Function() f.lblResults.Text = "New offsets have been saved")
-            Assert.Equal(x, Param(eTNT_ID.ID_wMagXoffset))
-            Assert.Equal(y, Param(eTNT_ID.ID_wMagYoffset))
-            Assert.Equal(CLng(P.OnUi(Function() pubExtCompensationData.UsrXGain)), Param(eTNT_ID.ID_wUsrXgain))
-            Assert.Equal(1L, Param(eTNT_ID.ID_fDoSoftIron))
+            P.Until(Function() P.Win.frmGains.Visible)
+            P.OnUi(Sub() P.Win.frmGains.btnYes.PerformClick())
+            P.Until(Function() f.lblResults.Text = "New offsets have been saved")
+            Assert.Equal(x, P.Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(y, P.Param(eTNT_ID.ID_wMagYoffset))
+            Assert.Equal(CLng(P.OnUi(Function() pubExtCompensationData.UsrXGain)), P.Param(eTNT_ID.ID_wUsrXgain))
+            Assert.Equal(1L, P.Param(eTNT_ID.ID_fDoSoftIron))
 
             P.OnUi(Sub() f.btnUseOld.PerformClick())
-            Assert.Equal(0L, Param(eTNT_ID.ID_wMagXoffset))
-            Assert.Equal(0L, Param(eTNT_ID.ID_wMagYoffset))
-            Assert.Equal(16384L, Param(eTNT_ID.ID_wUsrXgain))
-            Assert.Equal(0L, Param(eTNT_ID.ID_fDoSoftIron))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagYoffset))
+            Assert.Equal(16384L, P.Param(eTNT_ID.ID_wUsrXgain))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_fDoSoftIron))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()
             P.OnUi(Sub() pubExtGainThreshold = threshold)
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     <Fact>
     Public Sub External2DWithVRefByDegreesStopsAfterOneTurnAndWritesTheZrOffset()
-        Unit("gyro", "--pitch 1", "--roll 1", "--turn 60", "--set ID_cCalCCDRate=15", "--set ID_wMagZreference=4330")
+        P.Unit("gyro", "--pitch 1", "--roll 1", "--turn 60", "--set ID_cCalCCDRate=15", "--set ID_wMagZreference=4330")
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Dim f As frmExternal = P.OnUi(Function() Win.frmExternal)
+            Dim f As frmExternal = P.OnUi(Function() P.Win.frmExternal)
             P.OnUi(Sub()
                        f.optGeo2D.Checked = True
                        f.optGeo2DVRef.Checked = True
                        f.optColContinuousAngle.Checked = True
                    End Sub)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            Until(Function() f.panResultsFrame.Visible, 40000)
+            P.Until(Function() f.panResultsFrame.Visible, 40000)
             ' One turn with a sample every 2 degrees or more; the unit's vertical field is 90 above the reference.
             Assert.InRange(P.OnUi(Function() pubMagCal.NumVectors), 100, 185)
             Dim zr As Long = CLng(P.OnUi(Function() f.lblNewOffsetZ.Text))
             Assert.InRange(zr, 75L, 105L)
             P.OnUi(Sub() f.btnUseNew.PerformClick())
-            Assert.Equal(zr, Param(eTNT_ID.ID_wMagZoffset2))
+            Assert.Equal(zr, P.Param(eTNT_ID.ID_wMagZoffset2))
             P.OnUi(Sub() f.btnUseOld.PerformClick())
-            Assert.Equal(0L, Param(eTNT_ID.ID_wMagZoffset2))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagZoffset2))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
@@ -200,7 +153,7 @@ Public Class CalibrationTests
         P.OnUi(Sub() pubSpecial = True)
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Dim f As frmExternal = P.OnUi(Function() Win.frmExternal)
+            Dim f As frmExternal = P.OnUi(Function() P.Win.frmExternal)
             P.OnUi(Sub()
                        f.optGeo2DFile.Checked = True
                        f.txtFile.Text = data
@@ -211,8 +164,8 @@ Public Class CalibrationTests
             Assert.InRange(x, 97L, 103L)
             Assert.InRange(y, -53L, -47L)
             P.OnUi(Sub() f.btnUseNew.PerformClick())
-            Assert.Equal(x, Param(eTNT_ID.ID_wMagXoffset))
-            Assert.Equal(y, Param(eTNT_ID.ID_wMagYoffset))
+            Assert.Equal(x, P.Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(y, P.Param(eTNT_ID.ID_wMagYoffset))
             P.OnUi(Sub()
                        f.optGeo2D.Checked = True
                        f.Close()
@@ -220,73 +173,73 @@ Public Class CalibrationTests
         Finally
             CloseAll()
             P.OnUi(Sub() pubSpecial = False)
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     <Fact>
     Public Sub OnboardMultiStepCalibrationIsDrivenByCalSentencesAndUseNewWritesTheOffsets()
-        Unit("av", "--set ID_fOnBoardMagCal=1", "--turn 60", "--set ID_cCalCCDRate=15")
+        P.Unit("av", "--set ID_fOnBoardMagCal=1", "--turn 60", "--set ID_cCalCCDRate=15")
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Dim f As frmOnboard = P.OnUi(Function() Win.frmOnboard)
+            Dim f As frmOnboard = P.OnUi(Function() P.Win.frmOnboard)
             P.OnUi(Sub()
                        f.optColMultiStep.PerformClick()
                        f.btnApply.PerformClick()
                    End Sub)
-            Assert.Equal(1L, Param(eTNT_ID.ID_fOnBoardIsMultiStep))
+            Assert.Equal(1L, P.Param(eTNT_ID.ID_fOnBoardIsMultiStep))
             P.OnUi(Sub() f.btnStart.PerformClick())
             For i As Integer = 1 To 7
                 P.OnUi(Sub() f.btnSample.PerformClick())
-                Until(Function() f.lblSaved.Text = CStr(i))
+                P.Until(Function() f.lblSaved.Text = CStr(i))
                 Thread.Sleep(200)
             Next
             P.OnUi(Sub() f.btnFinish.PerformClick())
-            Until(Function() f.lblResults.Text = "Recommend use NEW offsets")
+            P.Until(Function() f.lblResults.Text = "Recommend use NEW offsets")
             Assert.Equal("180", P.OnUi(Function() f.lblNewOffsetX.Text))
             Assert.Equal("-120", P.OnUi(Function() f.lblNewOffsetY.Text))
             P.OnUi(Sub() f.btnUseOld.PerformClick())
-            Assert.Equal(0L, Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagXoffset))
             P.OnUi(Sub() f.btnUseNew.PerformClick())
-            Assert.Equal(180L, Param(eTNT_ID.ID_wMagXoffset))
-            Assert.Equal(-120L, Param(eTNT_ID.ID_wMagYoffset))
+            Assert.Equal(180L, P.Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(-120L, P.Param(eTNT_ID.ID_wMagYoffset))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     ' The switch dialog writes the unit's calibration mode and opens the other calibration window.
     Private Sub Switch(start As Action, toExternal As Boolean)
         P.Main.BeginInvoke(start)
-        Until(Function() Win.frmSwitch.Visible)
+        P.Until(Function() P.Win.frmSwitch.Visible)
         P.OnUi(Sub()
-                   If toExternal Then Win.frmSwitch.optCalExternal.PerformClick() Else Win.frmSwitch.optCalOnboard.PerformClick()
-                   Win.frmSwitch.btnApply.PerformClick()
+                   If toExternal Then P.Win.frmSwitch.optCalExternal.PerformClick() Else P.Win.frmSwitch.optCalOnboard.PerformClick()
+                   P.Win.frmSwitch.btnApply.PerformClick()
                End Sub)
-        Until(Function() Not Win.frmSwitch.Visible)
+        P.Until(Function() Not P.Win.frmSwitch.Visible)
     End Sub
 
     <Fact>
     Public Sub SwitchMovesTheUnitBetweenOnboardAndExternalCalibration()
-        Unit("gyro", "--set ID_fOnBoardMagCal=1")
+        P.Unit("gyro", "--set ID_fOnBoardMagCal=1")
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Switch(Sub() Win.frmOnboard.btnSwitch.PerformClick(), True)
-            Until(Function() (pubForms And (FORM_ONBOARD Or FORM_EXTERNAL)) = FORM_EXTERNAL)
-            Assert.Equal(0L, Param(eTNT_ID.ID_fOnBoardMagCal))
-            Switch(Sub() Win.frmExternal.btnSwitch.PerformClick(), False)
-            Until(Function() (pubForms And (FORM_ONBOARD Or FORM_EXTERNAL)) = FORM_ONBOARD)
-            Assert.Equal(1L, Param(eTNT_ID.ID_fOnBoardMagCal))
-            P.OnUi(Sub() Win.frmOnboard.Close())
+            Switch(Sub() P.Win.frmOnboard.btnSwitch.PerformClick(), True)
+            P.Until(Function() (pubForms And (FORM_ONBOARD Or FORM_EXTERNAL)) = FORM_EXTERNAL)
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_fOnBoardMagCal))
+            Switch(Sub() P.Win.frmExternal.btnSwitch.PerformClick(), False)
+            P.Until(Function() (pubForms And (FORM_ONBOARD Or FORM_EXTERNAL)) = FORM_ONBOARD)
+            Assert.Equal(1L, P.Param(eTNT_ID.ID_fOnBoardMagCal))
+            P.OnUi(Sub() P.Win.frmOnboard.Close())
             Switch(Sub() P.Main.mnuToolsVRef.PerformClick(), True)
-            Until(Function() (pubForms And FORM_VREF) <> 0)
-            Assert.Equal(0L, Param(eTNT_ID.ID_fOnBoardMagCal))
-            P.OnUi(Sub() Win.frmVRef.Close())
+            P.Until(Function() (pubForms And FORM_VREF) <> 0)
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_fOnBoardMagCal))
+            P.OnUi(Sub() P.Win.frmVRef.Close())
         Finally
             CloseAll()
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
@@ -298,10 +251,10 @@ Public Class CalibrationTests
                    P.Main.mnuToolsResetMag.PerformClick()
                End Sub)
         Assert.Equal("You must now perform a magnetic calibration on this unit!",
-                     Answer(Sub() Win.frmResetMagCal.btnOK.PerformClick(), DialogResult.OK))
-        Until(Function() (pubForms And FORM_RESETMAGCAL) = 0)
-        Assert.Equal(0L, Param(eTNT_ID.ID_wMagXoffset))
-        Assert.Equal(16384L, Param(eTNT_ID.ID_wUsrXgain))
+                     P.Answer(Sub() P.Win.frmResetMagCal.btnOK.PerformClick(), DialogResult.OK))
+        P.Until(Function() (pubForms And FORM_RESETMAGCAL) = 0)
+        Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagXoffset))
+        Assert.Equal(16384L, P.Param(eTNT_ID.ID_wUsrXgain))
     End Sub
 
     <Fact>
@@ -317,7 +270,7 @@ Public Class CalibrationTests
                        pubExternal2D = CALEXTERNAL_2D
                        P.Main.mnuToolsRemoteMagCal.PerformClick()
                    End Sub)
-            Dim f As frmRemoteMagCal = P.OnUi(Function() Win.frmRemoteMagCal)
+            Dim f As frmRemoteMagCal = P.OnUi(Function() P.Win.frmRemoteMagCal)
             P.OnUi(Sub()
                        f.txtFile.Text = data
                        f.btnRead.PerformClick()
@@ -325,9 +278,9 @@ Public Class CalibrationTests
             Dim x As Long = CLng(P.OnUi(Function() f.lblNewOffsetX.Text))
             Assert.InRange(x, 97L, 103L)
             P.OnUi(Sub() f.btnUseNew.PerformClick())
-            Assert.Equal(x, Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(x, P.Param(eTNT_ID.ID_wMagXoffset))
             P.OnUi(Sub() f.btnUseOld.PerformClick())
-            Assert.Equal(0L, Param(eTNT_ID.ID_wMagXoffset))
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_wMagXoffset))
             P.OnUi(Sub() f.btnRestart.PerformClick())
             Assert.False(P.OnUi(Function() f.panResultsFrame.Visible))
             P.OnUi(Sub() f.Close())
@@ -337,16 +290,16 @@ Public Class CalibrationTests
                        pubUsingWireless = False
                        pubCompass.UsingFreeWave = False
                    End Sub)
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     <Fact>
     Public Sub LosingTheCompassDuringACalibrationOffersRetryWhichReopensThePort()
-        Unit("gyro", "--set ID_cCalCCDRate=15")
+        P.Unit("gyro", "--set ID_cCalCCDRate=15")
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
-            Dim f As frmExternal = P.OnUi(Function() Win.frmExternal)
+            Dim f As frmExternal = P.OnUi(Function() P.Win.frmExternal)
             P.OnUi(Sub()
                        f.optGeo3D.Checked = True
                        f.optGeo2D.Checked = True
@@ -354,20 +307,20 @@ Public Class CalibrationTests
                        pubExtTimeReadings = 5000
                    End Sub)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            Until(Function() pubExtStartedToReceiveData)
+            P.Until(Function() pubExtStartedToReceiveData)
             P.StopStandIn()
-            Until(Function() pubCompass.NmeaObj.NmeaSts >= eNmeaSts.NMEA_THREAD_INITING)
+            P.Until(Function() pubCompass.NmeaObj.NmeaSts >= eNmeaSts.NMEA_THREAD_INITING)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            Until(Function() Application.OpenForms.OfType(Of frmRetryOrExit)().Any(Function(d) d.Visible))
+            P.Until(Function() Application.OpenForms.OfType(Of frmRetryOrExit)().Any(Function(d) d.Visible))
             P.StartStandIn("gyro")
             P.OnUi(Sub() Application.OpenForms.OfType(Of frmRetryOrExit)().First().btnRetry.PerformClick())
-            Until(Function() f.lblStatus.Text = "Magnetic Calibration Cancelled")
+            P.Until(Function() f.lblStatus.Text = "Magnetic Calibration Cancelled")
             Assert.True(P.OnUi(Function() pubCompass.CalibObj Is Nothing))
-            Assert.Equal(12345L, Param(eTNT_ID.ID_wUnitSerialNum))
+            Assert.Equal(12345L, P.Param(eTNT_ID.ID_wUnitSerialNum))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 End Class

@@ -11,29 +11,15 @@ Public Class ConnectionTests
         P = fixture
     End Sub
 
-    Private Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 15000)
-        Dim limit As Date = Now.AddMilliseconds(ms)
-        Do Until P.OnUi(cond)
-            If Now > limit Then Assert.True(False, "timed out")
-            Thread.Sleep(100)
-        Loop
-    End Sub
-
-    Private ReadOnly Property Win As Global.eCompassTest.My.MyProject.MyForms
-        Get
-            Return Global.eCompassTest.My.MyProject.Forms
-        End Get
-    End Property
-
     ' Tools > Connect to Compass: sets up the dialog with choose, then OK, as a user does.
     Private Sub Connect(choose As Action(Of frmIntro))
         P.Main.BeginInvoke(New Action(Sub() P.Main.mnuToolsConnect.PerformClick()))
-        Until(Function() Win.frmIntro.Visible)
+        P.Until(Function() P.Win.frmIntro.Visible)
         P.OnUi(Sub()
-                   choose(Win.frmIntro)
-                   Win.frmIntro.btnOK.PerformClick()
+                   choose(P.Win.frmIntro)
+                   P.Win.frmIntro.btnOK.PerformClick()
                End Sub)
-        Until(Function() Not Win.frmIntro.Visible, 30000)
+        P.Until(Function() Not P.Win.frmIntro.Visible, 30000)
     End Sub
 
     Private Function SavedSetting(name As String) As String
@@ -53,7 +39,7 @@ Public Class ConnectionTests
     Public Sub ConnectDialogConnectsAtTheChosenBaudAndSavesPortAndBaud()
         Try
             Connect(Sub(f) f.cboBaudRate.SelectedIndex = 2)
-            Until(Function() P.Main.panBaudRate.Text = "Baud Rate:  9600")
+            P.Until(Function() P.Main.panBaudRate.Text = "Baud Rate:  9600")
             Assert.Equal(CStr(P.Port), SavedSetting("Port"))
             Assert.Equal("2", SavedSetting("BaudIndex"))
             Assert.StartsWith("Compass ID:  TNT1600", P.OnUi(Function() P.Main.panCompassID.Text))
@@ -67,7 +53,7 @@ Public Class ConnectionTests
         P.StartStandIn("gyro", "--radio")
         Try
             Connect(Sub(f) f.optWireless.Checked = True)
-            Until(Function() P.Main.panBaudRate.Text = "WIRELESS")
+            P.Until(Function() P.Main.panBaudRate.Text = "WIRELESS")
             Assert.Equal("1", P.OnUi(Function() fileGetINIEntry("Wireless", "UsingWireless")))
             Assert.Equal("Unit ID:  12345", P.OnUi(Function() P.Main.panUnitID.Text))
         Finally
@@ -80,7 +66,7 @@ Public Class ConnectionTests
     <Fact>
     Public Sub ResetEcompassResetsTheUnitAndReportsIt()
         P.OnUi(Sub() P.Main.mnuToolsReset.PerformClick())
-        Until(Function() P.Main.lblMessage.Text.Contains("Reset detected on unit"))
+        P.Until(Function() P.Main.lblMessage.Text.Contains("Reset detected on unit"))
         P.OnUi(Sub() P.Main.SetMessage(False, ""))
     End Sub
 
@@ -100,14 +86,14 @@ Public Class ConnectionTests
                        P.Main.timGPS.Interval = pubGPSDelay
                        P.Main.timGPS.Enabled = True
                    End Sub)
-            Until(Function() P.Main.panGPS.Text = "GPS Status:  ON")
+            P.Until(Function() P.Main.panGPS.Text = "GPS Status:  ON")
             Dim pgrep As New ProcessStartInfo("pgrep", "-f ""compass.py --port " & P.Port & " .*--gps " & gps & """")
             pgrep.UseShellExecute = False
             pgrep.RedirectStandardOutput = True
             Dim pid As String = Process.Start(pgrep).StandardOutput.ReadLine()
             Process.Start("kill", "-USR2 " & pid).WaitForExit()
-            Until(Function() P.Main.panGPS.Text = "GPS Status:  LOST")
-            Until(Function() P.Main.panGPS.Text = "GPS Status:  ON")
+            P.Until(Function() P.Main.panGPS.Text = "GPS Status:  LOST")
+            P.Until(Function() P.Main.panGPS.Text = "GPS Status:  ON")
         Finally
             P.OnUi(Sub()
                        P.Main.timGPS.Enabled = False
@@ -127,14 +113,14 @@ Public Class ConnectionTests
     <Fact>
     Public Sub AboutShowsTitleVersionsAndCompassId()
         P.Main.BeginInvoke(New Action(Sub() P.Main.mnuHelpAbout.PerformClick()))
-        Until(Function() Win.frmAbout.Visible)
+        P.Until(Function() P.Win.frmAbout.Visible)
         Dim dll As FileVersionInfo = FileVersionInfo.GetVersionInfo(GetType(CompassCom).Assembly.Location)
-        Assert.Equal("eCompassTest", P.OnUi(Function() Win.frmAbout.lblProductName.Text))
-        Assert.Equal("1.00", P.OnUi(Function() Win.frmAbout.lblVersion.Text))
-        Assert.Equal(dll.FileMajorPart & "." & dll.FileMinorPart.ToString("00"), P.OnUi(Function() Win.frmAbout.lblDLLVersion.Text))
-        Assert.Equal(P.OnUi(Function() pubUnits.IDString), P.OnUi(Function() Win.frmAbout.lblCompassID.Text))
-        P.OnUi(Sub() Win.frmAbout.btnOK.PerformClick())
-        Until(Function() Not Win.frmAbout.Visible)
+        Assert.Equal("eCompassTest", P.OnUi(Function() P.Win.frmAbout.lblProductName.Text))
+        Assert.Equal("1.00", P.OnUi(Function() P.Win.frmAbout.lblVersion.Text))
+        Assert.Equal(dll.FileMajorPart & "." & dll.FileMinorPart.ToString("00"), P.OnUi(Function() P.Win.frmAbout.lblDLLVersion.Text))
+        Assert.Equal(P.OnUi(Function() pubUnits.IDString), P.OnUi(Function() P.Win.frmAbout.lblCompassID.Text))
+        P.OnUi(Sub() P.Win.frmAbout.btnOK.PerformClick())
+        P.Until(Function() Not P.Win.frmAbout.Visible)
     End Sub
 
     <Fact>

@@ -11,52 +11,22 @@ Public Class LiveWindowTests
         P = fixture
     End Sub
 
-    ' Restarts the stand-in as another unit and connects the program to it again.
-    Private Sub Unit(kind As String, ParamArray options() As String)
-        P.StartStandIn(kind, options)
-        P.OnUi(Sub()
-                   pubCompass.NmeaObj.setCommHandle(pubCompass.CommPort, pubCompass.CommBaud)
-                   comInit(False, True)
-                   mainEnableDisableForUnit()
-               End Sub)
-    End Sub
-
-    Private Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 15000)
-        Dim limit As Date = Now.AddMilliseconds(ms)
-        Do Until P.OnUi(cond)
-            If Now > limit Then Assert.True(False, "timed out")
-            Thread.Sleep(100)
-        Loop
-    End Sub
-
-    Private Function Param(id As eTNT_ID) As Long
-        Dim v As Long
-        Assert.True(P.OnUi(Function() comReadParam(id, "", v)))
-        Return v
-    End Function
-
     ' Raises a control's protected On<name> (Click, LostFocus, Shown) as a user's action does.
     Private Sub Raise(c As Control, name As String)
         P.OnUi(Sub() c.GetType().GetMethod("On" & name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing,
                                          New Type() {GetType(EventArgs)}, Nothing).Invoke(c, New Object() {EventArgs.Empty}))
     End Sub
 
-    Private ReadOnly Property Win As Global.eCompassTest.My.MyProject.MyForms
-        Get
-            Return Global.eCompassTest.My.MyProject.Forms
-        End Get
-    End Property
-
     <Fact>
     Public Sub AttitudeDisplayQueriesHtmWhenTheRateIsOffAndShowsItsStatus()
         P.OnUi(Sub() comWriteRate(eNmeaType.QUERY_HTM, "", 0))
         Try
             P.OnUi(Sub() P.Main.mnuViewAttitude.PerformClick())
-            Dim f As frmCompass = P.OnUi(Function() Win.frmCompass)
+            Dim f As frmCompass = P.OnUi(Function() P.Win.frmCompass)
             Assert.True(P.OnUi(Function() f.timQuery.Enabled))
-            Until(Function() f.lblHeading.Text <> "")
+            P.Until(Function() f.lblHeading.Text <> "")
             Dim first As String = P.OnUi(Function() f.lblHeading.Text)
-            Until(Function() f.lblHeading.Text <> first)
+            P.Until(Function() f.lblHeading.Text <> first)
             P.OnUi(Sub() f.timQuery.Enabled = False)
             Thread.Sleep(300)
             Dim heading As Single = P.OnUi(Function() CSng(f.lblHeading.Text))
@@ -81,7 +51,7 @@ Public Class LiveWindowTests
         P.OnUi(Sub() comWriteRate(eNmeaType.QUERY_HTM, "", 0))
         Try
             P.OnUi(Sub() P.Main.mnuViewNMEA.PerformClick())
-            Dim f As frmNMEA = P.OnUi(Function() Win.frmNMEA)
+            Dim f As frmNMEA = P.OnUi(Function() P.Win.frmNMEA)
             Dim panels = {Tuple.Create(f.btnHDG, f.lblHDGDeviation), Tuple.Create(f.btnHDT, f.lblHDTHeading),
                           Tuple.Create(f.btnXDR, f.lblXDRPitch), Tuple.Create(f.btnHTM, f.lblHTMHeading),
                           Tuple.Create(f.btnRCD, f.lblRCDTiltAp), Tuple.Create(f.btnCCD, f.lblCCDMagX),
@@ -89,7 +59,7 @@ Public Class LiveWindowTests
             For Each panel In panels
                 P.OnUi(Sub() panel.Item2.Text = "")
                 P.OnUi(Sub() panel.Item1.PerformClick())
-                Until(Function() panel.Item2.Text <> "", 3000)
+                P.Until(Function() panel.Item2.Text <> "", 3000)
             Next
             P.OnUi(Sub() f.Close())
         Finally
@@ -100,33 +70,33 @@ Public Class LiveWindowTests
     <Fact>
     Public Sub BinApplyWritesAndLogsTheFlagQueryShowsItAndDegreesConvert()
         P.OnUi(Sub() P.Main.mnuViewBIN.PerformClick())
-        Dim f As frmBIN = P.OnUi(Function() Win.frmBIN)
+        Dim f As frmBIN = P.OnUi(Function() P.Win.frmBIN)
         Raise(f.chkRawMag, "Click")
         P.OnUi(Sub() f.btnApply.PerformClick())
-        Assert.Equal(1L, Param(eTNT_ID.ID_fBINhasRawMag))
-        Assert.Contains("Raw Magnetic", P.OnUi(Function() CStr(Win.frmSettingsLog.lstLog.Items(Win.frmSettingsLog.lstLog.Items.Count - 1))))
+        Assert.Equal(1L, P.Param(eTNT_ID.ID_fBINhasRawMag))
+        Assert.Contains("Raw Magnetic", P.OnUi(Function() CStr(P.Win.frmSettingsLog.lstLog.Items(P.Win.frmSettingsLog.lstLog.Items.Count - 1))))
         P.OnUi(Sub() f.lblRawMagA.Text = "")
         P.OnUi(Sub() f.btnQuery.PerformClick())
-        Until(Function() f.lblRawMagA.Text <> "" AndAlso f.lblAngleHeading.Text <> "")
+        P.Until(Function() f.lblRawMagA.Text <> "" AndAlso f.lblAngleHeading.Text <> "")
         Dim counts As String = P.OnUi(Function() f.lblAngleHeading.Text)
         Raise(f.chkDegrees, "Click")
         Assert.Equal(Format(CDbl(counts) * 0.005493164, "0.00"), P.OnUi(Function() f.lblAngleHeading.Text))
         Raise(f.chkDegrees, "Click")
         Raise(f.chkRawMag, "Click")
         P.OnUi(Sub() f.btnApply.PerformClick())
-        Assert.Equal(0L, Param(eTNT_ID.ID_fBINhasRawMag))
+        Assert.Equal(0L, P.Param(eTNT_ID.ID_fBINhasRawMag))
         P.OnUi(Sub() f.Close())
     End Sub
 
     <Fact>
     Public Sub BnrApplyWritesTheFlagAndQueryRunsTheSetCountWithItsPause()
-        Unit("av")
+        P.Unit("av")
         Try
             P.OnUi(Sub() P.Main.mnuViewBNR.PerformClick())
-            Dim f As frmBNR = P.OnUi(Function() Win.frmBNR)
+            Dim f As frmBNR = P.OnUi(Function() P.Win.frmBNR)
             Raise(f.chkRawMag, "Click")
             P.OnUi(Sub() f.btnApply.PerformClick())
-            Assert.Equal(1L, Param(eTNT_ID.ID_fBNRhasRawMag))
+            Assert.Equal(1L, P.Param(eTNT_ID.ID_fBNRhasRawMag))
             P.OnUi(Sub() f.txtQueryCount.Text = "3")
             Raise(f.txtQueryCount, "LostFocus")
             Assert.Equal(3, P.OnUi(Function() pubBNRQueryCount))
@@ -135,7 +105,7 @@ Public Class LiveWindowTests
             P.OnUi(Sub() f.btnQuery.PerformClick())
             Assert.InRange((Now - start).TotalMilliseconds, 600, 5000)
             Assert.Equal("3", P.OnUi(Function() f.lblQueriesTaken.Text))
-            Until(Function() f.lblRawMagA.Text <> "" AndAlso f.lblCompassHeading.Text <> "")
+            P.Until(Function() f.lblRawMagA.Text <> "" AndAlso f.lblCompassHeading.Text <> "")
             Raise(f.chkRawMag, "Click")
             P.OnUi(Sub() f.btnApply.PerformClick())
             P.OnUi(Sub() f.txtQueryCount.Text = "1")
@@ -143,21 +113,21 @@ Public Class LiveWindowTests
             P.OnUi(Sub() f.Close())
         Finally
             P.OnUi(Sub() pubBNRQueryPause = 0)
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
     <Fact>
     Public Sub ImuWindowOpensItselfForAnImuUnitAndClampsTheDisplayRate()
-        Unit("av", "--set ID_NotIMUmode=0")
+        P.Unit("av", "--set ID_NotIMUmode=0")
         Try
-            Until(Function() pubCnmea.IsIMUmode)
+            P.Until(Function() pubCnmea.IsIMUmode)
             P.OnUi(Sub() mainEnableDisableForIMU())
             Raise(P.Main, "Shown")
-            Until(Function() (pubForms And FORM_IMU) <> 0 AndAlso Win.frmIMU.lblGoodPackets.Text <> "")
-            Dim f As frmIMU = P.OnUi(Function() Win.frmIMU)
+            P.Until(Function() (pubForms And FORM_IMU) <> 0 AndAlso P.Win.frmIMU.lblGoodPackets.Text <> "")
+            Dim f As frmIMU = P.OnUi(Function() P.Win.frmIMU)
             Dim good As String = P.OnUi(Function() f.lblGoodPackets.Text)
-            Until(Function() f.lblGoodPackets.Text <> good)
+            P.Until(Function() f.lblGoodPackets.Text <> good)
             P.OnUi(Sub() f.txtDisplayUpdateRate.Text = "80")
             Raise(f.txtDisplayUpdateRate, "LostFocus")
             Assert.Equal("50", P.OnUi(Function() f.txtDisplayUpdateRate.Text))
@@ -166,7 +136,7 @@ Public Class LiveWindowTests
             Raise(f.txtDisplayUpdateRate, "LostFocus")
             P.OnUi(Sub() f.Close())
         Finally
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
@@ -180,8 +150,8 @@ Public Class LiveWindowTests
                    pubAdministrator = False
                    mainEnableDisableForUnit()
                End Sub)
-        Dim compass As Form = P.OnUi(Function() CType(Win.frmCompass, Form))
-        Dim convert As Form = P.OnUi(Function() CType(Win.frmConvert, Form))
+        Dim compass As Form = P.OnUi(Function() CType(P.Win.frmCompass, Form))
+        Dim convert As Form = P.OnUi(Function() CType(P.Win.frmConvert, Form))
         P.OnUi(Sub() pubMnuItem_Compass.PerformClick())
         Assert.Same(compass, P.OnUi(Function() P.Main.ActiveMdiChild))
         P.OnUi(Sub() pubMnuItem_Convert.PerformClick())

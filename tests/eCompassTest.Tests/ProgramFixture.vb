@@ -3,6 +3,7 @@
 ' first start), then runs mdiMain, the startup form, on a UI thread of its own, so mdiMain_Load and Main connect.
 ' Tests call the program on that thread through OnUi. One program per test run: every VB test class joins the
 ' "Program" collection. ECT_TEST_PORT moves the port (default 61).
+Imports System.Reflection
 Imports System.Xml
 
 <CollectionDefinition("Program")>
@@ -76,6 +77,56 @@ Public Class ProgramFixture
     Public Sub OnUi(a As Action)
         Main.Invoke(a)
     End Sub
+
+    ' The program's default form instances (My.Forms).
+    Friend ReadOnly Property Win As Global.eCompassTest.My.MyProject.MyForms
+        Get
+            Return Global.eCompassTest.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' Restarts the stand-in as another unit and connects the program to it again.
+    Public Sub Unit(kind As String, ParamArray options() As String)
+        StartStandIn(kind, options)
+        OnUi(Sub()
+                 pubCompass.NmeaObj.setCommHandle(pubCompass.CommPort, pubCompass.CommBaud)
+                 comInit(False, True)
+                 mainEnableDisableForUnit()
+             End Sub)
+    End Sub
+
+    ' Waits until cond, run on the UI thread, holds.
+    Public Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 20000)
+        Dim limit As Date = Now.AddMilliseconds(ms)
+        Do Until OnUi(cond)
+            If Now > limit Then Assert.True(False, "timed out")
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ' A parameter's value in the compass, read through the program.
+    Public Function Param(id As eTNT_ID) As Long
+        Dim v As Long
+        Assert.True(OnUi(Function() comReadParam(id, "", v)))
+        Return v
+    End Function
+
+    ' Runs a on the UI thread without waiting for it, gives the message box it shows the answer and returns its text.
+    Public Function Answer(a As Action, reply As DialogResult) As String
+        Dim text As String = Nothing
+        Main.BeginInvoke(a)
+        Until(Function()
+                  For Each f As Form In Application.OpenForms
+                      If f.GetType().Name = "MessageBoxForm" Then
+                          text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                          f.DialogResult = reply
+                          Return True
+                      End If
+                  Next
+                  Return False
+              End Function)
+        Return text
+    End Function
 
     ' Closes the port and ends the program's message loop (mainShutdown would end the test process).
     Public Sub Dispose() Implements IDisposable.Dispose

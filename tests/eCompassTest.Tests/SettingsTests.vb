@@ -10,76 +10,28 @@ Public Class SettingsTests
         P = fixture
     End Sub
 
-    ' Restarts the stand-in as another unit and connects the program to it again.
-    Private Sub Unit(kind As String, ParamArray options() As String)
-        P.StartStandIn(kind, options)
-        P.OnUi(Sub()
-                   pubCompass.NmeaObj.setCommHandle(pubCompass.CommPort, pubCompass.CommBaud)
-                   comInit(False, True)
-                   mainEnableDisableForUnit()
-               End Sub)
-    End Sub
-
-    Private Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 15000)
-        Dim limit As Date = Now.AddMilliseconds(ms)
-        Do Until P.OnUi(cond)
-            If Now > limit Then Assert.True(False, "timed out")
-            Thread.Sleep(100)
-        Loop
-    End Sub
-
-    Private Function Param(id As eTNT_ID) As Long
-        Dim v As Long
-        Assert.True(P.OnUi(Function() comReadParam(id, "", v)))
-        Return v
-    End Function
-
-    ' Runs a on the UI thread without waiting for it, gives the message box it shows the answer and returns its text.
-    Private Function Answer(a As Action, reply As DialogResult) As String
-        Dim text As String = Nothing
-        P.Main.BeginInvoke(a)
-        Until(Function()
-                  For Each f As Form In Application.OpenForms
-                      If f.GetType().Name = "MessageBoxForm" Then
-                          text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                          f.DialogResult = reply
-                          Return True
-                      End If
-                  Next
-                  Return False
-              End Function)
-        Return text
-    End Function
-
-    ' The program's default form instances (My.Forms).
-    Private ReadOnly Property Win As Global.eCompassTest.My.MyProject.MyForms
-        Get
-            Return Global.eCompassTest.My.MyProject.Forms
-        End Get
-    End Property
-
     Private Function LastLog() As String
-        Return P.OnUi(Function() CStr(Win.frmSettingsLog.lstLog.Items(Win.frmSettingsLog.lstLog.Items.Count - 1)))
+        Return P.OnUi(Function() CStr(P.Win.frmSettingsLog.lstLog.Items(P.Win.frmSettingsLog.lstLog.Items.Count - 1)))
     End Function
 
     ' Tools > Modify eCompass Settings, on the given tab once that tab has been read from the compass.
     Private Function OpenSettings(tab As Integer) As frmSettings
         P.OnUi(Sub() P.Main.mnuToolsSettings.PerformClick())
-        Until(Function() (pubForms And FORM_SETTINGS) <> 0 AndAlso Not Win.frmSettings.timDelayLoad.Enabled)
-        Dim f As frmSettings = P.OnUi(Function() Win.frmSettings)
+        P.Until(Function() (pubForms And FORM_SETTINGS) <> 0 AndAlso Not P.Win.frmSettings.timDelayLoad.Enabled)
+        Dim f As frmSettings = P.OnUi(Function() P.Win.frmSettings)
         P.OnUi(Sub() f.TabSettings.SelectedIndex = tab)
-        Until(Function() Not New Boolean() {pubNeedToReadGeneral, pubNeedToReadTilt, pubNeedToReadMagnetic, pubNeedToReadSerial}(tab))
+        P.Until(Function() Not New Boolean() {pubNeedToReadGeneral, pubNeedToReadTilt, pubNeedToReadMagnetic, pubNeedToReadSerial}(tab))
         Return f
     End Function
 
     <Fact>
     Public Sub AutoZeroWritesOffsetsThatZeroTheTilt()
-        Unit("gyro", "--pitch 0", "--roll 0", "--pitch0 3.5", "--roll0 -2")
+        P.Unit("gyro", "--pitch 0", "--roll 0", "--pitch0 3.5", "--roll0 -2")
         Try
             Dim f As frmSettings = OpenSettings(1)
             P.OnUi(Sub() f.btnAutoZero.PerformClick())
-            Assert.Equal(-35L, Param(eTNT_ID.ID_wPitchOffset))
-            Assert.Equal(20L, Param(eTNT_ID.ID_wRollOffset))
+            Assert.Equal(-35L, P.Param(eTNT_ID.ID_wPitchOffset))
+            Assert.Equal(20L, P.Param(eTNT_ID.ID_wRollOffset))
             P.OnUi(Sub() pubCompass.GetHTM())
             Assert.InRange(P.OnUi(Function() pubCompass.mHTM.pitch), -0.05F, 0.05F)
             Assert.InRange(P.OnUi(Function() pubCompass.mHTM.roll), -0.05F, 0.05F)
@@ -89,7 +41,7 @@ Public Class SettingsTests
             Assert.Equal(0L, P.OnUi(Function() pubForms And FORM_SETTINGS))
             Assert.False(P.OnUi(Function() P.Main.mnuWindows.DropDownItems.Contains(pubMnuItem_Settings)))
         Finally
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
@@ -100,17 +52,17 @@ Public Class SettingsTests
         P.OnUi(Sub() f.txtDeviation.Text = "12.5")
         Assert.True(P.OnUi(Function() f.btnApply.Enabled))
         P.OnUi(Sub() f.btnApply.PerformClick())
-        Assert.Equal(125L, Param(eTNT_ID.ID_wDeviation))
-        Assert.Equal(77L, Param(eTNT_ID.ID_wL))
+        Assert.Equal(125L, P.Param(eTNT_ID.ID_wDeviation))
+        Assert.Equal(77L, P.Param(eTNT_ID.ID_wL))
         Assert.Contains("Deviation", LastLog())
         P.OnUi(Sub() f.TabSettings.SelectedIndex = 1)
-        Until(Function() Not pubNeedToReadTilt)
+        P.Until(Function() Not pubNeedToReadTilt)
         P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wPitchOffset, "", 42))
         P.OnUi(Sub() f.txtPitch.Text = "7.0")
         P.OnUi(Sub() f.btnRevert.PerformClick())
         Assert.Equal("4.2", P.OnUi(Function() f.txtPitch.Text))
-        Assert.Equal("Do you wish to save the current changes?", Answer(Sub() f.Close(), DialogResult.No))
-        Until(Function() (pubForms And FORM_SETTINGS) = 0)
+        Assert.Equal("Do you wish to save the current changes?", P.Answer(Sub() f.Close(), DialogResult.No))
+        P.Until(Function() (pubForms And FORM_SETTINGS) = 0)
         P.OnUi(Sub()
                    comWriteParam(eTNT_ID.ID_wPitchOffset, "", 0)
                    comWriteParam(eTNT_ID.ID_wDeviation, "", 0)
@@ -122,10 +74,10 @@ Public Class SettingsTests
     Public Sub LeavingATabWithEditsAsksToSaveAndYesWritesIt()
         Dim f As frmSettings = OpenSettings(0)
         P.OnUi(Sub() f.txtVariation.Text = "-3.0")
-        Dim text As String = Answer(Sub() f.TabSettings.SelectedIndex = 2, DialogResult.Yes)
+        Dim text As String = P.Answer(Sub() f.TabSettings.SelectedIndex = 2, DialogResult.Yes)
         Assert.Equal("Do you wish to save the current changes?", text)
-        Until(Function() f.TabSettings.SelectedIndex = 2)
-        Assert.Equal(-30L, Param(eTNT_ID.ID_wVariation))
+        P.Until(Function() f.TabSettings.SelectedIndex = 2)
+        Assert.Equal(-30L, P.Param(eTNT_ID.ID_wVariation))
         Assert.False(P.OnUi(Function() f.btnApply.Enabled))
         P.OnUi(Sub() f.Close())
         P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wVariation, "", 0))
@@ -133,20 +85,20 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub SpecialTiltSettingsApplyAndUpdate()
-        Unit("av", "--pitch 0", "--roll 0", "--set ID_fUseAccelForTilt=1", "--set ID_fUseBubbleForTilt=1",
+        P.Unit("av", "--pitch 0", "--roll 0", "--set ID_fUseAccelForTilt=1", "--set ID_fUseBubbleForTilt=1",
              "--set ID_wBubbleMaxForBias=1820", "--set ID_wAccelBiasError_X=12")
         P.OnUi(Sub() pubSpecial = True)
         Try
             Dim f As frmSettings = OpenSettings(1)
             Assert.True(P.OnUi(Function() f.btnSpecialTilt.Enabled))
             P.Main.BeginInvoke(New Action(Sub() f.btnSpecialTilt.PerformClick()))
-            Until(Function() (pubForms And 16777216L) <> 0 AndAlso CStr(Win.frmAVTiltSettings.txtMaxeTiltInc.Tag) <> "")
-            Dim d As frmAVTiltSettings = P.OnUi(Function() Win.frmAVTiltSettings)
+            P.Until(Function() (pubForms And 16777216L) <> 0 AndAlso CStr(P.Win.frmAVTiltSettings.txtMaxeTiltInc.Tag) <> "")
+            Dim d As frmAVTiltSettings = P.OnUi(Function() P.Win.frmAVTiltSettings)
             Assert.Equal("10.0", P.OnUi(Function() d.txtMaxeTiltInc.Text))
             Assert.Equal("12", P.OnUi(Function() d.lblAccelBiasErrX.Text))
             P.OnUi(Sub() d.txtMaxeTiltInc.Text = "20.0")
             P.OnUi(Sub() d.btnApply.PerformClick())
-            Assert.Equal(3641L, Param(eTNT_ID.ID_wBubbleMaxForBias))
+            Assert.Equal(3641L, P.Param(eTNT_ID.ID_wBubbleMaxForBias))
             Assert.Contains("eTilt Inc", LastLog())
             P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wAccelBiasError_X, "", -5))
             P.OnUi(Sub() d.btnUpdate.PerformClick())
@@ -156,7 +108,7 @@ Public Class SettingsTests
             P.OnUi(Sub() f.Close())
         Finally
             P.OnUi(Sub() pubSpecial = False)
-            Unit("gyro")
+            P.Unit("gyro")
         End Try
     End Sub
 
@@ -168,16 +120,16 @@ Public Class SettingsTests
                    P.Main.mnuToolsExtendedSettings.PerformClick()
                End Sub)
         Try
-            Dim f As frmExtendedProperties = P.OnUi(Function() Win.frmExtendedProperties)
+            Dim f As frmExtendedProperties = P.OnUi(Function() P.Win.frmExtendedProperties)
             P.OnUi(Sub() f.optCategory2.Checked = True)
             Assert.Equal("Tilt Time Constant", P.OnUi(Function() CStr(f.cboProperty.SelectedItem)))
-            Assert.Equal(CStr(Param(eTNT_ID.ID_cTiltTC)), P.OnUi(Function() f.txtValue.Text))
+            Assert.Equal(CStr(P.Param(eTNT_ID.ID_cTiltTC)), P.OnUi(Function() f.txtValue.Text))
             P.OnUi(Sub() f.txtValue.Text = "300")
-            Assert.Equal("Specified value is larger than maximum value allowed", Answer(Sub() f.btnApply.PerformClick(), DialogResult.OK))
-            Assert.NotEqual(300L, Param(eTNT_ID.ID_cTiltTC))
+            Assert.Equal("Specified value is larger than maximum value allowed", P.Answer(Sub() f.btnApply.PerformClick(), DialogResult.OK))
+            Assert.NotEqual(300L, P.Param(eTNT_ID.ID_cTiltTC))
             P.OnUi(Sub() f.txtValue.Text = "12")
             P.OnUi(Sub() f.btnApply.PerformClick())
-            Assert.Equal(12L, Param(eTNT_ID.ID_cTiltTC))
+            Assert.Equal(12L, P.Param(eTNT_ID.ID_cTiltTC))
             Assert.Contains("Tilt Time Constant", LastLog())
             P.OnUi(Sub() f.Close())
             P.OnUi(Sub() comWriteParam(eTNT_ID.ID_cTiltTC, "", 3))
@@ -192,10 +144,10 @@ Public Class SettingsTests
     <Fact>
     Public Sub SampleModeSwitchesTheUnitAndTheCheckMark()
         P.OnUi(Sub() P.Main.mnuToolsMode.PerformClick())
-        Assert.Equal(0L, Param(eTNT_ID.ID_fRunStop))
+        Assert.Equal(0L, P.Param(eTNT_ID.ID_fRunStop))
         Assert.True(P.OnUi(Function() P.Main.mnuToolsMode.Checked))
         P.OnUi(Sub() P.Main.tsbMode.PerformClick())
-        Assert.Equal(1L, Param(eTNT_ID.ID_fRunStop))
+        Assert.Equal(1L, P.Param(eTNT_ID.ID_fRunStop))
         Assert.False(P.OnUi(Function() P.Main.mnuToolsMode.Checked))
     End Sub
 
@@ -207,7 +159,7 @@ Public Class SettingsTests
                    P.Main.mnuToolsCreate.PerformClick()
                End Sub)
         Try
-            Dim f As frmCreate = P.OnUi(Function() Win.frmCreate)
+            Dim f As frmCreate = P.OnUi(Function() P.Win.frmCreate)
             P.OnUi(Sub()
                        f.cboStdMessage.SelectedIndex = 3
                        f.SendButton()
@@ -240,12 +192,12 @@ Public Class SettingsTests
     <Fact>
     Public Sub OrientationOkWritesTheChosenFrontSide()
         P.OnUi(Sub() P.Main.mnuToolsOrientationClick())
-        Dim f As frmOrient = P.OnUi(Function() Win.frmOrient)
+        Dim f As frmOrient = P.OnUi(Function() P.Win.frmOrient)
         Assert.True(P.OnUi(Function() f.optNonConnectorEnd.Checked))
         Assert.Equal(frmOrient.POSITION_NORMAL, P.OnUi(Function() f.lblPosition.Text))
         P.OnUi(Sub() f.optRightSide.PerformClick())
         P.OnUi(Sub() f.btnOK.PerformClick())
-        Assert.Equal(&H492L, Param(eTNT_ID.ID_wAxisOrient))
+        Assert.Equal(&H492L, P.Param(eTNT_ID.ID_wAxisOrient))
         Assert.Equal(0L, P.OnUi(Function() pubForms And FORM_ORIENT))
         P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wAxisOrient, "", &H421))
     End Sub
