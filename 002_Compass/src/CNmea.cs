@@ -1483,7 +1483,7 @@ namespace Compass
                     if (uiContext != null)
                     {
                         FireMsg m = msg;
-                        uiContext.Post(delegate { DispatchOnUi(m); }, null);
+                        uiContext.Send(delegate { DispatchOnUi(m); }, null);
                     }
                     else
                     {
@@ -1497,7 +1497,8 @@ namespace Compass
             }
         }
 
-        // The handlers pump messages (Application.DoEvents); under Mono that is safe on the UI thread only.
+        // The handlers pump messages (Application.DoEvents); under Mono that is safe on the UI thread only. Send waits
+        // for each handler, so a pumping handler is not re-entered by the next event.
         private void DispatchOnUi(FireMsg msg)
         {
             try

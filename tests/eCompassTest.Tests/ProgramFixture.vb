@@ -1,6 +1,8 @@
 ' Test fixture: the program as a user starts it. It starts the compass stand-in (stubs/compass) on /dev/ttyS<Port>,
 ' lays out a fresh program folder (the shipped INI and settings XML, with the XML remembering that port, as after a
 ' first start), then runs mdiMain, the startup form, on a UI thread of its own, so mdiMain_Load and Main connect.
+' The communication log starts without sentences: under Mono each line added to the log window's list measures every
+' line already there, and a list fed by a streaming unit for the whole run would fall behind the stream.
 ' Tests call the program on that thread through OnUi. One program per test run: every VB test class joins the
 ' "Program" collection. ECT_TEST_PORT moves the port (default 61).
 Imports System.Reflection
@@ -29,6 +31,7 @@ Public Class ProgramFixture
         Dim xml As New XmlDocument()
         xml.Load(Path.Combine(Folder, "eCompassTest Settings.XML"))
         xml.SelectSingleNode("Config/Application/Port").InnerText = CStr(Port)
+        xml.SelectSingleNode("Config/Application/LogCode").InnerText = CStr(LOG_ALWAYSSHOWRECENT)
         xml.Save(Path.Combine(Folder, "eCompassTest Settings.XML"))
         Environment.CurrentDirectory = bin
         APP_PATH = Folder
