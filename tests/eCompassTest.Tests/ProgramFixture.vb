@@ -114,10 +114,11 @@ Public Class ProgramFixture
         Return v
     End Function
 
-    ' Runs a on the UI thread without waiting for it, gives the message box it shows the answer and returns its text.
+    ' Runs a on the UI thread without waiting for it, gives the message box it shows the answer, waits for a to finish
+    ' (what it does after the box, e.g. a write, may run after the box is answered) and returns the box's text.
     Public Function Answer(a As Action, reply As DialogResult) As String
         Dim text As String = Nothing
-        Main.BeginInvoke(a)
+        Dim done As IAsyncResult = Main.BeginInvoke(a)
         Until(Function()
                   For Each f As Form In Application.OpenForms
                       If f.GetType().Name = "MessageBoxForm" Then
@@ -128,6 +129,7 @@ Public Class ProgramFixture
                   Next
                   Return False
               End Function)
+        Assert.True(done.AsyncWaitHandle.WaitOne(20000), "timed out")
         Return text
     End Function
 
