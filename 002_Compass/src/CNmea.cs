@@ -1182,15 +1182,14 @@ namespace Compass
             return Word(false);
         }
 
-        private void ParseBIN()
+        // True when the binary body holds every group that binFlags names (groupWords: the words of the group of each
+        // flag bit); a shorter body counts as a bad sentence.
+        private bool BinFits(int[] groupWords)
         {
-            wordPos = 0;
-            int fl = binFlags;
             int need = 0;
-            int[] groupWords = { 0, 8, 7, 8, 6, 8, 8, 8 };
-            for (int bit = 1; bit < 8; bit++)
+            for (int bit = 0; bit < 8; bit++)
             {
-                if ((fl & (1 << bit)) != 0)
+                if ((binFlags & (1 << bit)) != 0)
                 {
                     need += 2 * groupWords[bit];
                 }
@@ -1198,6 +1197,17 @@ namespace Compass
             if (need > binLen)
             {
                 NmeaBadSentences++;
+                return false;
+            }
+            return true;
+        }
+
+        private void ParseBIN()
+        {
+            wordPos = 0;
+            int fl = binFlags;
+            if (!BinFits(new int[] { 0, 8, 7, 8, 6, 8, 8, 8 }))
+            {
                 return;
             }
             StatList stat = new StatList();
@@ -1258,18 +1268,8 @@ namespace Compass
         {
             wordPos = 0;
             int fl = binFlags;
-            int need = 0;
-            int[] groupWords = { 17, 10, 17, 7, 11, 9, 11, 13 };
-            for (int bit = 0; bit < 8; bit++)
+            if (!BinFits(new int[] { 17, 10, 17, 7, 11, 9, 11, 13 }))
             {
-                if ((fl & (1 << bit)) != 0)
-                {
-                    need += 2 * groupWords[bit];
-                }
-            }
-            if (need > binLen)
-            {
-                NmeaBadSentences++;
                 return;
             }
             StatList stat = new StatList();

@@ -253,7 +253,6 @@ Partial Public Class frmSettings
         Dim i, n As Integer
         Dim PITCH, ROLL As Single
         Dim NewE As Boolean = True
-        Dim PrevL, NewT As String
         Call mdiMain.SetMessage(False, "")
         Call Focus()
         Me.lblAutoZeroWait.Visible = True
@@ -272,44 +271,31 @@ Partial Public Class frmSettings
             Call mainReportError("Error reading the tilt of the unit", "", REPORT_ERROR)
             Exit Sub
         End If
-        If Me.chkPitch.Checked Then
-            PrevL = CStr(Me.txtPitch.Tag)
-            If pubUnits.Angles = 0 Then
-                Me.txtPitch.Text = FormatNumber(Math.Round(utilCSng(PrevL) - PITCH / n, 1), 1, , , TriState.False)
-            Else
-                Me.txtPitch.Text = Math.Round(utilCSng(PrevL) - PITCH / n, 0)
-            End If
-            NewT = Me.txtPitch.Text
-            If NewT <> PrevL Then
-                If ValidateTextBox(Me.txtPitch, "Pitch", -90, 90, eTNT_ID.ID_wPitchOffset, "Error writing Pitch Offset", 1) = -1 Then
-                    pubSettingsLog.LogIt("Pitch", PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
-                Else
-                    pubSettingsLog.LogIt("Pitch", PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
-                    Me.txtPitch.Text = PrevL
-                End If
-                NewE = False
-            End If
-            Me.txtPitch.ForeColor = Color.Black
-        End If
-        If Me.chkRoll.Checked Then
-            PrevL = CStr(Me.txtRoll.Tag)
-            If pubUnits.Angles = 0 Then
-                Me.txtRoll.Text = FormatNumber(Math.Round(utilCSng(PrevL) - ROLL / n, 1), 1, , , TriState.False)
-            Else
-                Me.txtRoll.Text = Math.Round(utilCSng(PrevL) - ROLL / n, 0)
-            End If
-            NewT = Me.txtRoll.Text
-            If NewT <> PrevL Then
-                If ValidateTextBox(Me.txtRoll, "Roll", -90, 90, eTNT_ID.ID_wRollOffset, "Error writing Roll Offset", 1) = -1 Then
-                    pubSettingsLog.LogIt("Roll", PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
-                Else
-                    pubSettingsLog.LogIt("Roll", PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
-                    Me.txtRoll.Text = PrevL
-                End If
-            End If
-            Me.txtRoll.ForeColor = Color.Black
-        End If
+        If Me.chkPitch.Checked Then AutoZeroAxis(Me.txtPitch, "Pitch", eTNT_ID.ID_wPitchOffset, PITCH / n, NewE)
+        If Me.chkRoll.Checked Then AutoZeroAxis(Me.txtRoll, "Roll", eTNT_ID.ID_wRollOffset, ROLL / n, NewE)
         Me.btnApply.Enabled = DirtyAll()
+    End Sub
+    ' Auto Zero of one axis: the offset moves by the mean tilt measured, is written and goes to the settings log.
+    ' NewE starts a new log entry and is cleared once a line is logged.
+    Private Sub AutoZeroAxis(ByVal txt As TextBox, ByVal Name As String, ByVal ID As eTNT_ID, ByVal Mean As Single, ByRef NewE As Boolean)
+        Dim PrevL, NewT As String
+        PrevL = CStr(txt.Tag)
+        If pubUnits.Angles = 0 Then
+            txt.Text = FormatNumber(Math.Round(utilCSng(PrevL) - Mean, 1), 1, , , TriState.False)
+        Else
+            txt.Text = Math.Round(utilCSng(PrevL) - Mean, 0)
+        End If
+        NewT = txt.Text
+        If NewT <> PrevL Then
+            If ValidateTextBox(txt, Name, -90, 90, ID, "Error writing " & Name & " Offset", 1) = -1 Then
+                pubSettingsLog.LogIt(Name, PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
+            Else
+                pubSettingsLog.LogIt(Name, PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                txt.Text = PrevL
+            End If
+            NewE = False
+        End If
+        txt.ForeColor = Color.Black
     End Sub
     Private Sub txtRecCCDReadings_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRecCCDReadings.LostFocus
         Call txtRecReadingsLostFocus(0)

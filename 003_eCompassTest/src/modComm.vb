@@ -139,66 +139,42 @@ Module modComm
     End Sub
 
     ' ErrMsg "" (or "0") only logs the failure; any other text is shown with the status.
-    Private Sub comReportFailure(ByVal ErrMsg As String, ByVal Status As eReqStatus)
+    Private Function comSucceeded(ByVal ErrMsg As String, ByVal Status As eReqStatus) As Boolean
+        If Status = eReqStatus.TUNE_SUCCESS Then Return True
         If ErrMsg = "" Or ErrMsg = "0" Then
             mainReportError("", "Compass request failed:  " & Status.ToString, REPORT_SILENT)
         Else
             mainReportError(ErrMsg, "Error:  " & Status.ToString, REPORT_ERROR)
         End If
-    End Sub
+        Return False
+    End Function
 
     Public Function comReadParam(ByVal ID As eTNT_ID, ByVal ErrMsg As String, ByRef Value As Long) As Boolean
         Dim intValue As Integer
-        Dim res As eReqStatus = pubCompass.GetCompassParameter(ID, intValue)
 
-        If res <> eReqStatus.TUNE_SUCCESS Then
-            comReportFailure(ErrMsg, res)
-            Return False
-        End If
+        If Not comSucceeded(ErrMsg, pubCompass.GetCompassParameter(ID, intValue)) Then Return False
         Value = intValue
         Return True
     End Function
 
     Public Function comWriteParam(ByVal ID As eTNT_ID, ByVal ErrMsg As String, ByVal Value As Long) As Boolean
-        Dim res As eReqStatus = pubCompass.PutCompassParameter(ID, CInt(Value))
-
-        If res <> eReqStatus.TUNE_SUCCESS Then
-            comReportFailure(ErrMsg, res)
-            Return False
-        End If
-        Return True
+        Return comSucceeded(ErrMsg, pubCompass.PutCompassParameter(ID, CInt(Value)))
     End Function
 
     ' Rate is in sentences per minute.
     Public Function comReadRate(ByVal RateType As eNmeaType, ByVal ErrMsg As String, ByRef Rate As Long) As Boolean
-        Dim res As eReqStatus = pubCompass.GetNmeaRate(RateType, Rate)
-
-        If res <> eReqStatus.TUNE_SUCCESS Then
-            comReportFailure(ErrMsg, res)
-            Return False
-        End If
-        Return True
+        Return comSucceeded(ErrMsg, pubCompass.GetNmeaRate(RateType, Rate))
     End Function
 
     Public Function comWriteRate(ByVal RateType As eNmeaType, ByVal ErrMsg As String, ByVal Rate As Long) As Boolean
-        Dim res As eReqStatus = pubCompass.PutNmeaRate(RateType, CInt(Rate))
-
-        If res <> eReqStatus.TUNE_SUCCESS Then
-            comReportFailure(ErrMsg, res)
-            Return False
-        End If
-        Return True
+        Return comSucceeded(ErrMsg, pubCompass.PutNmeaRate(RateType, CInt(Rate)))
     End Function
 
     Public Function comWriteNMEAText(ByVal Command As String, ByVal ErrMsg As String, ByRef Response As String) As Boolean
         Dim res As eReqStatus = pubCompass.PutNmeaText(Command, Response)
 
         frmLog.comGetLog(True)
-        If res <> eReqStatus.TUNE_SUCCESS Then
-            comReportFailure(ErrMsg, res)
-            Return False
-        End If
-        Return True
+        Return comSucceeded(ErrMsg, res)
     End Function
 
     Public Sub comResetUnit()
@@ -354,57 +330,49 @@ Module modComm
 
     ' Writes one CSV line of a BIN group (SubIndex BININDEX_*).
     Public Sub comRecordBIN(ByVal SentenceFlag As Integer, ByVal SubIndex As Integer, ByVal CSVLine As String)
-        Dim has() As Boolean
-
-        SyncLock comRecordLock
-            If Not pubRecord.Status Then Exit Sub
-            With pubRecord.Sentence(RECORD_BININDEX)
-                If .BINTheFile(SubIndex) Is Nothing Then
-                    .BINTheFile(SubIndex) = comOpenRecordFile(RECORD_BININDEX, SubIndex, .BINFileName(SubIndex), .NewOrAppend)
-                    If .BINTheFile(SubIndex) Is Nothing Then
-                        comRecordDone(SentenceFlag, RECORD_BININDEX)
-                        Exit Sub
-                    End If
-                End If
-                .BINTheFile(SubIndex).LogIt(CSVLine)
-                .BINReadCount(SubIndex) = .BINReadCount(SubIndex) + 1
-                If .Readings = 0 Then Exit Sub
-                With pubCompass.mBIN
-                    has = New Boolean() {False, .hasRawTiltData, .hasRawMagData, .hasRawAccelData, .hasRawGyroData, .hasNormTiltData, .hasNormMagData, .hasAngleData}
-                End With
-                For j As Integer = 1 To BININDEX_ANGLE
-                    If has(j) And .BINReadCount(j) < .Readings Then Exit Sub
-                Next
-            End With
-            comRecordDone(SentenceFlag, RECORD_BININDEX)
-        End SyncLock
+        With pubCompass.mBIN
+            comRecordGroup(SentenceFlag, RECORD_BININDEX, SubIndex, CSVLine, New Boolean() {False, .hasRawTiltData, .hasRawMagData, .hasRawAccelData, .hasRawGyroData, .hasNormTiltData, .hasNormMagData, .hasAngleData})
+        End With
     End Sub
 
     ' Writes one CSV line of a BNR group (SubIndex BNRINDEX_*).
     Public Sub comRecordBNR(ByVal SentenceFlag As Integer, ByVal SubIndex As Integer, ByVal CSVLine As String)
-        Dim has() As Boolean
+        With pubCompass.mBNR
+            comRecordGroup(SentenceFlag, RECORD_BNRINDEX, SubIndex, CSVLine, New Boolean() {.hasMixData, .hasCompassData, .hasIMUdata, .hasNormMagData, .hasNormTiltData, .hasRawMagData, .hasRawAccelData, .hasRawGyroData})
+        End With
+    End Sub
+
+    ' Writes one CSV line of a BIN or BNR group to that group's file, opened at its first line. Has(j) tells whether the
+    ' sentence carries group j; the sentence's recording is done once each group it carries has its readings.
+    Private Sub comRecordGroup(ByVal SentenceFlag As Integer, ByVal SentenceIndex As Integer, ByVal SubIndex As Integer, ByVal CSVLine As String, ByVal Has() As Boolean)
+        Dim files() As clsRecord
+        Dim counts() As Long
 
         SyncLock comRecordLock
             If Not pubRecord.Status Then Exit Sub
-            With pubRecord.Sentence(RECORD_BNRINDEX)
-                If .BNRTheFile(SubIndex) Is Nothing Then
-                    .BNRTheFile(SubIndex) = comOpenRecordFile(RECORD_BNRINDEX, SubIndex, .BNRFileName(SubIndex), .NewOrAppend)
-                    If .BNRTheFile(SubIndex) Is Nothing Then
-                        comRecordDone(SentenceFlag, RECORD_BNRINDEX)
+            With pubRecord.Sentence(SentenceIndex)
+                If SentenceIndex = RECORD_BININDEX Then
+                    files = .BINTheFile
+                    counts = .BINReadCount
+                Else
+                    files = .BNRTheFile
+                    counts = .BNRReadCount
+                End If
+                If files(SubIndex) Is Nothing Then
+                    files(SubIndex) = comOpenRecordFile(SentenceIndex, SubIndex, If(SentenceIndex = RECORD_BININDEX, .BINFileName, .BNRFileName)(SubIndex), .NewOrAppend)
+                    If files(SubIndex) Is Nothing Then
+                        comRecordDone(SentenceFlag, SentenceIndex)
                         Exit Sub
                     End If
                 End If
-                .BNRTheFile(SubIndex).LogIt(CSVLine)
-                .BNRReadCount(SubIndex) = .BNRReadCount(SubIndex) + 1
+                files(SubIndex).LogIt(CSVLine)
+                counts(SubIndex) = counts(SubIndex) + 1
                 If .Readings = 0 Then Exit Sub
-                With pubCompass.mBNR
-                    has = New Boolean() {.hasMixData, .hasCompassData, .hasIMUdata, .hasNormMagData, .hasNormTiltData, .hasRawMagData, .hasRawAccelData, .hasRawGyroData}
-                End With
-                For j As Integer = 0 To BNRINDEX_RAWGYRO
-                    If has(j) And .BNRReadCount(j) < .Readings Then Exit Sub
+                For j As Integer = 0 To UBound(Has)
+                    If Has(j) And counts(j) < .Readings Then Exit Sub
                 Next
             End With
-            comRecordDone(SentenceFlag, RECORD_BNRINDEX)
+            comRecordDone(SentenceFlag, SentenceIndex)
         End SyncLock
     End Sub
 
