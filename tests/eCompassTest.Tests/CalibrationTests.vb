@@ -84,7 +84,7 @@ Public Class CalibrationTests
                                             Return pubExtDataFile
                                         End Function)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            P.Until(Function() f.panResultsFrame.Visible, 40000)
+            P.Until(Function() f.panResultsFrame.Visible AndAlso f.btnStart.Text = "&Start", 40000)
             ' The stand-in's hard iron is (180, -120).
             Dim x As Long = CLng(P.OnUi(Function() f.lblNewOffsetX.Text))
             Dim y As Long = CLng(P.OnUi(Function() f.lblNewOffsetY.Text))
@@ -131,7 +131,7 @@ Public Class CalibrationTests
                        f.optColContinuousAngle.Checked = True
                    End Sub)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
-            P.Until(Function() f.panResultsFrame.Visible, 40000)
+            P.Until(Function() f.panResultsFrame.Visible AndAlso f.btnStart.Text = "&Start", 40000)
             ' One turn with a sample every 2 degrees or more; the unit's vertical field is 90 above the reference.
             Assert.InRange(P.OnUi(Function() pubMagCal.NumVectors), 100, 185)
             Dim zr As Long = CLng(P.OnUi(Function() f.lblNewOffsetZ.Text))
