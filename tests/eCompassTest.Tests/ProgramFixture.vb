@@ -98,11 +98,16 @@ Public Class ProgramFixture
              End Sub)
     End Sub
 
-    ' Waits until cond, run on the UI thread, holds.
+    ' Waits until cond, run on the UI thread, holds. Between polls the UI thread waits while the finalizers run:
+    ' libgdiplus can abort when the finalizer thread frees fonts while the UI thread draws text.
     Public Sub Until(cond As Func(Of Boolean), Optional ms As Integer = 20000)
         Dim limit As Date = Now.AddMilliseconds(ms)
         Do Until OnUi(cond)
             If Now > limit Then Assert.True(False, "timed out")
+            OnUi(Sub()
+                     GC.Collect()
+                     GC.WaitForPendingFinalizers()
+                 End Sub)
             Thread.Sleep(100)
         Loop
     End Sub
