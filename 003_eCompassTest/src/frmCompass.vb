@@ -122,7 +122,7 @@ Public Class frmCompass
         pubRes = comReadRate(3, "Error reading HTM Rate", mErr)     ''Read the current HTM rate.  
         ' If reading the rate fails, timQuery stays disabled, because the designer does not enable
         ' it.
-        If mErr = 0 Then Call SetQueryTimer()
+        If pubRes Then Call SetQueryTimer()
 
         frmHidden.HelpProvider.SetHelpKeyword(Me, "Attitude Display")
 

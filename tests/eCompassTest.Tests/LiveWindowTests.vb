@@ -17,13 +17,14 @@ Public Class LiveWindowTests
                                          New Type() {GetType(EventArgs)}, Nothing).Invoke(c, New Object() {EventArgs.Empty}))
     End Sub
 
+    ' A unit in Sample mode sends nothing by itself, whatever its HTM rate (8 here): the display queries it.
     <Fact>
-    Public Sub AttitudeDisplayQueriesHtmWhenTheRateIsOffAndShowsItsStatus()
-        P.OnUi(Sub() comWriteRate(eNmeaType.QUERY_HTM, "", 0))
+    Public Sub AttitudeDisplayInSampleModeQueriesHtmAndShowsItsStatus()
+        P.Unit("gyro", "--set ID_fRunStop=0")
         Try
             P.OnUi(Sub() P.Main.mnuViewAttitude.PerformClick())
             Dim f As frmCompass = P.OnUi(Function() P.Win.frmCompass)
-            Assert.True(P.OnUi(Function() f.timQuery.Enabled))
+            Assert.True(P.OnUi(Function() f.timQuery.Enabled AndAlso f.lblStopModeWarning.Visible))
             P.Until(Function() f.lblHeading.Text <> "")
             Dim first As String = P.OnUi(Function() f.lblHeading.Text)
             P.Until(Function() f.lblHeading.Text <> first)
@@ -42,7 +43,7 @@ Public Class LiveWindowTests
             Assert.Equal("", P.OnUi(Function() f.lblHeading.Text))
             P.OnUi(Sub() f.Close())
         Finally
-            P.OnUi(Sub() comWriteRate(eNmeaType.QUERY_HTM, "", 60))
+            P.Unit("gyro")
         End Try
     End Sub
 
