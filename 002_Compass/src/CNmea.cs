@@ -1637,6 +1637,7 @@ namespace Compass
                 }
                 catch (Exception)
                 {
+                    gpsErrors++;
                     break;
                 }
                 for (int i = 0; i < n; i++)

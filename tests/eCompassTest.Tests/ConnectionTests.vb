@@ -94,6 +94,9 @@ Public Class ConnectionTests
             Process.Start("kill", "-USR2 " & pid).WaitForExit()
             P.Until(Function() P.Main.panGPS.Text = "GPS Status:  LOST")
             P.Until(Function() P.Main.panGPS.Text = "GPS Status:  ON")
+            ' The GPS port goes away, as an unplugged USB GPS does.
+            P.StartStandIn("gyro")
+            P.Until(Function() P.Main.panGPS.Text = "GPS Status:  LOST" AndAlso P.Main.lblGPSMessage.Text.Contains("Signal from GPS has been lost."))
         Finally
             P.OnUi(Sub()
                        P.Main.timGPS.Enabled = False
