@@ -440,6 +440,7 @@ Public Class frmRemoteMagCal
 
         Me.Focus()
         Cursor.Current = Cursors.Default
+        timResize.Enabled = True
 
     End Sub
 

@@ -268,9 +268,11 @@ Public Class CalibrationTests
                        pubCompass.NmeaObj.setCommHandle(pubCompass.CommPort, pubCompass.CommBaud)
                        comInit(False, True)
                        pubExternal2D = CALEXTERNAL_2D
+                       pubWireless_MenuText = "Remote Calibration"   ' the INI's [Wireless] MenuText
                        P.Main.mnuToolsRemoteMagCal.PerformClick()
                    End Sub)
             Dim f As frmRemoteMagCal = P.OnUi(Function() P.Win.frmRemoteMagCal)
+            P.Until(Function() f.Text = "Remote Calibration")
             P.OnUi(Sub()
                        f.txtFile.Text = data
                        f.btnRead.PerformClick()
@@ -289,6 +291,7 @@ Public Class CalibrationTests
             P.OnUi(Sub()
                        pubUsingWireless = False
                        pubCompass.UsingFreeWave = False
+                       pubWireless_MenuText = "Remote Mag Cal"
                    End Sub)
             P.Unit("gyro")
         End Try
