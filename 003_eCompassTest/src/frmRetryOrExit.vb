@@ -27,6 +27,7 @@ Public Class frmRetryOrExit
         Cursor.Current = Cursors.WaitCursor
         ' Repaint now, because the port reopen and pause below block the UI thread.
         Application.DoEvents()
+        If Not pubUsingWireless Then pubCompass.SetCommBaud(pubBaudRates(pubBaudIndex).Rate)
         pubCompass.SetCommPort(CShort(pubCommPort))
         utilPause(500, SPANTYPE.Milliseconds)
         Cursor.Current = Cursors.Default

@@ -315,6 +315,10 @@ Public Class CalibrationTests
             P.Until(Function() pubCompass.NmeaObj.NmeaSts >= eNmeaSts.NMEA_THREAD_INITING)
             P.Main.BeginInvoke(New Action(Sub() f.btnStart.PerformClick()))
             P.Until(Function() Application.OpenForms.OfType(Of frmRetryOrExit)().Any(Function(d) d.Visible))
+            ' A Retry while the unit is still gone fails and asks again; the next one, with the unit back, reconnects.
+            Dim first As frmRetryOrExit = P.OnUi(Function() Application.OpenForms.OfType(Of frmRetryOrExit)().First())
+            P.OnUi(Sub() first.btnRetry.PerformClick())
+            P.Until(Function() Application.OpenForms.OfType(Of frmRetryOrExit)().Any(Function(d) d.Visible AndAlso d IsNot first))
             P.StartStandIn("gyro")
             P.OnUi(Sub() Application.OpenForms.OfType(Of frmRetryOrExit)().First().btnRetry.PerformClick())
             P.Until(Function() f.lblStatus.Text = "Magnetic Calibration Cancelled")
