@@ -2,7 +2,7 @@
 """Stand-in for the electronic compass device (a TNT-type compass on a serial port).
 
 It makes a pty, links it as /dev/ttyS<n> (the program's port n) and speaks the wire protocol of
-CompassLib's CNmea (/tmp/coord/PROTOCOL.md at the time of writing): it keeps a 64 KiB parameter memory
+CompassLib's CNmea (002_Compass/src/CNmea.cs): it keeps a 64 KiB parameter memory
 addressed by the table the library ships (002_Compass/src/compassDataAdr.csv), answers the ID query and
 parameter reads/writes, streams HDG HDT XDR HTM CCD NCD RCD BIN BNR at the rates set, answers sentence
 queries, resets, runs onboard calibration (CAL) and streams CCD at the calibration rate, keeps the
@@ -188,7 +188,8 @@ class Unit:
         return dict(t=t, hdg=(mhdg + dev) % 360.0, rawhdg=mhdg, dev=dev, var=var, pitch=po, roll=ro,
                     dip=math.degrees(math.atan2(zv, magh)), magh=magh, mag=mag, raw=raw, body=body,
                     total=math.sqrt(sum(m * m for m in mag)), grav=grav, rates=rates, temp=temp,
-                    tanP=-math.tan(math.radians(po)) / math.cos(math.radians(ro)) * self.tan45, tanR=math.tan(math.radians(ro)) * self.tan45,
+                    tanP=max(-32768.0, min(32767.0, -math.tan(math.radians(po)) / math.cos(math.radians(ro)) * self.tan45)),
+                    tanR=max(-32768.0, min(32767.0, math.tan(math.radians(ro)) * self.tan45)),
                     nohdg=max(abs(th), abs(ph)) > tilt_max > 0)
 
     def deg(self, v):
