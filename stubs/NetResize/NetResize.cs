@@ -109,7 +109,9 @@ namespace Softgroup.NetResize {
 
         private void ParentResize(object sender, EventArgs e) {
             Size size = parentControl.ClientSize;
-            if (initializing || baseSize.IsEmpty || size.Width == 0 || size.Height == 0) return;
+            // A minimised form has no layout: its client area is empty, or under Mono one pixel high (an MDI child's
+            // icon), also once the Windows menu has set it back to Normal.
+            if (initializing || baseSize.IsEmpty || size.Width <= 1 || size.Height <= 1) return;
             ContainerControl container = parentControl as ContainerControl;
             if (container != null && container.AutoScaleMode != AutoScaleMode.None && !container.AutoScaleDimensions.IsEmpty && container.AutoScaleDimensions != container.CurrentAutoScaleDimensions) {
                 // The form scales its controls itself right after this, by this factor; the result becomes scale 1.
