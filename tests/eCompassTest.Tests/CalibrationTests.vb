@@ -11,20 +11,33 @@ Public Class CalibrationTests
         P = fixture
     End Sub
 
-    ' Closes the windows a failed test left open, answering Yes to what closing them asks.
+    ' Closes the windows and boxes a failed test left open, answering Yes to what closing them asks, until none is
+    ' left (or 20 s have passed). It never throws, so the test's own failure is the one reported.
     Private Sub CloseAll()
-        P.Main.BeginInvoke(New Action(Sub()
-                                          For Each f As Form In P.Main.MdiChildren
-                                              If f.Visible Then f.Close()
-                                          Next
-                                      End Sub))
-        Dim limit As Date = Now.AddSeconds(2)
-        Do While Now < limit
-            P.OnUi(Sub()
-                       For Each f As Form In Application.OpenForms
-                           If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.Yes
-                       Next
-                   End Sub)
+        Dim limit As Date = Now.AddSeconds(20)
+        Do
+            Dim left As Boolean = False
+            Try
+                left = P.OnUi(Function()
+                                  Dim open As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot P.Main AndAlso f.Visible).ToList()
+                                  For Each f As Form In open
+                                      If f.GetType().Name = "MessageBoxForm" Then
+                                          f.DialogResult = DialogResult.Yes
+                                      Else
+                                          ' Closing may ask in a box of its own: it runs later, so the next round answers it.
+                                          P.Main.BeginInvoke(New Action(Sub()
+                                                                            Try
+                                                                                If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                                            Catch
+                                                                            End Try
+                                                                        End Sub))
+                                      End If
+                                  Next
+                                  Return open.Count > 0
+                              End Function)
+            Catch
+            End Try
+            If Not left OrElse Now > limit Then Exit Do
             Thread.Sleep(200)
         Loop
     End Sub

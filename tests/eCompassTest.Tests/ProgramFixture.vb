@@ -88,7 +88,9 @@ Public Class ProgramFixture
         End Get
     End Property
 
-    ' Restarts the stand-in as another unit and connects the program to it again.
+    ' Restarts the stand-in as another unit, connects the program to it again and clears the comm log display (Edit >
+    ' Clear Display, Yes): under Mono each line added to that list measures every line already there, and on a busy
+    ' machine a list grown over the run kept the UI thread from the unit's events for seconds, so a calibration fell behind.
     Public Sub Unit(kind As String, ParamArray options() As String)
         StartStandIn(kind, options)
         OnUi(Sub()
@@ -96,6 +98,7 @@ Public Class ProgramFixture
                  comInit(False, True)
                  mainEnableDisableForUnit()
              End Sub)
+        Answer(Sub() Win.frmLog.mnuEditClear.PerformClick(), DialogResult.Yes)
     End Sub
 
     ' Waits until cond, run on the UI thread, holds. Between polls the UI thread waits while the finalizers run:
