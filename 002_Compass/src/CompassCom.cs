@@ -1835,9 +1835,9 @@ namespace Compass
             }
             else
             {
-                // With a calibration already running, the state is read through NmeaObj.CalObj, so
-                // NmeaObj must exist in this branch.
-                cs = NmeaObj.CalObj.CalibrateState;
+                // With a calibration already running, the state is read through NmeaObj.CalObj, or
+                // through CalibObj when no port object exists (file modes).
+                cs = (NmeaObj != null) ? NmeaObj.CalObj.CalibrateState : CalibObj.CalibrateState;
             }
             return cs;
         }
@@ -1954,7 +1954,7 @@ namespace Compass
 
             int gySlopeAa, gySlopeAb, gySlopeBa, gySlopeBb;
             // The slopes are in Q14 units (16384 = 1.0) and use raw rows 9, 10 and 11. The per-row
-            // divisions below throw if two compared raw values are equal.
+            // divisions below are skipped (unity) if two compared raw values are equal.
             gySlopeAa = 16384 * (RawGyroAverages[9, 0] - RawGyroAverages[11, 0]);
             gySlopeAb = 16384 * (RawGyroAverages[10, 0] - RawGyroAverages[9, 0]);
             gySlopeBa = 16384 * (RawGyroAverages[9, 1] - RawGyroAverages[11, 1]);
@@ -1973,8 +1973,8 @@ namespace Compass
                     RawGyroAverages[s4 + 1, 4] + RawGyroAverages[s4 + 2, 4]) + 3) / 6;
 
                 GyroTempTable[s3, 1] = RawGyroAverages[s4, 0];
-                GyroTempTable[s3, 2] = gySlopeAa / (RawGyroAverages[s4, 0] -
-                   RawGyroAverages[s4 + 2, 0]);
+                GyroTempTable[s3, 2] = (RawGyroAverages[s4, 0] == RawGyroAverages[s4 + 2, 0]) ? 16384 :
+                   gySlopeAa / (RawGyroAverages[s4, 0] - RawGyroAverages[s4 + 2, 0]);
 
                 // saturate extremes at max for -avraf << 14
                 if (GyroTempTable[s3, 2] > 32767)
@@ -1988,8 +1988,8 @@ namespace Compass
                 // Temp comp slopes are disabled (unity) - TNT-1935
                 GyroTempTable[s3, 2] = 16384;
 
-                GyroTempTable[s3, 3] = gySlopeAb / (RawGyroAverages[s4 + 1, 0] -
-                   RawGyroAverages[s4, 0]);
+                GyroTempTable[s3, 3] = (RawGyroAverages[s4 + 1, 0] == RawGyroAverages[s4, 0]) ? 16384 :
+                   gySlopeAb / (RawGyroAverages[s4 + 1, 0] - RawGyroAverages[s4, 0]);
 
                 if (GyroTempTable[s3, 3] > 32767)
                 {
@@ -2006,8 +2006,8 @@ namespace Compass
                 RawGyroAverages[s4 + 1, 5] + RawGyroAverages[s4 + 2, 5]) + 3) / 6;
 
                 GyroTempTable[s3, 5] = RawGyroAverages[s4, 1];
-                GyroTempTable[s3, 6] = gySlopeBa / (RawGyroAverages[s4, 1] -
-                   RawGyroAverages[s4 + 2, 1]);
+                GyroTempTable[s3, 6] = (RawGyroAverages[s4, 1] == RawGyroAverages[s4 + 2, 1]) ? 16384 :
+                   gySlopeBa / (RawGyroAverages[s4, 1] - RawGyroAverages[s4 + 2, 1]);
 
                 if (GyroTempTable[s3, 6] > 32767)
                 {
@@ -2020,8 +2020,8 @@ namespace Compass
                 // Temp comp slopes are disabled (unity) - TNT-1935
                 GyroTempTable[s3, 6] = 16384;
 
-                GyroTempTable[s3, 7] = gySlopeBb / (RawGyroAverages[s4 + 1, 1] -
-                   RawGyroAverages[s4, 1]);
+                GyroTempTable[s3, 7] = (RawGyroAverages[s4 + 1, 1] == RawGyroAverages[s4, 1]) ? 16384 :
+                   gySlopeBb / (RawGyroAverages[s4 + 1, 1] - RawGyroAverages[s4, 1]);
 
                 if (GyroTempTable[s3, 7] > 32767)
                 {
@@ -2506,7 +2506,7 @@ namespace Compass
             {
                 AVgyroTempTable[col, 0] = (2 * (RawAVgyroAverages[row, 3] + RawAVgyroAverages[row + 1, 3] + RawAVgyroAverages[row + 2, 3]) + 3) / 6;
                 AVgyroTempTable[col, 1] = RawAVgyroAverages[row, 0];
-                AVgyroTempTable[col, 2] = gySlopeAa / (RawAVgyroAverages[row, 0] - RawAVgyroAverages[row + 2, 0]);
+                AVgyroTempTable[col, 2] = (RawAVgyroAverages[row, 0] == RawAVgyroAverages[row + 2, 0]) ? 16384 : gySlopeAa / (RawAVgyroAverages[row, 0] - RawAVgyroAverages[row + 2, 0]);
                 // saturate extremes at max for -avraf << 14
                 if (AVgyroTempTable[col, 2] > 32767)
                 {
@@ -2519,7 +2519,7 @@ namespace Compass
                 // Temp comp slopes are disabled (unity) - TNT-1935
                 AVgyroTempTable[col, 2] = 16384;
 
-                AVgyroTempTable[col, 3] = gySlopeAb / (RawAVgyroAverages[row + 1, 0] - RawAVgyroAverages[row, 0]);
+                AVgyroTempTable[col, 3] = (RawAVgyroAverages[row + 1, 0] == RawAVgyroAverages[row, 0]) ? 16384 : gySlopeAb / (RawAVgyroAverages[row + 1, 0] - RawAVgyroAverages[row, 0]);
                 if (AVgyroTempTable[col, 3] > 32767)
                 {
                     AVgyroTempTable[col, 3] = 32767;
@@ -2533,7 +2533,7 @@ namespace Compass
 
                 AVgyroTempTable[col, 4] = (2 * (RawAVgyroAverages[row, 4] + RawAVgyroAverages[row + 1, 4] + RawAVgyroAverages[row + 2, 4]) + 3) / 6;
                 AVgyroTempTable[col, 5] = RawAVgyroAverages[row, 1];
-                AVgyroTempTable[col, 6] = gySlopeBa / (RawAVgyroAverages[row, 1] - RawAVgyroAverages[row + 2, 1]);
+                AVgyroTempTable[col, 6] = (RawAVgyroAverages[row, 1] == RawAVgyroAverages[row + 2, 1]) ? 16384 : gySlopeBa / (RawAVgyroAverages[row, 1] - RawAVgyroAverages[row + 2, 1]);
                 if (AVgyroTempTable[col, 6] > 32767)
                 {
                     AVgyroTempTable[col, 6] = 32767;
@@ -2545,7 +2545,7 @@ namespace Compass
                 // Temp comp slopes are disabled (unity) - TNT-1935
                 AVgyroTempTable[col, 6] = 16384;
 
-                AVgyroTempTable[col, 7] = gySlopeBb / (RawAVgyroAverages[row + 1, 1] - RawAVgyroAverages[row, 1]);
+                AVgyroTempTable[col, 7] = (RawAVgyroAverages[row + 1, 1] == RawAVgyroAverages[row, 1]) ? 16384 : gySlopeBb / (RawAVgyroAverages[row + 1, 1] - RawAVgyroAverages[row, 1]);
                 if (AVgyroTempTable[col, 7] > 32767)
                 {
                     AVgyroTempTable[col, 7] = 32767;
@@ -2559,7 +2559,7 @@ namespace Compass
 
                 AVgyroTempTable[col, 8] = (2 * (RawAVgyroAverages[row, 5] + RawAVgyroAverages[row + 1, 5] + RawAVgyroAverages[row + 2, 5]) + 3) / 6;
                 AVgyroTempTable[col, 9] = RawAVgyroAverages[row, 2];
-                AVgyroTempTable[col, 10] = gySlopeCa / (RawAVgyroAverages[row, 2] - RawAVgyroAverages[row + 2, 2]);
+                AVgyroTempTable[col, 10] = (RawAVgyroAverages[row, 2] == RawAVgyroAverages[row + 2, 2]) ? 16384 : gySlopeCa / (RawAVgyroAverages[row, 2] - RawAVgyroAverages[row + 2, 2]);
                 if (AVgyroTempTable[col, 10] > 32767)
                 {
                     AVgyroTempTable[col, 10] = 32767;
@@ -2571,7 +2571,7 @@ namespace Compass
                 // Temp comp slopes are disabled (unity) - TNT-1935
                 AVgyroTempTable[col, 10] = 16384;          
 
-                AVgyroTempTable[col, 11] = gySlopeCb / (RawAVgyroAverages[row + 1, 2] - RawAVgyroAverages[row, 2]);
+                AVgyroTempTable[col, 11] = (RawAVgyroAverages[row + 1, 2] == RawAVgyroAverages[row, 2]) ? 16384 : gySlopeCb / (RawAVgyroAverages[row + 1, 2] - RawAVgyroAverages[row, 2]);
                 if (AVgyroTempTable[col, 11] > 32767)
                 {
                     AVgyroTempTable[col, 11] = 32767;
