@@ -430,8 +430,8 @@ namespace Compass
                             /* interpolate two points */
                             linear_value = PutLinArray[sign_ndx + 1, linearization_ndx - 1] +
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] - sign_mask) *
-                                           (PutLinArray[sign_ndx + 1, linearization_ndx - 1] -
-                                            PutLinArray[sign_ndx + 1, linearization_ndx]) /
+                                           (PutLinArray[sign_ndx + 1, linearization_ndx] -
+                                            PutLinArray[sign_ndx + 1, linearization_ndx - 1]) /
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] -
                                             PutLinArray[sign_ndx, linearization_ndx]);
                         }
@@ -546,8 +546,8 @@ namespace Compass
                             /* interpolate two points */
                             linear_value = PutLinArray[sign_ndx + 1, linearization_ndx - 1] +
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] - sign_mask) *
-                                           (PutLinArray[sign_ndx + 1, linearization_ndx - 1] -
-                                            PutLinArray[sign_ndx + 1, linearization_ndx]) /
+                                           (PutLinArray[sign_ndx + 1, linearization_ndx] -
+                                            PutLinArray[sign_ndx + 1, linearization_ndx - 1]) /
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] -
                                             PutLinArray[sign_ndx, linearization_ndx]);
                         }
