@@ -32,9 +32,9 @@ namespace Compass
     public struct _LARGE_INTEGER
     {
         /// <summary>
-        /// Both fields are 64-bit, so this struct is 16 bytes.
+        /// Both fields are 32-bit, so this struct is 8 bytes.
         /// </summary>
-        public UInt64 LowPart;
-        public Int64 HighPart;
+        public UInt32 LowPart;
+        public Int32 HighPart;
     } // LARGE_INTEGER
 }
