@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports CompassLib
 Imports Compass
 Imports System.Threading
 

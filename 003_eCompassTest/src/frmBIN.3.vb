@@ -1,6 +1,5 @@
 Option Strict On
 
-Imports Compass.ModEnumerations
 
 Partial Public Class frmBIN
     Inherits System.Windows.Forms.Form

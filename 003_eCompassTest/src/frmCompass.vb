@@ -1,6 +1,5 @@
 Option Explicit On
 
-Imports CompassLib
 
 Public Class frmCompass
 

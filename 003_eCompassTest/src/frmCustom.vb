@@ -7,7 +7,6 @@ Imports System.IO
 Imports System.Math
 Imports System.Globalization.CultureInfo
 Imports System.Type
-Imports Util
 Imports Compass
 #End Region
 

@@ -1,6 +1,5 @@
 Option Strict On
 
-Imports CompassLib.Instrument.HMR3000
 
 Partial Public Class frmExternal
     Inherits Form

@@ -1,4 +1,3 @@
-Imports CompassLib.Compass
 Imports ZedGraph
 
 Partial Public Class frmExternal

@@ -2,8 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Math
-Imports NetResize.CNEventProvider
-Imports CompassLib
 
 Partial Public Class frmExternal
     Inherits System.Windows.Forms.Form

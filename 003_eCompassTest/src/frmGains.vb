@@ -1,6 +1,5 @@
 Option Strict On
 
-Imports CompassLib
 
 ''' <summary>
 ''' This is a modal confirmation for writing soft-iron gains. The caller reads DialogResult: Yes

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports CompassLib
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmOnboard

@@ -1,4 +1,3 @@
-Imports CompassLib
 
 ''' <summary>
 ''' Dialog that overwrites all compass settings with those in pubRestoreFileSpec. The order is: back

@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports System.IO
-Imports CompassLib
 Imports System.Windows.Forms.DialogResult
 
 Public Class frmSave

@@ -1,8 +1,6 @@
 Imports System.Environment
 Imports System.IO.File
 Imports System.math
-Imports CompassLib.CMPS12
-Imports eCompassTest.Settings
 
 Partial Public Class frmSettings
     Inherits System.Windows.Forms.Form

@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On
 
 Imports Ionic.Zip
-Imports CompassLib.clsCompass
 Imports System.Diagnostics.FileVersionInfo
 Imports System.Math
 

@@ -1,7 +1,4 @@
-Imports CompassLib.CompassLib
-Imports XPThemes
 Imports System.Math
-Imports CompassLib
 
 Partial Public Class frmSettings
     Inherits System.Windows.Forms.Form

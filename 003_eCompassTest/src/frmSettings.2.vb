@@ -1,7 +1,6 @@
 #Region "Imports"
 
 Imports System.IO.Ports
-Imports CompassLib
 Imports ZedGraph
 Imports ZedGraph.ColorSymbolRotator
 Imports Ionic.Zip

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports System.Drawing.Color
-Imports CompassLib
 Partial Public Class frmSettings
 	Inherits System.Windows.Forms.Form
     ''' <summary>

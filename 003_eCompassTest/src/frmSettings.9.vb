@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports CompassLib.Compass
 Imports System.IO.Ports
 
 Partial Public Class frmSettings

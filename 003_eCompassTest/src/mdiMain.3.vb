@@ -1,5 +1,3 @@
-Imports CompassLib.CompassGroupLib.CompassLib
-Imports CompassLib.CompassGroupLib.Utility
 
 Partial Public Class mdiMain
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,3 @@
-Imports CompassLib.cModules
-Imports CompassLib.cConstantEnums
 Partial Public Class mdiMain
     Inherits System.Windows.Forms.Form
 

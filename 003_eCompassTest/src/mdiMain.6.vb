@@ -1,4 +1,3 @@
-Imports CompassLib
 Imports System.Runtime.InteropServices
 
 Partial Public Class mdiMain

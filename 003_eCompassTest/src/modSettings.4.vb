@@ -1,4 +1,3 @@
-Imports CompassLib.Compass
 
 Partial Module modSettings
 

@@ -1,6 +1,3 @@
-Imports CompassLib.NMEA 'For NmeaGPS class
-Imports CompassLib.General 'For Units Class
-
 ''' <summary>
 ''' Each bit of pubForms gates one form: 1 is the status bar, 16 the compass view, 32 the NMEA
 ''' rates, 64 BIN, 512 the settings dialog and 1048576 BNR. A routine writes nothing to its form
