@@ -1985,7 +1985,7 @@ namespace Compass
                 {
                     GyroTempTable[s3, 2] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 GyroTempTable[s3, 2] = 16384;
 
                 GyroTempTable[s3, 3] = (RawGyroAverages[s4 + 1, 0] == RawGyroAverages[s4, 0]) ? 16384 :
@@ -1999,7 +1999,7 @@ namespace Compass
                 {
                     GyroTempTable[s3, 3] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 GyroTempTable[s3, 3] = 16384;
 
                 GyroTempTable[s3, 4] = (2 * (RawGyroAverages[s4, 5] +
@@ -2017,7 +2017,7 @@ namespace Compass
                 {
                     GyroTempTable[s3, 6] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 GyroTempTable[s3, 6] = 16384;
 
                 GyroTempTable[s3, 7] = (RawGyroAverages[s4 + 1, 1] == RawGyroAverages[s4, 1]) ? 16384 :
@@ -2031,7 +2031,7 @@ namespace Compass
                 {
                     GyroTempTable[s3, 7] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 GyroTempTable[s3, 7] = 16384;
             }
             // The sum starts at half the count so that the integer division rounds. For example, a
@@ -2516,7 +2516,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 2] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 2] = 16384;
 
                 AVgyroTempTable[col, 3] = (RawAVgyroAverages[row + 1, 0] == RawAVgyroAverages[row, 0]) ? 16384 : gySlopeAb / (RawAVgyroAverages[row + 1, 0] - RawAVgyroAverages[row, 0]);
@@ -2528,7 +2528,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 3] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 3] = 16384;
 
                 AVgyroTempTable[col, 4] = (2 * (RawAVgyroAverages[row, 4] + RawAVgyroAverages[row + 1, 4] + RawAVgyroAverages[row + 2, 4]) + 3) / 6;
@@ -2542,7 +2542,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 6] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 6] = 16384;
 
                 AVgyroTempTable[col, 7] = (RawAVgyroAverages[row + 1, 1] == RawAVgyroAverages[row, 1]) ? 16384 : gySlopeBb / (RawAVgyroAverages[row + 1, 1] - RawAVgyroAverages[row, 1]);
@@ -2554,7 +2554,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 7] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 7] = 16384;
 
                 AVgyroTempTable[col, 8] = (2 * (RawAVgyroAverages[row, 5] + RawAVgyroAverages[row + 1, 5] + RawAVgyroAverages[row + 2, 5]) + 3) / 6;
@@ -2568,7 +2568,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 10] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 10] = 16384;          
 
                 AVgyroTempTable[col, 11] = (RawAVgyroAverages[row + 1, 2] == RawAVgyroAverages[row, 2]) ? 16384 : gySlopeCb / (RawAVgyroAverages[row + 1, 2] - RawAVgyroAverages[row, 2]);
@@ -2580,7 +2580,7 @@ namespace Compass
                 {
                     AVgyroTempTable[col, 11] = 4096;
                 }
-                // Temp comp slopes are disabled (unity) - TNT-1935
+                // Temp comp slopes are disabled (unity)
                 AVgyroTempTable[col, 11] = 16384;          
             }
             // Set rows with actual measured Vref

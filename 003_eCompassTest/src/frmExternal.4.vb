@@ -188,7 +188,6 @@ Partial Public Class frmExternal
 
                 ' Lets not check the useSoftIron checkbox if it was skipped in SetupExternalCal
                 chkUseSoftIron.Checked = False
-                ' bug 306
                 ' whether old and new same or different, go to highlight old
                 lblOldOffsetX.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
                 lblOldOffsetY.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
@@ -227,7 +226,6 @@ Partial Public Class frmExternal
                     End If
                 End If
 
-                ' bug 306
                 ' highlight new and label it as a recommendation for old and a decision for 2D file
                 lblOldOffsetX.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                 lblOldOffsetY.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
@@ -333,7 +331,7 @@ Partial Public Class frmExternal
     End Sub
 
     Private Sub frmExternal_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
-        'bug 162:  uncheck menu when it leaves focus
+        ' uncheck menu when it leaves focus
         If Not IsNothing(pubMnuItem_CalMag) Then
             ' Unchecks the menu entry when focus moves to another window.
             pubMnuItem_CalMag.Checked = False
@@ -446,7 +444,7 @@ TryAgain:
     End Sub
 
     Private Sub frmExternal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
-        'bug 174:  put menu check here also and use if in activated procedure
+        ' put menu check here also and use if in activated procedure
         If Not IsNothing(pubMnuItem_CalMag) Then
             pubMnuItem_CalMag.Checked = True
         End If

@@ -1,4 +1,4 @@
-' Calibration jobs (issue 9): capture the vertical reference, external calibration live and from a recorded file,
+' Calibration jobs: capture the vertical reference, external calibration live and from a recorded file,
 ' onboard calibration, switching between them, Reset Magnetic Calibration, Remote Mag Cal over the radio link and
 ' Retry after the compass is lost, run through the program's own menu items and handlers against the stand-in.
 Imports System.Reflection

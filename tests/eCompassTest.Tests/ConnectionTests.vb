@@ -1,4 +1,4 @@
-' Connection jobs (issue 5): the program connects to the compass at start and shows the unit in its status bar; the
+' Connection jobs: the program connects to the compass at start and shows the unit in its status bar; the
 ' connect dialog, the FreeWave link, Reset eCompass, the GPS panel, About and Help, run through the program's own
 ' menu items and handlers against the compass stand-in.
 Imports System.Xml

@@ -1,4 +1,4 @@
-' Live windows (issue 6): the Attitude Display, NMEA, BIN, BNR and IMU windows and the window commands, run through
+' Live windows: the Attitude Display, NMEA, BIN, BNR and IMU windows and the window commands, run through
 ' the program's own menu items, buttons and handlers against the compass stand-in.
 Imports System.Drawing
 Imports System.Reflection

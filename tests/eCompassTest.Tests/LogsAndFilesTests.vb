@@ -1,4 +1,4 @@
-' Logs, recording and settings files (issue 8): communication log, settings log, Record NMEA Sentences, Options, Save,
+' Logs, recording and settings files: communication log, settings log, Record NMEA Sentences, Options, Save,
 ' Restore, Load Custom Settings, Encode/Decode and Create zip file, run through the program's own menus and procedures.
 <Collection("Program")>
 Public Class LogsAndFilesTests

@@ -1,4 +1,4 @@
-' Settings jobs (issue 7): Modify eCompass Settings with Auto Zero, Edit Special Settings, Modify Extended Settings,
+' Settings jobs: Modify eCompass Settings with Auto Zero, Edit Special Settings, Modify Extended Settings,
 ' Sample Mode, Create NMEA Message and the compass orientation, run through the program's own handlers.
 Imports System.Reflection
 
