@@ -1117,24 +1117,22 @@ namespace Compass
 			}
 			else 
 			{
-				int uMinMagN = 32767;
 				int uMinMagE = 32767;
+				int uMinMagN = 32767;
 				int uMinMagV = 32767;
-				int uMaxMagN = -32767;
 				int uMaxMagE = -32767;
+				int uMaxMagN = -32767;
 				int uMaxMagV = -32767;
 				for (short i=0; i<numNorm; i++)
 				{
-					// magN is tracked into the E bounds and magE into the N bounds; each axis is
-					// still compared only with itself, so the checks are unaffected.
-					if (norm[i].magN < uMinMagE)
-						uMinMagE = norm[i].magN;
-					if (norm[i].magN > uMaxMagE)
-						uMaxMagE = norm[i].magN;
-					if (norm[i].magE < uMinMagN)
-						uMinMagN = norm[i].magE;
-					if (norm[i].magE > uMaxMagN)
-						uMaxMagN = norm[i].magE;
+					if (norm[i].magN < uMinMagN)
+						uMinMagN = norm[i].magN;
+					if (norm[i].magN > uMaxMagN)
+						uMaxMagN = norm[i].magN;
+					if (norm[i].magE < uMinMagE)
+						uMinMagE = norm[i].magE;
+					if (norm[i].magE > uMaxMagE)
+						uMaxMagE = norm[i].magE;
 					if (norm[i].magV < uMinMagV)
 						uMinMagV = norm[i].magV;
 					if (norm[i].magV > uMaxMagV)
@@ -1145,11 +1143,11 @@ namespace Compass
 					// In 3D each axis must span at least a third of the smallest total field seen;
 					// for example, minMagT 3000 requires a span of 1000 on N, E and V.
 					int minRange = (int)minMagT/3;
-					if (uMaxMagE - uMinMagE < minRange)
+					if (uMaxMagN - uMinMagN < minRange)
 					{
 						return eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW;
 					}
-					else if (uMaxMagN - uMinMagN < minRange)
+					else if (uMaxMagE - uMinMagE < minRange)
 					{
 						return eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW;
 					}
@@ -1162,11 +1160,11 @@ namespace Compass
 				{
 					// In 2D each horizontal axis must span at least the smallest smoothed
 					// horizontal magnitude.
-					if (uMaxMagE - uMinMagE < minMagH)
+					if (uMaxMagN - uMinMagN < minMagH)
 					{
 						return eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW;
 					}
-					else if (uMaxMagN - uMinMagN < minMagH)
+					else if (uMaxMagE - uMinMagE < minMagH)
 					{
 						return eCalibrateStates.CAL_CHECK_RANGE_TOO_LOW;
 					}
