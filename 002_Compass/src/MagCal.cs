@@ -1915,7 +1915,7 @@ if (comObj.CalIs2DwithReference)
 		{
 		// Create augmented matrix A = [B;I] from input matrix B and 
 		// identity matrix I 
-			int signum, k, j, i, a, b;
+			int pivotRow, k, j, i, a, b;
 			// The augmented matrix puts B in columns 1..nn, leaves column nn+1 empty, and places
 			// the identity in columns nn+2..2nn+1.
 			int n = 2 * nn + 1;
@@ -1935,13 +1935,13 @@ if (comObj.CalIs2DwithReference)
 			for (i = 1; i <= nn; i++)
 			{
 				double maxA = Math.Abs(A[i,i]);
-				signum = i;
+				pivotRow = i;
 				for (j = i; j <= nn; j++)
 				{
 					if (maxA < Math.Abs(A[j,i]))
 					{
 						maxA = Math.Abs(A[j,i]);
-						signum = j;
+						pivotRow = j;
 					}
 				}
 
@@ -1953,12 +1953,12 @@ if (comObj.CalIs2DwithReference)
 					return -1;
 				}
 
-				if (signum != i)
+				if (pivotRow != i)
 				{
 					for (j = i; j <= n; j++)
 					{
-						Temp = A[signum,j];
-						A[signum,j] = A[i,j];
+						Temp = A[pivotRow,j];
+						A[pivotRow,j] = A[i,j];
 						A[i,j] = Temp;
 					}
 				}
