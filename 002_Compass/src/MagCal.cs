@@ -3002,22 +3002,22 @@ private double pythag(double a, double b)
 
     // find the right eigenvector 
     // (last negative eigenvalue larger than DELTA)
-    short cnt = 0;
+    short solutionCol = 0;
     
-    // The last eigenvalue below -1e-19 picks the ellipse solution; with none, cnt stays 0 and
+    // The last eigenvalue below -1e-19 picks the ellipse solution; with none, solutionCol stays 0 and
     // column 0 is read unset.
     for (J=1; J<=6; J++)
     {
         if (W[J]<0 && -W[J]>1.0e-19)
-            cnt = J;
+            solutionCol = J;
     }
     // Best Fit 2D Ellipse coefficients
-    Coef_A = S[1 ,cnt];
-    Coef_B = S[2 ,cnt];
-    Coef_C = S[3 ,cnt];
-    Coef_D = S[4 ,cnt];
-    Coef_E = S[5 ,cnt];
-    Coef_F = S[6 ,cnt];
+    Coef_A = S[1 ,solutionCol];
+    Coef_B = S[2 ,solutionCol];
+    Coef_C = S[3 ,solutionCol];
+    Coef_D = S[4 ,solutionCol];
+    Coef_E = S[5 ,solutionCol];
+    Coef_F = S[6 ,solutionCol];
 
     // Scaling A - C by 100000 treats the axes as at 45 degrees when A and C are almost equal,
     // avoiding atan of a huge ratio.
