@@ -3077,14 +3077,10 @@ private double pythag(double a, double b)
     ellipse_h = (short)(r_det*temp_const4 + 0.5);
 
     // Compute compensation gains
-    double gain11, gain12, gain21, gain22;
-    gain11 = this.S11;
-    gain12 = gain21 = this.S12;
-    gain22 = this.S22;
-    UsrXgain = (short)(gain11*16384.0+0.5);
-    UsrXYgain = (short)(gain12*16384.0+0.5);
-    UsrYXgain = (short)(gain21*16384.0+0.5);
-    UsrYgain = (short)(gain22*16384.0+0.5);
+    UsrXgain = (short)(S11*16384.0+0.5);
+    UsrXYgain = (short)(S12*16384.0+0.5);
+    UsrYXgain = (short)(S12*16384.0+0.5);
+    UsrYgain = (short)(S22*16384.0+0.5);
 
 	 Variation();
 
