@@ -1915,7 +1915,7 @@ if (comObj.CalIs2DwithReference)
 		{
 		// Create augmented matrix A = [B;I] from input matrix B and 
 		// identity matrix I 
-			int pivotRow, k, j, i, a, b;
+			int pivotRow, k, j, i, a;
 			// The augmented matrix puts B in columns 1..nn, leaves column nn+1 empty, and places
 			// the identity in columns nn+2..2nn+1.
 			int n = 2 * nn + 1;
@@ -1983,14 +1983,13 @@ if (comObj.CalIs2DwithReference)
 			} // for i
 
 		// Copy the inverted matrix to the output matrix
-		for (a = 1, b = 1; a <= nn; a++)
+		for (a = 1; a <= nn; a++)
 		{
 			// The inverse is read from columns nn+2..2nn+1, skipping the empty column.
 			for (k = nn+2, j = 1; k <= n; k++, j++)
 			{
-				InvB[b,j] = A[a,k];
+				InvB[a,j] = A[a,k];
 			}
-			b++;
 		}
 
 		return 0;
