@@ -950,11 +950,11 @@ namespace Compass
 			{
 				int VtanP, VtanR, VxTilt, VyTilt, VzTilt;
 				double Vk, Vm, Vn, Vs;
-				VtanP = (int)Hi[NumVectors].tanP;
-				VtanR = (int)Hi[NumVectors].tanR;
-				VxTilt = (int)Hi[NumVectors].magX;
-				VyTilt = (int)Hi[NumVectors].magY;
-				VzTilt = (int)Hi[NumVectors].magZ +
+				VtanP = Hi[NumVectors].tanP;
+				VtanR = Hi[NumVectors].tanR;
+				VxTilt = Hi[NumVectors].magX;
+				VyTilt = Hi[NumVectors].magY;
+				VzTilt = Hi[NumVectors].magZ +
 					OldZrefOffset;
 				// tan45 is the raw count that stands for tan(45 deg) = 1, so dividing gives the
 				// true tangent of pitch and roll.
@@ -1635,12 +1635,12 @@ if (comObj.CalIs2DwithReference)
 				if (y >= 0)
 				{
 					pMagnitude = y;
-					return (short)0x4000;
+					return 0x4000;
 				}
 				else
 				{
 					pMagnitude = -y;
-					return (short)-0x4000;
+					return -0x4000;
 				}
 			}
 			if (y == 0)
@@ -1648,12 +1648,12 @@ if (comObj.CalIs2DwithReference)
 				if (x >= 0)
 				{
 					pMagnitude = x;
-					return (short)0x0000;
+					return 0x0000;
 				}
 				else
 				{
 					pMagnitude = -x;
-					return (short)-0x8000;
+					return -0x8000;
 				}
 			}
 		// First need to reduce angle into first quadrant. First check for 
@@ -1669,7 +1669,7 @@ if (comObj.CalIs2DwithReference)
 					if (x == y)		// Handle 45 deg. manually
 					{
 						pMagnitude = 362 * x >> 8;
-						return (short)(0x2000);
+						return 0x2000;
 					}
 					else if (x > y)
 					{
@@ -1691,7 +1691,7 @@ if (comObj.CalIs2DwithReference)
 					if (x == -y)		// Handle -45 deg. manually
 					{
 						pMagnitude = 362 * x >> 8;
-						return (short)(-0x2000);
+						return -0x2000;
 					}
 					else if (x > -y)
 					{
@@ -1715,7 +1715,7 @@ if (comObj.CalIs2DwithReference)
 				if (-x == y)		// Handle 135 deg. manually
 				{
 					pMagnitude = 362 * -x >> 8;
-					return (short)(0x6000);
+					return 0x6000;
 				}
 				else if (-x > y)
 				{
@@ -1737,7 +1737,7 @@ if (comObj.CalIs2DwithReference)
 				if (x == y)
 				{		// Handle -135 deg. manually
 					pMagnitude = 362 * -x >> 8;
-					return (short)(-0x6000);
+					return -0x6000;
 				}
 				else if (x < y)
 				{
@@ -1796,9 +1796,9 @@ if (comObj.CalIs2DwithReference)
 	// quadFlip handled the quadrant shift and/or negation to put it back into
 	// the correct quartile, 360 deg
 			if (flipDir > 0)
-				return (int)(quadFlip + a);
+				return quadFlip + a;
 			else
-				return (int)(quadFlip - a);
+				return quadFlip - a;
 		} // End CordicAtan
 	
 
