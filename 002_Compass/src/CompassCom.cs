@@ -2502,86 +2502,86 @@ namespace Compass
             gySlopeCb = 16384 * (RawAVgyroAverages[13, 2] - RawAVgyroAverages[12, 2]);
 
             // Rows fill
-            for (int row = 0, col = 0; col < AVgyroTempTableRows; col++, row += 3)
+            for (int rawRow = 0, tableRow = 0; tableRow < AVgyroTempTableRows; tableRow++, rawRow += 3)
             {
-                AVgyroTempTable[col, 0] = (2 * (RawAVgyroAverages[row, 3] + RawAVgyroAverages[row + 1, 3] + RawAVgyroAverages[row + 2, 3]) + 3) / 6;
-                AVgyroTempTable[col, 1] = RawAVgyroAverages[row, 0];
-                AVgyroTempTable[col, 2] = (RawAVgyroAverages[row, 0] == RawAVgyroAverages[row + 2, 0]) ? 16384 : gySlopeAa / (RawAVgyroAverages[row, 0] - RawAVgyroAverages[row + 2, 0]);
+                AVgyroTempTable[tableRow, 0] = (2 * (RawAVgyroAverages[rawRow, 3] + RawAVgyroAverages[rawRow + 1, 3] + RawAVgyroAverages[rawRow + 2, 3]) + 3) / 6;
+                AVgyroTempTable[tableRow, 1] = RawAVgyroAverages[rawRow, 0];
+                AVgyroTempTable[tableRow, 2] = (RawAVgyroAverages[rawRow, 0] == RawAVgyroAverages[rawRow + 2, 0]) ? 16384 : gySlopeAa / (RawAVgyroAverages[rawRow, 0] - RawAVgyroAverages[rawRow + 2, 0]);
                 // saturate extremes at max for -avraf << 14
-                if (AVgyroTempTable[col, 2] > 32767)
+                if (AVgyroTempTable[tableRow, 2] > 32767)
                 {
-                    AVgyroTempTable[col, 2] = 32767;
+                    AVgyroTempTable[tableRow, 2] = 32767;
                 }
-                else if (AVgyroTempTable[col, 2] < 4096)   // 2^12
+                else if (AVgyroTempTable[tableRow, 2] < 4096)   // 2^12
                 {
-                    AVgyroTempTable[col, 2] = 4096;
+                    AVgyroTempTable[tableRow, 2] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 2] = 16384;
+                AVgyroTempTable[tableRow, 2] = 16384;
 
-                AVgyroTempTable[col, 3] = (RawAVgyroAverages[row + 1, 0] == RawAVgyroAverages[row, 0]) ? 16384 : gySlopeAb / (RawAVgyroAverages[row + 1, 0] - RawAVgyroAverages[row, 0]);
-                if (AVgyroTempTable[col, 3] > 32767)
+                AVgyroTempTable[tableRow, 3] = (RawAVgyroAverages[rawRow + 1, 0] == RawAVgyroAverages[rawRow, 0]) ? 16384 : gySlopeAb / (RawAVgyroAverages[rawRow + 1, 0] - RawAVgyroAverages[rawRow, 0]);
+                if (AVgyroTempTable[tableRow, 3] > 32767)
                 {
-                    AVgyroTempTable[col, 3] = 32767;
+                    AVgyroTempTable[tableRow, 3] = 32767;
                 }
-                else if (AVgyroTempTable[col, 3] < 4096)
+                else if (AVgyroTempTable[tableRow, 3] < 4096)
                 {
-                    AVgyroTempTable[col, 3] = 4096;
+                    AVgyroTempTable[tableRow, 3] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 3] = 16384;
+                AVgyroTempTable[tableRow, 3] = 16384;
 
-                AVgyroTempTable[col, 4] = (2 * (RawAVgyroAverages[row, 4] + RawAVgyroAverages[row + 1, 4] + RawAVgyroAverages[row + 2, 4]) + 3) / 6;
-                AVgyroTempTable[col, 5] = RawAVgyroAverages[row, 1];
-                AVgyroTempTable[col, 6] = (RawAVgyroAverages[row, 1] == RawAVgyroAverages[row + 2, 1]) ? 16384 : gySlopeBa / (RawAVgyroAverages[row, 1] - RawAVgyroAverages[row + 2, 1]);
-                if (AVgyroTempTable[col, 6] > 32767)
+                AVgyroTempTable[tableRow, 4] = (2 * (RawAVgyroAverages[rawRow, 4] + RawAVgyroAverages[rawRow + 1, 4] + RawAVgyroAverages[rawRow + 2, 4]) + 3) / 6;
+                AVgyroTempTable[tableRow, 5] = RawAVgyroAverages[rawRow, 1];
+                AVgyroTempTable[tableRow, 6] = (RawAVgyroAverages[rawRow, 1] == RawAVgyroAverages[rawRow + 2, 1]) ? 16384 : gySlopeBa / (RawAVgyroAverages[rawRow, 1] - RawAVgyroAverages[rawRow + 2, 1]);
+                if (AVgyroTempTable[tableRow, 6] > 32767)
                 {
-                    AVgyroTempTable[col, 6] = 32767;
+                    AVgyroTempTable[tableRow, 6] = 32767;
                 }
-                else if (AVgyroTempTable[col, 6] < 4096)
+                else if (AVgyroTempTable[tableRow, 6] < 4096)
                 {
-                    AVgyroTempTable[col, 6] = 4096;
+                    AVgyroTempTable[tableRow, 6] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 6] = 16384;
+                AVgyroTempTable[tableRow, 6] = 16384;
 
-                AVgyroTempTable[col, 7] = (RawAVgyroAverages[row + 1, 1] == RawAVgyroAverages[row, 1]) ? 16384 : gySlopeBb / (RawAVgyroAverages[row + 1, 1] - RawAVgyroAverages[row, 1]);
-                if (AVgyroTempTable[col, 7] > 32767)
+                AVgyroTempTable[tableRow, 7] = (RawAVgyroAverages[rawRow + 1, 1] == RawAVgyroAverages[rawRow, 1]) ? 16384 : gySlopeBb / (RawAVgyroAverages[rawRow + 1, 1] - RawAVgyroAverages[rawRow, 1]);
+                if (AVgyroTempTable[tableRow, 7] > 32767)
                 {
-                    AVgyroTempTable[col, 7] = 32767;
+                    AVgyroTempTable[tableRow, 7] = 32767;
                 }
-                else if (AVgyroTempTable[col, 7] < 4096)
+                else if (AVgyroTempTable[tableRow, 7] < 4096)
                 {
-                    AVgyroTempTable[col, 7] = 4096;
+                    AVgyroTempTable[tableRow, 7] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 7] = 16384;
+                AVgyroTempTable[tableRow, 7] = 16384;
 
-                AVgyroTempTable[col, 8] = (2 * (RawAVgyroAverages[row, 5] + RawAVgyroAverages[row + 1, 5] + RawAVgyroAverages[row + 2, 5]) + 3) / 6;
-                AVgyroTempTable[col, 9] = RawAVgyroAverages[row, 2];
-                AVgyroTempTable[col, 10] = (RawAVgyroAverages[row, 2] == RawAVgyroAverages[row + 2, 2]) ? 16384 : gySlopeCa / (RawAVgyroAverages[row, 2] - RawAVgyroAverages[row + 2, 2]);
-                if (AVgyroTempTable[col, 10] > 32767)
+                AVgyroTempTable[tableRow, 8] = (2 * (RawAVgyroAverages[rawRow, 5] + RawAVgyroAverages[rawRow + 1, 5] + RawAVgyroAverages[rawRow + 2, 5]) + 3) / 6;
+                AVgyroTempTable[tableRow, 9] = RawAVgyroAverages[rawRow, 2];
+                AVgyroTempTable[tableRow, 10] = (RawAVgyroAverages[rawRow, 2] == RawAVgyroAverages[rawRow + 2, 2]) ? 16384 : gySlopeCa / (RawAVgyroAverages[rawRow, 2] - RawAVgyroAverages[rawRow + 2, 2]);
+                if (AVgyroTempTable[tableRow, 10] > 32767)
                 {
-                    AVgyroTempTable[col, 10] = 32767;
+                    AVgyroTempTable[tableRow, 10] = 32767;
                 }
-                else if (AVgyroTempTable[col, 10] < 4096)
+                else if (AVgyroTempTable[tableRow, 10] < 4096)
                 {
-                    AVgyroTempTable[col, 10] = 4096;
+                    AVgyroTempTable[tableRow, 10] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 10] = 16384;          
+                AVgyroTempTable[tableRow, 10] = 16384;          
 
-                AVgyroTempTable[col, 11] = (RawAVgyroAverages[row + 1, 2] == RawAVgyroAverages[row, 2]) ? 16384 : gySlopeCb / (RawAVgyroAverages[row + 1, 2] - RawAVgyroAverages[row, 2]);
-                if (AVgyroTempTable[col, 11] > 32767)
+                AVgyroTempTable[tableRow, 11] = (RawAVgyroAverages[rawRow + 1, 2] == RawAVgyroAverages[rawRow, 2]) ? 16384 : gySlopeCb / (RawAVgyroAverages[rawRow + 1, 2] - RawAVgyroAverages[rawRow, 2]);
+                if (AVgyroTempTable[tableRow, 11] > 32767)
                 {
-                    AVgyroTempTable[col, 11] = 32767;
+                    AVgyroTempTable[tableRow, 11] = 32767;
                 }
-                else if (AVgyroTempTable[col, 11] < 4096)
+                else if (AVgyroTempTable[tableRow, 11] < 4096)
                 {
-                    AVgyroTempTable[col, 11] = 4096;
+                    AVgyroTempTable[tableRow, 11] = 4096;
                 }
                 // Temp comp slopes are disabled (unity)
-                AVgyroTempTable[col, 11] = 16384;          
+                AVgyroTempTable[tableRow, 11] = 16384;          
             }
             // Set rows with actual measured Vref
             int rowClose = AVgyroRoomTempRow;
