@@ -2132,7 +2132,7 @@ namespace Compass
             short k = 0;
 
             // Divide the grand call into elements of 8 for communication purposes
-            for (short defhigh = 0; defhigh < 8; defhigh++)
+            for (short record = 0; record < 8; record++)
             {
 
                 NmeaObj.NmeaTextOut = string.Format(NMEA_RD_FMT, readAddress, 8);
@@ -2668,7 +2668,7 @@ namespace Compass
             short k = 0;
 
             // Divide the grand call into elements of 12 for communication purposes
-            for (short defhigh = 0; defhigh < AVgyroTempTableRows; defhigh++)
+            for (short record = 0; record < AVgyroTempTableRows; record++)
             {
                 // Each read asks for 12 words and advances 24 bytes, so record k covers table
                 // column k.
