@@ -819,7 +819,7 @@ namespace Compass
             if (actualRate.Length > actualIndex)
             {
                 // we are enabling one of the sentences
-                PutCompassParameter(rateID, (int)actualIndex);
+                PutCompassParameter(rateID, actualIndex);
                 switch (type)
                 {
                     case eNmeaType.QUERY_HDG:
@@ -2709,7 +2709,7 @@ namespace Compass
                 {
                     for (int i = 0; i < AVgyroTempTableRows; i++)
                     {
-                        AVgyroTempTable[i, j] = (System.UInt16)results[k++];
+                        AVgyroTempTable[i, j] = results[k++];
                     }
                 }
           }
@@ -2912,7 +2912,7 @@ namespace Compass
                 for (col = 1; col < AVgyroTableCols; col += 3)
                 {
                     if (AVgyroTable[0, col] < 0)
-                        AVgyroTable[0, col] += (int)65536;
+                        AVgyroTable[0, col] += 65536;
                 }
             }
 
