@@ -214,8 +214,7 @@ namespace Compass
             // for ports with no match.
             FTDIinstalledList = new string[0];
 
-            RegistryKey ourKey = Registry.LocalMachine;
-            RegistryKey FTDIkey = ourKey.OpenSubKey(@"SYSTEM\CurrentControlSet\Enum\FTDIBUS");
+            RegistryKey FTDIkey = Registry.LocalMachine.OpenSubKey(@"SYSTEM\CurrentControlSet\Enum\FTDIBUS");
             if (FTDIkey != null)
             {
                 int numEntries = 0;
@@ -1054,9 +1053,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_BIN,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_BIN,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetBNR()
@@ -1071,9 +1069,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_BNR,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_BNR,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetCCD()
@@ -1088,9 +1085,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_CCD,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_CCD,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetHTM()
@@ -1105,9 +1101,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HTM,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HTM,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetHDT()
@@ -1122,9 +1117,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HDT,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HDT,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetHDG()
@@ -1139,9 +1133,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HDG,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_HDG,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetXDR()
@@ -1156,9 +1149,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_XDR,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_XDR,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetRCD()
@@ -1173,9 +1165,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_RCD,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_RCD,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         public eReqStatus GetNCD()
@@ -1190,9 +1181,8 @@ namespace Compass
                 return eReqStatus.TUNE_THREAD_EXIT_ERROR;
             }
 
-            eReqStatus rs = NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_NCD,
+            return NmeaObj.processCommand(eNmeaCmd.NMEA_QUERY_NCD,
                 eTNT_ID.ID_DataNotKnown);
-            return rs;
         }
 
         //=========================================
@@ -2584,21 +2574,20 @@ namespace Compass
                 AVgyroTempTable[tableRow, 11] = 16384;          
             }
             // Set rows with actual measured Vref
-            int rowClose = AVgyroRoomTempRow;
-            if (gyroAtemp > AVgyroTempTable[rowClose - 1, 0] &&
-                gyroAtemp < AVgyroTempTable[rowClose + 1, 0])
+            if (gyroAtemp > AVgyroTempTable[AVgyroRoomTempRow - 1, 0] &&
+                gyroAtemp < AVgyroTempTable[AVgyroRoomTempRow + 1, 0])
             {
                 AVgyroTempTable[AVgyroRoomTempRow, 0] = gyroAtemp;
                 AVgyroTempTable[AVgyroRoomTempRow, 1] = gyroA;
             }
-            if (gyroBtemp > AVgyroTempTable[rowClose - 1, 4] &&
-                gyroBtemp < AVgyroTempTable[rowClose + 1, 4])
+            if (gyroBtemp > AVgyroTempTable[AVgyroRoomTempRow - 1, 4] &&
+                gyroBtemp < AVgyroTempTable[AVgyroRoomTempRow + 1, 4])
             {
                 AVgyroTempTable[AVgyroRoomTempRow, 4] = gyroBtemp;
                 AVgyroTempTable[AVgyroRoomTempRow, 5] = gyroB;
             }
-            if (gyroCtemp > AVgyroTempTable[rowClose - 1, 8] &&
-                gyroCtemp < AVgyroTempTable[rowClose + 1, 8])
+            if (gyroCtemp > AVgyroTempTable[AVgyroRoomTempRow - 1, 8] &&
+                gyroCtemp < AVgyroTempTable[AVgyroRoomTempRow + 1, 8])
             {
                 AVgyroTempTable[AVgyroRoomTempRow, 8] = gyroCtemp;
                 AVgyroTempTable[AVgyroRoomTempRow, 9] = gyroC;
