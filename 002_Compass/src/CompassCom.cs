@@ -67,7 +67,7 @@ namespace Compass
         public string NMEA_WR_FMT = "@I{0:X}={1:D}";
         public string NMEA_RD_FMT = "@I{0:X}?{1:D}T";
 
-        public sStat[] Stat = new sStat[20];
+        public sStat[] Stat = new sStat[MAX_ACCUM_VARS];
 
         // Global Variables
         public int CommRetries = 1;
@@ -2068,9 +2068,9 @@ namespace Compass
                 }
             }
 
-            // The address comes from the device address table at index 146 rather than a constant.
-            // It must be filled before this call.
-            int dataAddress = NmeaObj.compassDataAdr[146];
+            // The address comes from the device address table entry for ID_wGyroAvrefRef rather than
+            // a constant. It must be filled before this call.
+            int dataAddress = NmeaObj.compassDataAdr[(int)eTNT_ID.ID_wGyroAvrefRef];
             SerialFlags = (byte)'\0';
             eReqStatus rs = PutCompassParameter(eTNT_ID.ID_fSendTiltRef, 1);
             if ((rs = PutCompassParameter(eTNT_ID.ID_fRunStop, 0)) == eReqStatus.TUNE_SUCCESS)
@@ -2114,7 +2114,7 @@ namespace Compass
             // Eight reads of 8 words give 64 slots, of which only the first 58 are unpacked.
             short[] results = new short[8 * 8];
 
-            int readAddress = NmeaObj.compassDataAdr[146];
+            int readAddress = NmeaObj.compassDataAdr[(int)eTNT_ID.ID_wGyroAvrefRef];
 
             eReqStatus rs = eReqStatus.TUNE_BAD_SENTENCE;
             string[] elementArray;
@@ -2264,7 +2264,7 @@ namespace Compass
                 {
                     if ((rs = PutCompassParameter(eTNT_ID.ID_fSendTiltRef, 1)) == eReqStatus.TUNE_SUCCESS)
                     {
-                        int readAddress = NmeaObj.compassDataAdr[146];
+                        int readAddress = NmeaObj.compassDataAdr[(int)eTNT_ID.ID_wGyroAvrefRef];
                         SerialFlags = (byte)'\0';
 
                         for (i = 0; i < count && (rs == eReqStatus.TUNE_SUCCESS) && (SerialFlags == (byte)'\0'); ) // while not asked to end
@@ -2662,7 +2662,7 @@ namespace Compass
                 // Each read asks for 12 words and advances 24 bytes, so record k covers table
                 // column k.
                 NmeaObj.NmeaTextOut = string.Format("@W{0:X}?{1:D}T",
-                readAddress, 12);
+                readAddress, AVgyroTempTableRows);
                 rs = NmeaObj.processCommand(eNmeaCmd.NMEA_WRITE_TEXT,
                 eTNT_ID.ID_DataNotKnown);
                 if (rs != eReqStatus.TUNE_SUCCESS)
