@@ -205,7 +205,7 @@ namespace Compass
 
             // setup normalization values
             Int32 senseEEpromTemp = 36;
-            Int32 tempDelta, tempErr;
+            Int32 tempDelta, tempDeltaV;
             Int32 inter_tot, temperature;
             sOvenData senseEEprom = new sOvenData();
             int[,,] linData = new int[3, 3, numAngles];
@@ -242,12 +242,12 @@ namespace Compass
             senseEEprom.z_g = oven[4].z_g + (senseEEpromTemp - oven[4].temp_h) * temp_delta_z_g / tempDelta;
 
             // same as above, interpolated over temp_v
-            tempErr = oven[5].temp_v - oven[4].temp_v;
+            tempDeltaV = oven[5].temp_v - oven[4].temp_v;
             if (gain_enable)
             {
-                senseEEprom.x_g = oven[4].x_g + (inter_tot - oven[4].temp_v) * temp_delta_x_g / tempErr;
-                senseEEprom.y_g = oven[4].y_g + (temperature - oven[4].temp_v) * temp_delta_y_g / tempErr;
-                senseEEprom.z_z = oven[4].z_z + (senseEEpromTemp - oven[4].temp_v) * temp_delta_z_z / tempErr;
+                senseEEprom.x_g = oven[4].x_g + (inter_tot - oven[4].temp_v) * temp_delta_x_g / tempDeltaV;
+                senseEEprom.y_g = oven[4].y_g + (temperature - oven[4].temp_v) * temp_delta_y_g / tempDeltaV;
+                senseEEprom.z_z = oven[4].z_z + (senseEEpromTemp - oven[4].temp_v) * temp_delta_z_z / tempDeltaV;
             }
             else
             {
@@ -389,7 +389,7 @@ namespace Compass
             }
 
             /* line 3: linearize the cross-compensated fields */
-            int val, sign_mask, sign_ndx, linearization_ndx, linear_value, sum_sq;
+            int val, magnitude, sign_ndx, linearization_ndx, linear_value, sum_sq;
             for (inter = 0; inter < 3; inter++)
             {
                 for (index = 0; index < 3; index++)
@@ -399,7 +399,7 @@ namespace Compass
                         val = cross[inter, index, inter_2];
                         // The magnitude selects the column. The sign only selects the threshold
                         // and gain rows.
-                        sign_mask = (val < 0) ? (0 - val) : val;
+                        magnitude = (val < 0) ? (0 - val) : val;
                         sign_ndx = 4 * inter;
                         if (val < 0)
                         {
@@ -410,7 +410,7 @@ namespace Compass
                         // relies on each threshold row falling with the column.
                         for (linearization_ndx = 0; linearization_ndx < NUM_ANGLES / 4; linearization_ndx++)
                         {
-                            if (sign_mask >= PutLinArray[sign_ndx, linearization_ndx])
+                            if (magnitude >= PutLinArray[sign_ndx, linearization_ndx])
                             {
                                 break;
                             }
@@ -429,7 +429,7 @@ namespace Compass
                         {
                             /* interpolate two points */
                             linear_value = PutLinArray[sign_ndx + 1, linearization_ndx - 1] +
-                                           (PutLinArray[sign_ndx, linearization_ndx - 1] - sign_mask) *
+                                           (PutLinArray[sign_ndx, linearization_ndx - 1] - magnitude) *
                                            (PutLinArray[sign_ndx + 1, linearization_ndx] -
                                             PutLinArray[sign_ndx + 1, linearization_ndx - 1]) /
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] -
@@ -516,7 +516,7 @@ namespace Compass
                     for (inter_2 = 0; inter_2 < 3; inter_2++)
                     {
                         val = cross[inter_2, index, inter];
-                        sign_mask = (val < 0) ? 0 - val : val;
+                        magnitude = (val < 0) ? 0 - val : val;
                         sign_ndx = 4 * inter_2;
                         if (val < 0)
                         {
@@ -527,7 +527,7 @@ namespace Compass
                         linearization_ndx = 0;
                         while (linearization_ndx < NUM_ANGLES / 4)
                         {
-                            if (sign_mask >= PutLinArray[sign_ndx, linearization_ndx])
+                            if (magnitude >= PutLinArray[sign_ndx, linearization_ndx])
                             {
                                 break;
                             }
@@ -545,7 +545,7 @@ namespace Compass
                         {
                             /* interpolate two points */
                             linear_value = PutLinArray[sign_ndx + 1, linearization_ndx - 1] +
-                                           (PutLinArray[sign_ndx, linearization_ndx - 1] - sign_mask) *
+                                           (PutLinArray[sign_ndx, linearization_ndx - 1] - magnitude) *
                                            (PutLinArray[sign_ndx + 1, linearization_ndx] -
                                             PutLinArray[sign_ndx + 1, linearization_ndx - 1]) /
                                            (PutLinArray[sign_ndx, linearization_ndx - 1] -
