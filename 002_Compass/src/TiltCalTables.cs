@@ -93,11 +93,11 @@ namespace Compass
                 sumY = sumY + tilt[row, 1].y;
                 sumZ = sumZ + tilt[row, 2].z;
             }
-            Xzero = (double)sumX / (double)NUM_ANGLES;
+            Xzero = sumX / (double)NUM_ANGLES;
             x_rt_z = (Int32)Math.Round(Xzero);
-            Yzero = (double)sumY / (double)NUM_ANGLES;
+            Yzero = sumY / (double)NUM_ANGLES;
             y_rt_z = (Int32)Math.Round(Yzero);
-            Zzero = (double)sumZ / (double)NUM_ANGLES;
+            Zzero = sumZ / (double)NUM_ANGLES;
             z_rt_z = (Int32)Math.Round(Zzero);
 
             //  The Raw[] input array, must be restated in terms of zeroes
@@ -146,7 +146,7 @@ namespace Compass
                 highGain[axis] = 1 - gainAdj;
                 lowGain[axis] = 1 + gainAdj;
                 // The gain delta is stored in Q15. In the example, 32768 * 0.0526 rounds to 1725.
-                PutGainDelta[axis] = (int)Math.Round((double)pow15 * gainAdj);
+                PutGainDelta[axis] = (int)Math.Round(pow15 * gainAdj);
             }
 
             //apply gain error of each axis tp Raw[] data
