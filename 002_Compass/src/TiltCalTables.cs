@@ -60,9 +60,7 @@ namespace Compass
             UInt16 senseEEpromIncrement;
             Int32 numAngles = 360 / angleInc;
             sw = File.AppendText(comObj.MatrixFilePath);
-            DateTime dTime = System.DateTime.Now;
-            string timeString = dTime.ToString("\r\n====================\r\ndd-MMM-yy HH:mm:ss.fff\r\n");
-            sw.Write(timeString);
+            sw.Write(System.DateTime.Now.ToString("\r\n====================\r\ndd-MMM-yy HH:mm:ss.fff\r\n"));
             sw.Write(string.Format("Compass ID: {0:D}\r\n", compassID));
 
             // The tables are fixed at 72 angles (5 degree steps) and 12 oven temperatures. Any
