@@ -729,7 +729,7 @@ namespace Compass
             {
                 // Each normalization row is 12 words, and the address advances by 2 bytes per
                 // word.
-                comObj.NmeaObj.NmeaTextOut = string.Format("@P{0:X}?12T", userEepromStart);
+                comObj.NmeaObj.NmeaTextOut = string.Format("@P{0:X}?{1:D}T", userEepromStart, NUM_TEMPERATURES);
                 reqStatus = comObj.NmeaObj.processCommand(eNmeaCmd.NMEA_WRITE_TEXT, eTNT_ID.ID_DataNotKnown);
                 if (eReqStatus.TUNE_SUCCESS == reqStatus)
                 {
