@@ -282,39 +282,35 @@ namespace AIRLib
             m_DblClickDelegate?.Invoke();
         }
 
-        public void KeyDown(ref short a, short b)
+        public void KeyDown(ref short KeyCode, short Shift)
         {
-            // Passing a by ref forwards the handler's change to the caller's KeyCode; b is a copy.
-            m_KeyDownDelegate?.Invoke(ref a, b);
+            // Passing KeyCode by ref forwards the handler's change to the caller; Shift is a copy.
+            m_KeyDownDelegate?.Invoke(ref KeyCode, Shift);
         }
 
-        public void KeyPress(ref short a)
+        public void KeyPress(ref short KeyAscii)
         {
-            m_KeyPressDelegate?.Invoke(ref a);
+            m_KeyPressDelegate?.Invoke(ref KeyAscii);
         }
 
-        public void KeyUp(ref short a, short b)
+        public void KeyUp(ref short KeyCode, short Shift)
         {
-            m_KeyUpDelegate?.Invoke(ref a, b);
+            m_KeyUpDelegate?.Invoke(ref KeyCode, Shift);
         }
 
-        /// <summary>
-        /// The parameters keep the MouseDown order: a is Button, b is Shift, c is x and d is y, in
-        /// pixels.
-        /// </summary>
-        public void MouseDown(short a, short b, int c, int d)
+        public void MouseDown(short Button, short Shift, int x, int y)
         {
-            m_MouseDownDelegate?.Invoke(a, b, c, d);
+            m_MouseDownDelegate?.Invoke(Button, Shift, x, y);
         }
 
-        public void MouseMove(short a, short b, int c, int d)
+        public void MouseMove(short Button, short Shift, int x, int y)
         {
-            m_MouseMoveDelegate?.Invoke(a, b, c, d);
+            m_MouseMoveDelegate?.Invoke(Button, Shift, x, y);
         }
 
-        public void MouseUp(short a, short b, int c, int d)
+        public void MouseUp(short Button, short Shift, int x, int y)
         {
-            m_MouseUpDelegate?.Invoke(a, b, c, d);
+            m_MouseUpDelegate?.Invoke(Button, Shift, x, y);
         }
     }
 
