@@ -108,7 +108,7 @@ namespace AxAIRLib {
         /// type this interop property declares.
         /// </summary>
         [DispId(1)]
-        [ComAliasName("StdType.StdPicture")]
+        [ComAliasName("stdole.StdPicture")]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual Image BackPicture {
             get {
@@ -121,9 +121,9 @@ namespace AxAIRLib {
                 if (ocx == null) {
                     throw new InvalidActiveXStateException("BackPicture", ActiveXInvokeKind.PropertySet);
                 }
-                // The cast to StdType.StdPicture requires GetIPictureFromPicture to return an
+                // The cast to stdole.StdPicture requires GetIPictureFromPicture to return an
                 // object that implements that interop type.
-                ocx.BackPicture = (StdType.StdPicture)GetIPictureFromPicture(value);
+                ocx.BackPicture = (stdole.StdPicture)GetIPictureFromPicture(value);
             }
         }
 
@@ -133,7 +133,7 @@ namespace AxAIRLib {
         /// properties are not valid yet.
         /// </summary>
         [DispId(-512)]
-        [ComAliasName("StdType.StdFont")]
+        [ComAliasName("stdole.StdFont")]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [Browsable(true)]
         public override Font Font {
@@ -148,7 +148,7 @@ namespace AxAIRLib {
             set {
                 base.Font = value;
                 if (ocx != null) {
-                    ocx.Font = (StdType.StdFont)GetIFontFromFont(value);
+                    ocx.Font = (stdole.StdFont)GetIFontFromFont(value);
                 }
             }
         }
@@ -472,7 +472,7 @@ namespace AxAIRLib {
         }
 
         [DispId(20)]
-        [ComAliasName("StdType.StdPicture")]
+        [ComAliasName("stdole.StdPicture")]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         public virtual Image FramePicture {
             get {
@@ -485,7 +485,7 @@ namespace AxAIRLib {
                 if (ocx == null) {
                     throw new InvalidActiveXStateException("FramePicture", ActiveXInvokeKind.PropertySet);
                 }
-                ocx.FramePicture = (StdType.StdPicture)GetIPictureFromPicture(value);
+                ocx.FramePicture = (stdole.StdPicture)GetIPictureFromPicture(value);
             }
         }
 

@@ -18,7 +18,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
-        StdType.StdPicture BackPicture
+        stdole.StdPicture BackPicture
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;
@@ -27,7 +27,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(-512)]
-        StdType.StdFont Font
+        stdole.StdFont Font
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;
@@ -198,7 +198,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(20)]
-        StdType.StdPicture FramePicture
+        stdole.StdPicture FramePicture
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;
@@ -1218,7 +1218,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
-        public extern virtual StdType.StdPicture BackPicture
+        public extern virtual stdole.StdPicture BackPicture
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;
@@ -1227,7 +1227,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(-512)]
-        public extern virtual StdType.StdFont Font
+        public extern virtual stdole.StdFont Font
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;
@@ -1398,7 +1398,7 @@ namespace AIRLib
         }
         
         [System.Runtime.InteropServices.DispIdAttribute(20)]
-        public extern virtual StdType.StdPicture FramePicture
+        public extern virtual stdole.StdPicture FramePicture
         {
             [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
             get;

@@ -1,6 +1,6 @@
 #pragma warning disable CS1591
 
-namespace StdType
+namespace stdole
 {
     /// <summary>
     /// OLE picture (IPictureDisp) as the Air control's picture properties take it.

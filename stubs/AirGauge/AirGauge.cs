@@ -45,8 +45,8 @@ namespace AxAIRLib {
         }
 
         public bool Enabled { get; set; }
-        public StdType.StdPicture BackPicture { get; set; }
-        public StdType.StdFont Font { get; set; }
+        public stdole.StdPicture BackPicture { get; set; }
+        public stdole.StdFont Font { get; set; }
         public short Fonts { get; set; }
         public AIRLib.enumBevelStyle BevelInner { get; set; }
         public AIRLib.enumBevelStyle BevelOuter { get; set; }
@@ -65,7 +65,7 @@ namespace AxAIRLib {
         public double FrameTop { get; set; }
         public double FrameRight { get; set; }
         public double FrameBottom { get; set; }
-        public StdType.StdPicture FramePicture { get; set; }
+        public stdole.StdPicture FramePicture { get; set; }
         public AIRLib.enumOdometerStyle AltBarometerStyle { get; set; }
         public AIRLib.enumOdometerStyle AltThousandStyle { get; set; }
         public double AltBarometer { get; set; }
