@@ -116,23 +116,19 @@ namespace AxAIRLib {
         }
 
         public virtual void Change() {
-            EventArgs changeEvent = new EventArgs();
-            parent.RaiseOnChange(parent, changeEvent);
+            parent.RaiseOnChange(parent, new EventArgs());
         }
 
         public virtual void Turn() {
-            EventArgs turnEvent = new EventArgs();
-            parent.RaiseOnTurn(parent, turnEvent);
+            parent.RaiseOnTurn(parent, new EventArgs());
         }
 
         public virtual void Click() {
-            EventArgs clickEvent = new EventArgs();
-            parent.RaiseOnClickEvent(parent, clickEvent);
+            parent.RaiseOnClickEvent(parent, new EventArgs());
         }
 
         public virtual void DblClick() {
-            EventArgs dblclickEvent = new EventArgs();
-            parent.RaiseOnDblClick(parent, dblclickEvent);
+            parent.RaiseOnDblClick(parent, new EventArgs());
         }
 
         public virtual void KeyDown(ref short keyCode, short shift) {
@@ -154,18 +150,15 @@ namespace AxAIRLib {
         }
 
         public virtual void MouseDown(short button, short shift, int x, int y) {
-            _DAirEvents_MouseDownEvent mousedownEvent = new _DAirEvents_MouseDownEvent(button, shift, x, y);
-            parent.RaiseOnMouseDownEvent(parent, mousedownEvent);
+            parent.RaiseOnMouseDownEvent(parent, new _DAirEvents_MouseDownEvent(button, shift, x, y));
         }
 
         public virtual void MouseMove(short button, short shift, int x, int y) {
-            _DAirEvents_MouseMoveEvent mousemoveEvent = new _DAirEvents_MouseMoveEvent(button, shift, x, y);
-            parent.RaiseOnMouseMoveEvent(parent, mousemoveEvent);
+            parent.RaiseOnMouseMoveEvent(parent, new _DAirEvents_MouseMoveEvent(button, shift, x, y));
         }
 
         public virtual void MouseUp(short button, short shift, int x, int y) {
-            _DAirEvents_MouseUpEvent mouseupEvent = new _DAirEvents_MouseUpEvent(button, shift, x, y);
-            parent.RaiseOnMouseUpEvent(parent, mouseupEvent);
+            parent.RaiseOnMouseUpEvent(parent, new _DAirEvents_MouseUpEvent(button, shift, x, y));
         }
     }
 }
