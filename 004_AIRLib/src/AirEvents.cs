@@ -17,7 +17,7 @@ namespace AIRLib
     /// .NET events of _DAirEvents; the runtime subscribes them through _DAirEvents_EventProvider.
     /// </summary>
     [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(_DAirEvents), typeof(_DAirEvents_EventProvider))]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public interface _DAirEvents_Event
     {
