@@ -28,9 +28,9 @@ namespace Softgroup.NetResize {
         /// </summary>
         private class Item {
             public RectangleF Bounds;
-            public Rectangle Last;
+            public Rectangle LastBounds;
             public Font Font;
-            public float Size;
+            public float FontSize;
             public Font LastFont;
         }
 
@@ -118,9 +118,9 @@ namespace Softgroup.NetResize {
                 float fx = container.CurrentAutoScaleDimensions.Width / container.AutoScaleDimensions.Width;
                 float fy = container.CurrentAutoScaleDimensions.Height / container.AutoScaleDimensions.Height;
                 foreach (Item item in items.Values) {
-                    item.Bounds = new RectangleF(item.Last.X * fx, item.Last.Y * fy, item.Last.Width * fx, item.Last.Height * fy);
+                    item.Bounds = new RectangleF(item.LastBounds.X * fx, item.LastBounds.Y * fy, item.LastBounds.Width * fx, item.LastBounds.Height * fy);
                     item.Font = item.LastFont;
-                    item.Size = item.LastFont.Size;
+                    item.FontSize = item.LastFont.Size;
                 }
                 baseSize = size;
                 scaleX = scaleY = fontScale = 1f;
@@ -150,10 +150,10 @@ namespace Softgroup.NetResize {
             Item item;
             if (!items.TryGetValue(control, out item)) {
                 item = new Item();
-                item.Last = control.Bounds;
+                item.LastBounds = control.Bounds;
                 item.Bounds = new RectangleF(control.Left / scaleX, control.Top / scaleY, control.Width / scaleX, control.Height / scaleY);
                 item.LastFont = item.Font = control.Font;
-                item.Size = control.Font.Size / fontScale;
+                item.FontSize = control.Font.Size / fontScale;
                 items.Add(control, item);
             }
             return item;
@@ -179,14 +179,14 @@ namespace Softgroup.NetResize {
                 if (!ResizeFont || control.Dock != DockStyle.None || (resizeFont.TryGetValue(control, out resize) && !resize)) continue;
                 if (!control.Font.Equals(item.LastFont)) {
                     item.Font = control.Font;
-                    item.Size = control.Font.Size / fontScale;
+                    item.FontSize = control.Font.Size / fontScale;
                 }
-                bool placed = control.Bounds == item.Last;
-                float size = Math.Max(1f, item.Size * scale);
+                bool placed = control.Bounds == item.LastBounds;
+                float size = Math.Max(1f, item.FontSize * scale);
                 Font font = Math.Abs(size - item.Font.Size) < 0.05f ? item.Font : new Font(item.Font.FontFamily, size, item.Font.Style, item.Font.Unit, item.Font.GdiCharSet, item.Font.GdiVerticalFont);
                 if (!font.Equals(control.Font)) control.Font = font;
                 item.LastFont = control.Font;
-                if (placed) item.Last = control.Bounds;
+                if (placed) item.LastBounds = control.Bounds;
             }
         }
 
@@ -200,9 +200,9 @@ namespace Softgroup.NetResize {
                 if (Skipped(control)) continue;
                 Item item = GetItem(control);
                 if (control.Dock == DockStyle.None && !(control is TabPage)) {
-                    if (control.Bounds != item.Last && control.Anchor == (AnchorStyles.Top | AnchorStyles.Left)) item.Bounds = new RectangleF(control.Left / scaleX, control.Top / scaleY, control.Width / scaleX, control.Height / scaleY);
+                    if (control.Bounds != item.LastBounds && control.Anchor == (AnchorStyles.Top | AnchorStyles.Left)) item.Bounds = new RectangleF(control.Left / scaleX, control.Top / scaleY, control.Width / scaleX, control.Height / scaleY);
                     control.SetBounds((int)Math.Round(item.Bounds.X * sx), (int)Math.Round(item.Bounds.Y * sy), (int)Math.Round(item.Bounds.Width * sx), (int)Math.Round(item.Bounds.Height * sy));
-                    item.Last = control.Bounds;
+                    item.LastBounds = control.Bounds;
                 }
                 ScaleBounds(control, sx, sy);
             }
