@@ -25,8 +25,8 @@ namespace AxAIRLib {
             if (host.Parent != null) {
                 host.Parent.Paint += new PaintEventHandler(ParentPaint);
             }
-            host.SizeChanged += new EventHandler(HostMoved);
-            host.LocationChanged += new EventHandler(HostMoved);
+            host.SizeChanged += new EventHandler(HostBoundsChanged);
+            host.LocationChanged += new EventHandler(HostBoundsChanged);
         }
 
         public double Value {
@@ -191,7 +191,7 @@ namespace AxAIRLib {
         public void AboutBox() {
         }
 
-        private void HostMoved(object sender, EventArgs e) {
+        private void HostBoundsChanged(object sender, EventArgs e) {
             if (host.Parent != null) {
                 host.Parent.Invalidate();
             }
