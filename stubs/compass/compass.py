@@ -362,7 +362,7 @@ class Unit:
         if not m:
             self.raise_flag(16)
             return self.err(1)
-        t, a, bit, radix1, op, rest = m.groups()
+        t, a, bit, cmd_radix, op, rest = m.groups()
         a = int(a, 16)
         bit = int(bit) if bit is not None else 0
         if a > 0xFFFF:
@@ -374,12 +374,12 @@ class Unit:
             r = re.match(r'(\d*)([HT]?)$', rest)
             if not r:
                 return self.err(6)
-            n = int(r.group(1) or '1', 16 if radix1 == 'H' else 10)
+            n = int(r.group(1) or '1', 16 if cmd_radix == 'H' else 10)
             if n > 20:
                 return self.err(2)
             if n < 1:
                 return self.err(8)
-            radix = r.group(2) or (radix1 if not r.group(1) else '') or ('T' if self.get('ID_fDecimalHex') else 'H')
+            radix = r.group(2) or (cmd_radix if not r.group(1) else '') or ('T' if self.get('ID_fDecimalHex') else 'H')
             vals = [self.fmt(t, self.mget(t, (a + i * size) & 0xFFFF, bit), radix) for i in range(n)]
             return frame(b'@', ','.join(vals))
         items = rest.split(',')
