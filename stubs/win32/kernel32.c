@@ -242,7 +242,7 @@ int64_t GetPrivateProfileIntA(const char *lpAppName, const char *lpKeyName, int6
 
     if (GetPrivateProfileStringA(lpAppName, lpKeyName, "", buf, sizeof buf, lpFileName) == 0)
         return nDefault;
-    return (int64_t)(int)strtol(buf, NULL, 10);
+    return (int)strtol(buf, NULL, 10);
 }
 
 int64_t WritePrivateProfileStringA(const char *lpAppName, const char *lpKeyName, const char *lpString,
