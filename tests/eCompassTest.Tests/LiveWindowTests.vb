@@ -151,8 +151,8 @@ Public Class LiveWindowTests
                    pubAdministrator = False
                    mainEnableDisableForUnit()
                End Sub)
-        Dim compass As Form = P.OnUi(Function() CType(P.Win.frmCompass, Form))
-        Dim convert As Form = P.OnUi(Function() CType(P.Win.frmConvert, Form))
+        Dim compass As Form = P.OnUi(Function() P.Win.frmCompass)
+        Dim convert As Form = P.OnUi(Function() P.Win.frmConvert)
         P.OnUi(Sub() pubMnuItem_Compass.PerformClick())
         Assert.Same(compass, P.OnUi(Function() P.Main.ActiveMdiChild))
         P.OnUi(Sub() pubMnuItem_Convert.PerformClick())
