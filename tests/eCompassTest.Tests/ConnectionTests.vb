@@ -44,7 +44,7 @@ Public Class ConnectionTests
             Assert.Equal("2", SavedSetting("BaudIndex"))
             Assert.StartsWith("Compass ID:  TNT1600", P.OnUi(Function() P.Main.panCompassID.Text))
         Finally
-            Connect(Sub(f) f.cboBaudRate.SelectedIndex = 3)
+            Connect(Sub(f) f.cboBaudRate.SelectedIndex = DEFAULT_BAUDINDEX)
         End Try
     End Sub
 

@@ -28,7 +28,7 @@ Public Class SettingsTests
     Public Sub AutoZeroWritesOffsetsThatZeroTheTilt()
         P.Unit("gyro", "--pitch 0", "--roll 0", "--pitch0 3.5", "--roll0 -2")
         Try
-            Dim f As frmSettings = OpenSettings(1)
+            Dim f As frmSettings = OpenSettings(SETTINGS_TILTTAB)
             P.OnUi(Sub() f.btnAutoZero.PerformClick())
             Assert.Equal(-35L, P.Param(eTNT_ID.ID_wPitchOffset))
             Assert.Equal(20L, P.Param(eTNT_ID.ID_wRollOffset))
@@ -47,7 +47,7 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub ApplyWritesOnlyTheChangedFieldAndRevertRereadsTheOffsets()
-        Dim f As frmSettings = OpenSettings(0)
+        Dim f As frmSettings = OpenSettings(SETTINGS_GENERALTAB)
         P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wL, "", 77))
         P.OnUi(Sub() f.txtDeviation.Text = "12.5")
         Assert.True(P.OnUi(Function() f.btnApply.Enabled))
@@ -55,7 +55,7 @@ Public Class SettingsTests
         Assert.Equal(125L, P.Param(eTNT_ID.ID_wDeviation))
         Assert.Equal(77L, P.Param(eTNT_ID.ID_wL))
         Assert.Contains("Deviation", LastLog())
-        P.OnUi(Sub() f.TabSettings.SelectedIndex = 1)
+        P.OnUi(Sub() f.TabSettings.SelectedIndex = SETTINGS_TILTTAB)
         P.Until(Function() Not pubNeedToReadTilt)
         P.OnUi(Sub() comWriteParam(eTNT_ID.ID_wPitchOffset, "", 42))
         P.OnUi(Sub() f.txtPitch.Text = "7.0")
@@ -72,11 +72,11 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub LeavingATabWithEditsAsksToSaveAndYesWritesIt()
-        Dim f As frmSettings = OpenSettings(0)
+        Dim f As frmSettings = OpenSettings(SETTINGS_GENERALTAB)
         P.OnUi(Sub() f.txtVariation.Text = "-3.0")
-        Dim text As String = P.Answer(Sub() f.TabSettings.SelectedIndex = 2, DialogResult.Yes)
+        Dim text As String = P.Answer(Sub() f.TabSettings.SelectedIndex = SETTINGS_MAGNETICTAB, DialogResult.Yes)
         Assert.Equal("Do you wish to save the current changes?", text)
-        P.Until(Function() f.TabSettings.SelectedIndex = 2)
+        P.Until(Function() f.TabSettings.SelectedIndex = SETTINGS_MAGNETICTAB)
         Assert.Equal(-30L, P.Param(eTNT_ID.ID_wVariation))
         Assert.False(P.OnUi(Function() f.btnApply.Enabled))
         P.OnUi(Sub() f.Close())
@@ -89,10 +89,10 @@ Public Class SettingsTests
              "--set ID_wBubbleMaxForBias=1820", "--set ID_wAccelBiasError_X=12")
         P.OnUi(Sub() pubSpecial = True)
         Try
-            Dim f As frmSettings = OpenSettings(1)
+            Dim f As frmSettings = OpenSettings(SETTINGS_TILTTAB)
             Assert.True(P.OnUi(Function() f.btnSpecialTilt.Enabled))
             P.Main.BeginInvoke(New Action(Sub() f.btnSpecialTilt.PerformClick()))
-            P.Until(Function() (pubForms And 16777216L) <> 0 AndAlso CStr(P.Win.frmAVTiltSettings.txtMaxeTiltInc.Tag) <> "")
+            P.Until(Function() (pubForms And FORM_AVTILT) <> 0 AndAlso CStr(P.Win.frmAVTiltSettings.txtMaxeTiltInc.Tag) <> "")
             Dim d As frmAVTiltSettings = P.OnUi(Function() P.Win.frmAVTiltSettings)
             Assert.Equal("10.0", P.OnUi(Function() d.txtMaxeTiltInc.Text))
             Assert.Equal("12", P.OnUi(Function() d.lblAccelBiasErrX.Text))
