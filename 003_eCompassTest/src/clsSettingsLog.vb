@@ -83,7 +83,7 @@ Public Class clsSettingsLog
             CloseFile()
             Exit Sub
         End If
-        If (pubForms And 256) = 256 Then
+        If (pubForms And FORM_SETTINGSLOG) = FORM_SETTINGSLOG Then
             frmSettingsLog.ToolTip.SetToolTip(frmSettingsLog.lstLog, "Contents of current settings log file:  " & pubSettingsLog.FileName)
         End If
 
@@ -99,7 +99,7 @@ Public Class clsSettingsLog
         If pubSettingsLog Is Nothing Then
             Exit Sub
         End If
-        If (pubForms And 256) <> 256 Then
+        If (pubForms And FORM_SETTINGSLOG) <> FORM_SETTINGSLOG Then
             Exit Sub
         End If
         ' An empty file has no rows to show.
@@ -255,7 +255,7 @@ Public Class clsSettingsLog
         End Try
         ' Flushing after each row keeps the file current if the program ends unexpectedly.
         LogFile.Flush()
-        If (pubForms And 256) = 256 Then
+        If (pubForms And FORM_SETTINGSLOG) = FORM_SETTINGSLOG Then
             ' If values contain line breaks, each non-empty piece becomes its own list row.
             BufferArray = LogString.Split(Separator)
             For Each TempStr In BufferArray

@@ -15,7 +15,7 @@ Partial Module modSettings
 
         ' Returns without touching any control unless bit 512 of pubForms is set. In that case
         ' pubNeedToReadGeneral also keeps its value.
-        If (pubForms And 512) <> 512 Then Exit Sub
+        If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then Exit Sub
 
         ' Any failing statement below is skipped and execution goes on with the next one. A CDbl
         ' or CBool of empty text, or a trackbar value outside Minimum..Maximum, only leaves that

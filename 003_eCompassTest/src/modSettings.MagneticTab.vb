@@ -12,7 +12,7 @@ Partial Module modSettings
 
         ' Nothing runs unless bit 512 of pubForms is set. In that case pubNeedToReadMagnetic is
         ' also left as it was.
-        If (pubForms And 512) <> 512 Then
+        If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then
             Exit Sub
         End If
         ' From here on, a failing statement is skipped and execution continues with the next one.

@@ -9,7 +9,7 @@ Partial Module modSettings
         propShowGyroWarning = False
         ' The bit is tested before My.Forms.frmSettings is touched, because reading a My.Forms
         ' entry creates the form when it does not exist.
-        If (pubForms And 512) <> 512 Then Exit Function
+        If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then Exit Function
         On Error Resume Next
         If pubUnits.IsGyro = False And pubUnits.IsAV = False Then Exit Function
 
@@ -34,7 +34,7 @@ Partial Module modSettings
 
         ' Checked before My.Forms.frmOnboard is touched so the form is not created just to refresh
         ' it.
-        If (pubForms And 4096) <> 4096 Then Exit Sub
+        If (pubForms And FORM_ONBOARD) <> FORM_ONBOARD Then Exit Sub
         On Error Resume Next
 
         With My.Forms.frmOnboard

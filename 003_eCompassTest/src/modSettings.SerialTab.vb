@@ -23,7 +23,7 @@ Partial Module modSettings
 		Dim ErrMsg As String
 		
 		' Returns without touching any control unless the bit with value 512 is set in pubForms.
-		If (pubForms And 512) <> 512 Then Exit Sub
+		If (pubForms And FORM_SETTINGS) <> FORM_SETTINGS Then Exit Sub
 		
 		' From here on, any runtime error skips only the failing statement. This is what lets a
 		' mode 2 restore from an empty Tag fall through while the pubSkipClick = False that

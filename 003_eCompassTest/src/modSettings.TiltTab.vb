@@ -14,7 +14,7 @@ Partial Module modSettings
         Dim lngAccel As Long, lngBubble As Long
 
         ' Nothing on the page is touched unless the 512 bit of pubForms is set.
-        If ((pubForms And 512) <> 512) Then Exit Sub
+        If ((pubForms And FORM_SETTINGS) <> FORM_SETTINGS) Then Exit Sub
 
         ' Any runtime error skips just the failing statement, so one bad read, conversion or track
         ' bar value does not stop the rest of the page. The pubSkipClick = False that closes each

@@ -8,7 +8,7 @@ Module modUpdate
 
     Public Sub updIDString(ByVal GotUnit As Boolean)
 
-        If (pubForms And 1) <> 1 Then
+        If (pubForms And FORM_MAIN) <> FORM_MAIN Then
             Exit Sub
         End If
 
@@ -28,7 +28,7 @@ Module modUpdate
 
     Public Sub updPort(ByVal GotUnit As Boolean)
 
-        If (pubForms And 1) <> 1 Then
+        If (pubForms And FORM_MAIN) <> FORM_MAIN Then
             Exit Sub
         End If
 
@@ -43,7 +43,7 @@ Module modUpdate
 
     Public Sub updGPS(ByVal GotUnit As Boolean, ByVal SignalNotLost As Boolean)
 
-        If (pubForms And 1) <> 1 Then
+        If (pubForms And FORM_MAIN) <> FORM_MAIN Then
             Exit Sub
         End If
 
@@ -76,7 +76,7 @@ Module modUpdate
 
     Public Sub updBaud(ByVal GotUnit As Boolean)
 
-        If (pubForms And 1) <> 1 Then
+        If (pubForms And FORM_MAIN) <> FORM_MAIN Then
             Exit Sub
         End If
 
@@ -98,7 +98,7 @@ Module modUpdate
 
     Public Sub updSerial(ByVal GotUnit As Boolean)
 
-        If (pubForms And 1) <> 1 Then
+        If (pubForms And FORM_MAIN) <> FORM_MAIN Then
             Exit Sub
         End If
 
@@ -122,7 +122,7 @@ Module modUpdate
     ''' </summary>
     Public Sub updAngles(ByVal GotUnit As Boolean)
         On Error Resume Next
-        If (pubForms And 1) = 1 Then
+        If (pubForms And FORM_MAIN) = FORM_MAIN Then
             If GotUnit = True Then
                 mdiMain.panAngles.Text = "Angles:  " & comGetAnglesString(pubUnits.Angles)
             Else
@@ -130,7 +130,7 @@ Module modUpdate
             End If '(GotUnit = True)
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             modSettings.propRefresh(0, 0)      'Reset compass set up dialog box
             modSettings.propRefresh(1, 0)
         End If
@@ -152,7 +152,7 @@ Module modUpdate
 
         On Error Resume Next
         'If not, turn viewCompass off
-        If (pubForms And 16) <> 16 Then
+        If (pubForms And FORM_COMPASS) <> FORM_COMPASS Then
             Exit Sub
         End If
 
@@ -339,7 +339,7 @@ Module modUpdate
         On Error Resume Next
         Dim HTMSentence As HTM_TYPE
 
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             HTMSentence.headingX10 = 0
             HTMSentence.magStatus = ""
             HTMSentence.pitchX10 = 0
@@ -357,7 +357,7 @@ Module modUpdate
     ''' Shows the NMEA sentence rates from pubUnits on frmNMEA.
     ''' </summary>
     Public Sub updRates()
-        If (pubForms And 32) <> 32 Then
+        If (pubForms And FORM_NMEA) <> FORM_NMEA Then
             Exit Sub
         End If
 
@@ -418,7 +418,7 @@ Module modUpdate
     ''' </summary>
     Public Sub updBIN(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             If (pubUnits.BINFlag And 2) = 2 Then
                 updBINRawTilt(BINSentence)
             End If
@@ -450,7 +450,7 @@ Module modUpdate
         ' 16384 counts gives 90.00 degrees, and 65535 gives just under 360.
         Dim ANGLE_MULTIPLIER As Single = 0.005493164    '360 / 65536
 
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             If pubBINAnglesInDegrees = True Then
                 frmBIN.lblAngleHeading.Text = Format(BINSentence.AngleHeading * ANGLE_MULTIPLIER, "0.00")
                 frmBIN.lblAnglePitch.Text = Format(BINSentence.AnglePitch * ANGLE_MULTIPLIER, "0.00")
@@ -474,7 +474,7 @@ Module modUpdate
 
     Public Sub updBINNormMag(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             frmBIN.lblNormMagTiltX.Text = BINSentence.NormMagTiltX
             frmBIN.lblNormMagTiltY.Text = BINSentence.NormMagTiltY
             frmBIN.lblNormMagX.Text = BINSentence.NormMagX
@@ -494,7 +494,7 @@ Module modUpdate
         ' the same scale.
         Dim MULTIPLIER As Single = 0.001373291  ' 90 / (65536/4)
 
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             If pubBINAnglesInDegrees = True Then
                 frmBIN.lblNormTiltA.Text = Format(BINSentence.NormTiltA * MULTIPLIER, "0.00")
                 frmBIN.lblNormTiltB.Text = Format(BINSentence.NormTiltB * MULTIPLIER, "0.00")
@@ -520,7 +520,7 @@ Module modUpdate
     ''' </summary>
     Public Sub updBINRawGyro(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             frmBIN.lblRawGyroA.Text = BINSentence.RawGyroA
             frmBIN.lblRawGyroB.Text = BINSentence.RawGyroB
             frmBIN.lblRawGyroAvref.Text = BINSentence.RawGyroAvref
@@ -532,7 +532,7 @@ Module modUpdate
 
     Public Sub updBINRawMag(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             frmBIN.lblRawMagA.Text = BINSentence.RawMagA
             frmBIN.lblRawMagB.Text = BINSentence.RawMagB
             frmBIN.lblRawMagC.Text = BINSentence.RawMagC
@@ -546,7 +546,7 @@ Module modUpdate
 
     Public Sub updBINRawTilt(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             frmBIN.lblRawTiltAp.Text = BINSentence.RawTiltAp
             frmBIN.lblRawTiltAm.Text = BINSentence.RawTiltAm
             frmBIN.lblRawTiltBp.Text = BINSentence.RawTiltBp
@@ -565,7 +565,7 @@ Module modUpdate
     ''' </summary>
     Public Sub updBINRate()
 
-        If (pubForms And 64) <> 64 Then
+        If (pubForms And FORM_BIN) <> FORM_BIN Then
             Exit Sub
         End If
 
@@ -633,7 +633,7 @@ Module modUpdate
     ''' </summary>
     Public Sub updBNR(ByVal BNRSentence As BNR_TYPE)
         On Error Resume Next
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
             If pubCompass.mBNR.hasMixData Then
                 updBNRMixData(BNRSentence)
             End If
@@ -664,7 +664,7 @@ Module modUpdate
 
     Public Sub updBNRIMU(ByVal BNRSentence As BNR_TYPE)
         On Error Resume Next
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
             frmBNR.lblIMUAccelXNow.Text = BNRSentence.IMUAccelXNow
             frmBNR.lblIMUAccelYNow.Text = BNRSentence.IMUAccelYNow
             frmBNR.lblIMUAccelZNow.Text = BNRSentence.IMUAccelZNow
@@ -690,7 +690,7 @@ Module modUpdate
 
         Dim ANGLE_MULTIPLIER As Single = 0.005493164 '360 / 65536
 
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             frmBNR.lblNormTiltAccelXNow.Text = BNRSentence.NormTiltAccelXNow
             frmBNR.lblNormTiltAccelYNow.Text = BNRSentence.NormTiltAccelYNow
@@ -725,7 +725,7 @@ Module modUpdate
 
         Dim ANGLE_MULTIPLIER As Single = 0.005493164 '360 / 65536
 
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
 
             frmBNR.lblNormMagX.Text = BNRSentence.NormMagX
@@ -753,7 +753,7 @@ Module modUpdate
 
     Public Sub updBNRRawMag(ByVal BNRSentence As BNR_TYPE)
         On Error Resume Next
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             frmBNR.lblRawMagA.Text = BNRSentence.RawMagA
             frmBNR.lblRawMagB.Text = BNRSentence.RawMagB
@@ -771,7 +771,7 @@ Module modUpdate
 
     Public Sub updBNRRawGyro(ByVal BNRSentence As BNR_TYPE)
         On Error Resume Next
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             frmBNR.lblRawGyroA.Text = BNRSentence.RawGyroA
             frmBNR.lblRawGyroB.Text = BNRSentence.RawGyroB
@@ -791,7 +791,7 @@ Module modUpdate
     End Sub
     Public Sub updBNRRawTilt(ByVal BNRSentence As BNR_TYPE)
         On Error Resume Next
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             frmBNR.lblRawTiltAccelA.Text = BNRSentence.RawTiltAccelA
             frmBNR.lblRawTiltAccelB.Text = BNRSentence.RawTiltAccelB
@@ -818,7 +818,7 @@ Module modUpdate
 
         Dim ANGLE_MULTIPLIER As Single = 0.005493164 '360/65536
 
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             frmBNR.lblMixDataeTiltXNow.Text = BNRSentence.MixDataeTiltXNow
             frmBNR.lblMixDataAccelX.Text = BNRSentence.MixDataAccelX
@@ -861,7 +861,7 @@ Module modUpdate
         On Error Resume Next
         Dim ANGLE_MULTIPLIER As Single = 0.005493164 '360 x (1/65536)
 
-        If (pubForms And 1048576) = 1048576 Then
+        If (pubForms And FORM_BNR) = FORM_BNR Then
 
             ' Incline and dip are scaled along with the other angles. Magnitudes, voltage,
             ' temperature and gyro rates stay raw, and temperature is not divided by 10 as it is
@@ -897,7 +897,7 @@ Module modUpdate
     ''' Copies the BNR rate and the BNRFlag bits into the BNR form's label and check boxes.
     ''' </summary>
     Public Sub updBNRRate()
-        If (pubForms And 1048576) <> 1048576 Then
+        If (pubForms And FORM_BNR) <> FORM_BNR Then
             Exit Sub
         End If
 
