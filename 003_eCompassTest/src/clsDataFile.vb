@@ -77,7 +77,7 @@ Public Class clsDataFile
         Try
             TheFile.WriteLine(ShortMessage)
         Catch ex As Exception
-            Call mainReportError("An error occurred while writing to the  file:  " & TheFileStream.Name, "Error:  " & ex.Message, 5)
+            Call mainReportError("An error occurred while writing to the  file:  " & TheFileStream.Name, "Error:  " & ex.Message, REPORT_ERRORNOLOG)
             Exit Sub
         End Try
 

@@ -58,7 +58,7 @@ Public Class clsRecord
 			Try
 				RecFile.WriteLine(Header)
 			Catch ex As Exception
-				mainReportError("An error occurred while opening the file:  " & RecFileStream.Name, "Error:  " & ex.Message, 2)
+				mainReportError("An error occurred while opening the file:  " & RecFileStream.Name, "Error:  " & ex.Message, REPORT_ERROR)
 				Exit Sub
 			End Try
 			' Flushed at once so the header is on disk before any readings arrive.
@@ -295,7 +295,7 @@ Public Class clsRecord
 		Try
 			RecFile.WriteLine(sMessage)
 		Catch ex As Exception
-			mainReportError("Error recording sentences to file:  " & RecFileStream.Name, "Error:  " & ex.Message, 5)
+			mainReportError("Error recording sentences to file:  " & RecFileStream.Name, "Error:  " & ex.Message, REPORT_ERRORNOLOG)
 			Exit Sub
 		End Try
 		' Flushed after every line so the file on disk keeps up with the incoming readings.

@@ -351,7 +351,7 @@ Public Function fileGetCustomSettings(ByVal FileName As String, ByRef TheArray()
 
     ' Check if file exists, report an error if not
     If Not My.Computer.FileSystem.FileExists(FileName) Then
-        mainReportError("Can't find " & FileName & " containing custom settings", "", 2)
+        mainReportError("Can't find " & FileName & " containing custom settings", "", REPORT_ERROR)
         Exit Function
     End If
 

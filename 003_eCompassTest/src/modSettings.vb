@@ -56,7 +56,7 @@ Partial Module modSettings
             temp = "Invalid Angles value:  " & valid & vbNewLine
             temp = temp & "Defaulting to " & invalid
 
-            mainReportError(temp, "", 2)
+            mainReportError(temp, "", REPORT_ERROR)
         End If
 
         propGetAngles = True
@@ -191,7 +191,7 @@ Leave:
             Case 3
                 propRefreshSerialTab(TabIndex, ReadValues)
             Case Else
-                mainReportError("Invalid Settings tab", "TabIndex = " & CStr(TabIndex), 2)
+                mainReportError("Invalid Settings tab", "TabIndex = " & CStr(TabIndex), REPORT_ERROR)
         End Select
 
     End Sub

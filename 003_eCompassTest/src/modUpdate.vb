@@ -62,7 +62,7 @@ Module modUpdate
                     If (pubCompass.WantGPSinput = True) Then
                         mdiMain.panGPS.Text = "GPS Status:  OFF"
                         mdiMain.SetGPSMessage(True, "Signal from GPS was not found.")
-                        mainReportError("Signal from GPS was not found.", "", 3)
+                        mainReportError("Signal from GPS was not found.", "", REPORT_SILENT)
                     End If
                 End If                '(pubGPSPort >= 0 And pubCompass.WantGPSinput = True And pubCompass.NmeaObj.GPSportValid = True)
             Else
