@@ -419,25 +419,25 @@ Module modUpdate
     Public Sub updBIN(ByVal BINSentence As BIN_TYPE)
         On Error Resume Next
         If (pubForms And FORM_BIN) = FORM_BIN Then
-            If (pubUnits.BINFlag And 2) = 2 Then
+            If (pubUnits.BINFlag And BIN_RAWTILT) = BIN_RAWTILT Then
                 updBINRawTilt(BINSentence)
             End If
-            If (pubUnits.BINFlag And 4) = 4 Then
+            If (pubUnits.BINFlag And BIN_RAWMAG) = BIN_RAWMAG Then
                 updBINRawMag(BINSentence)
             End If
-            If (pubUnits.BINFlag And 8) = 8 Then
+            If (pubUnits.BINFlag And BIN_RAWACCEL) = BIN_RAWACCEL Then
                 updBINRawAccel(BINSentence)
             End If
-            If (pubUnits.BINFlag And 16) = 16 Then
+            If (pubUnits.BINFlag And BIN_RAWGYRO) = BIN_RAWGYRO Then
                 updBINRawGyro(BINSentence)
             End If
-            If (pubUnits.BINFlag And 32) = 32 Then
+            If (pubUnits.BINFlag And BIN_NORMTILT) = BIN_NORMTILT Then
                 updBINNormTilt(BINSentence)
             End If
-            If (pubUnits.BINFlag And 64) = 64 Then
+            If (pubUnits.BINFlag And BIN_NORMMAG) = BIN_NORMMAG Then
                 updBINNormMag(BINSentence)
             End If
-            If (pubUnits.BINFlag And 128) = 128 Then
+            If (pubUnits.BINFlag And BIN_ANGLE) = BIN_ANGLE Then
                 updBINAngle(BINSentence)
             End If
         End If
@@ -581,42 +581,42 @@ Module modUpdate
         ' state set here. Bit 8, raw accel, has no check box.
         pubSkipClick = True
 
-        If (pubUnits.BINFlag And 2) = 2 Then
+        If (pubUnits.BINFlag And BIN_RAWTILT) = BIN_RAWTILT Then
             frmBIN.chkRawTilt.Checked = True
         Else
             frmBIN.chkRawTilt.Checked = False
         End If
         frmBIN.chkRawTilt.Tag = frmBIN.chkRawTilt.Checked
 
-        If (pubUnits.BINFlag And 4) = 4 Then
+        If (pubUnits.BINFlag And BIN_RAWMAG) = BIN_RAWMAG Then
             frmBIN.chkRawMag.Checked = True
         Else
             frmBIN.chkRawMag.Checked = False
         End If
         frmBIN.chkRawMag.Tag = frmBIN.chkRawMag.Checked
 
-        If (pubUnits.BINFlag And 16) = 16 Then
+        If (pubUnits.BINFlag And BIN_RAWGYRO) = BIN_RAWGYRO Then
             frmBIN.chkRawGyro.Checked = True
         Else
             frmBIN.chkRawGyro.Checked = False
         End If
         frmBIN.chkRawGyro.Tag = frmBIN.chkRawGyro.Checked
 
-        If (pubUnits.BINFlag And 32) = 32 Then
+        If (pubUnits.BINFlag And BIN_NORMTILT) = BIN_NORMTILT Then
             frmBIN.chkNormTilt.Checked = True
         Else
             frmBIN.chkNormTilt.Checked = False
         End If
         frmBIN.chkNormTilt.Tag = frmBIN.chkNormTilt.Checked
 
-        If (pubUnits.BINFlag And 64) = 64 Then
+        If (pubUnits.BINFlag And BIN_NORMMAG) = BIN_NORMMAG Then
             frmBIN.chkNormMag.Checked = True
         Else
             frmBIN.chkNormMag.Checked = False
         End If
         frmBIN.chkNormMag.Tag = frmBIN.chkNormMag.Checked
 
-        If (pubUnits.BINFlag And 128) = 128 Then
+        If (pubUnits.BINFlag And BIN_ANGLE) = BIN_ANGLE Then
             frmBIN.chkAngle.Checked = True
         Else
             frmBIN.chkAngle.Checked = False
@@ -914,28 +914,28 @@ Module modUpdate
         pubSkipClick = True
         ' BNRFlag bits differ from BINFlag. 128 is compass, 64 IMU, 32 normalised mag, 16
         ' normalised tilt, 8 raw mag, 4 raw tilt, 2 raw gyro and 1 mix data.
-        If (pubUnits.BNRFlag And 128) = 128 Then
+        If (pubUnits.BNRFlag And BNR_COMPASS) = BNR_COMPASS Then
             frmBNR.chkCompass.Checked = True
         Else
             frmBNR.chkCompass.Checked = False
         End If
         frmBNR.chkCompass.Tag = frmBNR.chkCompass.Checked
 
-        If (pubUnits.BNRFlag And 64) = 64 Then
+        If (pubUnits.BNRFlag And BNR_IMU) = BNR_IMU Then
             frmBNR.chkIMU.Checked = True
         Else
             frmBNR.chkIMU.Checked = False
         End If
         frmBNR.chkIMU.Tag = frmBNR.chkIMU.Checked
 
-        If (pubUnits.BNRFlag And 32) = 32 Then
+        If (pubUnits.BNRFlag And BNR_NORMMAG) = BNR_NORMMAG Then
             frmBNR.chkNormMag.Checked = True
         Else
             frmBNR.chkNormMag.Checked = False
         End If
         frmBNR.chkNormMag.Tag = frmBNR.chkNormMag.Checked
 
-        If (pubUnits.BNRFlag And 16) = 16 Then
+        If (pubUnits.BNRFlag And BNR_NORMTILT) = BNR_NORMTILT Then
             frmBNR.chkNormTilt.Checked = True
         Else
             frmBNR.chkNormTilt.Checked = False
@@ -943,28 +943,28 @@ Module modUpdate
         frmBNR.chkNormTilt.Tag = frmBNR.chkNormTilt.Checked
 
 
-        If (pubUnits.BNRFlag And 8) = 8 Then
+        If (pubUnits.BNRFlag And BNR_RAWMAG) = BNR_RAWMAG Then
             frmBNR.chkRawMag.Checked = True
         Else
             frmBNR.chkRawMag.Checked = False
         End If
         frmBNR.chkRawMag.Tag = frmBNR.chkRawMag.Checked
 
-        If (pubUnits.BNRFlag And 4) = 4 Then
+        If (pubUnits.BNRFlag And BNR_RAWTILT) = BNR_RAWTILT Then
             frmBNR.chkRawTilt.Checked = True
         Else
             frmBNR.chkRawTilt.Checked = False
         End If
         frmBNR.chkRawTilt.Tag = frmBNR.chkRawTilt.Checked
 
-        If (pubUnits.BNRFlag And 2) = 2 Then
+        If (pubUnits.BNRFlag And BNR_RAWGYRO) = BNR_RAWGYRO Then
             frmBNR.chkRawGyro.Checked = True
         Else
             frmBNR.chkRawGyro.Checked = False
         End If
         frmBNR.chkRawGyro.Tag = frmBNR.chkRawGyro.Checked
 
-        If (pubUnits.BNRFlag And 1) = 1 Then
+        If (pubUnits.BNRFlag And BNR_MIXDATA) = BNR_MIXDATA Then
             frmBNR.chkMixData.Checked = True
         Else
             frmBNR.chkMixData.Checked = False
