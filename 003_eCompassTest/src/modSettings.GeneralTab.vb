@@ -31,7 +31,7 @@ Partial Module modSettings
                     ' Comparison binds before And, so this tests AnglesX10 And (Angles = 0). Only
                     ' then does the device send tenths of a degree, for example 123 becomes
                     ' "12.3". Otherwise the raw integer is shown.
-                    If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
+                    If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         Dim s As String = Format(System.Math.Round(lngValue / 10, 1), "0.0")
                         ' Tag keeps the same text as the box so a restore can put it back after an
                         ' edit or a clear.
@@ -67,7 +67,7 @@ Partial Module modSettings
                 If comReadParam(eTNT_ID.ID_wVariation, "Error reading Variation", lngValue) Then
                     If frmSettings.txtVariation.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtVariation.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
-                    If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
+                    If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         Dim s As String = Format(System.Math.Round(lngValue / 10, 1), "0.0")
                         frmSettings.txtVariation.Tag = s
                         frmSettings.txtVariation.Text = s
@@ -102,7 +102,7 @@ Partial Module modSettings
                     ' Angles 0 selects degrees, 1 milliradians and 2 mils. Any other value selects
                     ' the 16-bit option.
                     Select Case pubUnits.Angles
-                        Case 0
+                        Case ANGLES_DEGREES
                             ' CType(True, Int32) is -1 in VB, so Tags hold "-1" or "0". CBool
                             ' turns them back into True or False on restore.
                             frmSettings.optDegrees.Tag = CType(True, Int32).ToString
@@ -110,13 +110,13 @@ Partial Module modSettings
                             frmSettings.optMillirad.Tag = CType(False, Int32).ToString
                             frmSettings.opt16Bit.Tag = CType(False, Int32).ToString
                             frmSettings.optDegrees.Checked = True
-                        Case 2
+                        Case ANGLES_MILS
                             frmSettings.optMils.Tag = CType(True, Int32).ToString
                             frmSettings.optDegrees.Tag = CType(False, Int32).ToString
                             frmSettings.optMillirad.Tag = CType(False, Int32).ToString
                             frmSettings.opt16Bit.Tag = CType(False, Int32).ToString
                             frmSettings.optMils.Checked = True
-                        Case 1
+                        Case ANGLES_MILLIRAD
                             frmSettings.optMillirad.Tag = CType(True, Int32).ToString
                             frmSettings.optDegrees.Tag = CType(False, Int32).ToString
                             frmSettings.optMils.Tag = CType(False, Int32).ToString
@@ -377,7 +377,7 @@ Partial Module modSettings
                 If comReadParam(eTNT_ID.ID_wL, "Error reading Difference Knee", lngValue) Then
                     If frmSettings.txtKnee.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtKnee.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
-                    If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
+                    If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         Dim s As String = Format(System.Math.Round(lngValue / 10, 1), "0.0")
                         frmSettings.txtKnee.Tag = s
                         frmSettings.txtKnee.Text = s
@@ -423,7 +423,7 @@ Partial Module modSettings
                     End If
                     If frmSettings.txtResetLevel.ForeColor <> lngColor Then frmSettings.txtResetLevel.ForeColor = lngColor
                     pubSkipClick = True
-                    If (pubUnits.AnglesX10 And pubUnits.Angles = 0) Then
+                    If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         Dim s As String = Format(System.Math.Round(lngValue / 10, 1), "0.0")
                         frmSettings.txtResetLevel.Tag = s
                         frmSettings.txtResetLevel.Text = s

@@ -34,7 +34,7 @@ Partial Module modSettings
                     pubSkipClick = True
                     ' With AnglesX10 set and Angles = 0 the raw value is in tenths, so 455 shows
                     ' as "45.5". Otherwise the raw integer is shown as it is.
-                    If pubUnits.AnglesX10 And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
                         strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
                         ' Tag keeps the text exactly as read, so UseTag can restore it without
                         ' another read from the unit.
@@ -72,7 +72,7 @@ Partial Module modSettings
                 If comReadParam(Compass.eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", lngTemp) Then
                     If frmSettings.txtRoll.ForeColor <> Color.Black Then frmSettings.txtRoll.ForeColor = Color.Black
                     pubSkipClick = True
-                    If pubUnits.AnglesX10 And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
                         strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
                         frmSettings.txtRoll.Tag = strTemp
                         frmSettings.txtRoll.Text = strTemp
@@ -625,7 +625,7 @@ Partial Module modSettings
                     pubSkipClick = True
                     ' Alarm and warning limits follow the same tenths rule as the offsets, so raw
                     ' 300 shows as "30.0".
-                    If pubUnits.AnglesX10 And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
                         strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
                         frmSettings.txtAlarm.Tag = strTemp
                         frmSettings.txtAlarm.Text = strTemp
@@ -664,7 +664,7 @@ Partial Module modSettings
                         frmSettings.txtWarn.ForeColor = Color.Black
                     End If
                     pubSkipClick = True
-                    If pubUnits.AnglesX10 And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
                         strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
                         frmSettings.txtWarn.Tag = strTemp
                         frmSettings.txtWarn.Text = strTemp

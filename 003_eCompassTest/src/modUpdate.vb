@@ -213,20 +213,20 @@ Module modUpdate
                 'Show compass first
                 Select Case pubUnits.Angles
                     ' Angles 0 shows the X10 value unscaled; both branches assign the same thing.
-                    ' Case 3 scales by 360/65536, so 32768 counts gives 180.0.
-                    Case 0
-                        If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = 1) And (pubUnits.Angles = 0) Then
+                    ' ANGLES_16BIT scales by 360/65536, so 32768 counts gives 180.0.
+                    Case ANGLES_DEGREES
+                        If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                             tempHeadingString = HTMSentence.headingX10
                         Else
                             tempHeadingString = HTMSentence.headingX10
                         End If
-                    Case 2
+                    Case ANGLES_MILS
                         tempHeadingString = HTMSentence.headingX10 * 0.05625
 
-                    Case 1
+                    Case ANGLES_MILLIRAD
                         tempHeadingString = HTMSentence.headingX10 * 0.057297469361769854
 
-                    Case 3
+                    Case ANGLES_16BIT
                         tempHeadingString = (HTMSentence.headingX10 * 0.0054931640625)
                 End Select
                 frmCompass.lblHeading.Text = Format(Val(tempHeadingString), "0.0")
@@ -288,19 +288,19 @@ Module modUpdate
             ' tempHeadingString is reused here for pitch and below for roll, with the same unit
             ' scaling as the heading.
             Select Case pubUnits.Angles
-                Case 0
-                    If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = 1) And (pubUnits.Angles = 0) Then
+                Case ANGLES_DEGREES
+                    If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         tempHeadingString = HTMSentence.pitchX10
                     Else
                         tempHeadingString = HTMSentence.pitchX10
                     End If
-                Case 2
+                Case ANGLES_MILS
                     tempHeadingString = HTMSentence.pitchX10 * 0.05625
 
-                Case 1
+                Case ANGLES_MILLIRAD
                     tempHeadingString = HTMSentence.pitchX10 * 0.057297469361769854
 
-                Case 3
+                Case ANGLES_16BIT
                     tempHeadingString = (HTMSentence.pitchX10 * 0.0054931640625)
             End Select
             ' The label is formatted from the value read back from the control, not from the
@@ -309,19 +309,19 @@ Module modUpdate
             frmCompass.lblPitch.Text = Format(frmCompass.AxAirPitchRoll.AHPitch, "0.0")
 
             Select Case pubUnits.Angles
-                Case 0
-                    If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = 1) And (pubUnits.Angles = 0) Then
+                Case ANGLES_DEGREES
+                    If (pubUnits.AnglesX10 = True) And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         tempHeadingString = HTMSentence.rollX10
                     Else
                         tempHeadingString = HTMSentence.rollX10
                     End If
-                Case 2
+                Case ANGLES_MILS
                     tempHeadingString = HTMSentence.rollX10 * 0.05625
 
-                Case 1
+                Case ANGLES_MILLIRAD
                     tempHeadingString = HTMSentence.rollX10 * 0.057297469361769854
 
-                Case 3
+                Case ANGLES_16BIT
                     tempHeadingString = (HTMSentence.rollX10 * 0.0054931640625)
             End Select
 
@@ -362,7 +362,7 @@ Module modUpdate
         End If
 
         On Error Resume Next
-        If pubUnits.OperatingMode = 0 Then
+        If pubUnits.OperatingMode = MODE_STROBE Then
             ' Operating mode 0 shows "-" for all seven rates.
             frmNMEA.lblHDGUpdateRate.Text = "-"
             frmNMEA.lblXDRUpdateRate.Text = "-"
