@@ -23,7 +23,7 @@ Partial Module modSettings
         On Error Resume Next
 
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_wDeviation, "Error reading Deviation", lngValue) Then
                     If frmSettings.txtDeviation.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtDeviation.ForeColor = System.Drawing.Color.Black
                     ' pubSkipClick stays True only while this code itself changes control values.
@@ -48,14 +48,14 @@ Partial Module modSettings
                 End If
                 ' The units label is updated even when the read fails.
                 frmSettings.lblDeviationUnits.Text = comGetAnglesString(pubUnits.Angles)
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtDeviation.ForeColor = Color.Black
                 ' Emptying Tag too means a restore after a clear gives an empty box.
                 frmSettings.txtDeviation.Tag = ""
                 frmSettings.txtDeviation.Text = ""
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 ' Tag holds the last read text, or "" after a clear.
                 frmSettings.txtDeviation.Text = CStr(frmSettings.txtDeviation.Tag)
@@ -63,7 +63,7 @@ Partial Module modSettings
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_wVariation, "Error reading Variation", lngValue) Then
                     If frmSettings.txtVariation.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtVariation.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
@@ -80,20 +80,20 @@ Partial Module modSettings
                     If frmSettings.txtVariation.ForeColor <> Color.Red Then frmSettings.txtVariation.ForeColor = Color.Red
                 End If
                 frmSettings.lblVariationUnits.Text = comGetAnglesString(pubUnits.Angles)
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtVariation.ForeColor = Color.Black
                 frmSettings.txtVariation.Tag = ""
                 frmSettings.txtVariation.Text = ""
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 frmSettings.txtVariation.Text = CStr(frmSettings.txtVariation.Tag)
                 frmSettings.txtVariation.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If propGetAngles() Then
 
                     If frmSettings.lblAngles.ForeColor <> Color.Navy Then frmSettings.lblAngles.ForeColor = Color.Navy
@@ -133,7 +133,7 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblAngles.ForeColor <> Color.Red Then frmSettings.lblAngles.ForeColor = Color.Red
                 End If
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.lblAngles.ForeColor = Color.Navy
                 frmSettings.optDegrees.Tag = ""
@@ -145,7 +145,7 @@ Partial Module modSettings
                 frmSettings.opt16Bit.Tag = ""
                 frmSettings.opt16Bit.Checked = False
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 ' An empty Tag, left by a clear, unchecks the option instead of passing "" to
                 ' CBool.
@@ -174,7 +174,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_fLEDEnable, "Error reading Enable LED", lngValue) Then
                     If frmSettings.chkEnableLED.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkEnableLED.ForeColor = System.Drawing.Color.Navy
                     pubSkipClick = True
@@ -192,13 +192,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.chkEnableLED.ForeColor <> Color.Red Then frmSettings.chkEnableLED.ForeColor = Color.Red
                 End If
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.chkEnableLED.ForeColor = Color.Navy
                 frmSettings.chkEnableLED.Tag = ""
                 frmSettings.chkEnableLED.Checked = False
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 ' After a clear the Tag is "", so CBool fails, the line is skipped, and the box
                 ' stays unchecked.
@@ -209,7 +209,7 @@ Partial Module modSettings
         ' The wake-up message setting is read only for low-power units.
         If pubUnits.IsLowPower Then
             Select Case ReadValues
-                Case 0 '---READ VALUE---
+                Case SETTINGS_READ '---READ VALUE---
                     If comReadParam(eTNT_ID.ID_fSendHTMonWakeUp, "Error reading Send HTM on Wakeup", lngValue) Then
                         If frmSettings.chkSendHTMonWakeup.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkSendHTMonWakeup.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
@@ -224,13 +224,13 @@ Partial Module modSettings
                     Else
                         If frmSettings.chkSendHTMonWakeup.ForeColor <> Color.Red Then frmSettings.chkSendHTMonWakeup.ForeColor = Color.Red
                     End If
-                Case 1 '---CLEAR VALUE---
+                Case SETTINGS_CLEAR '---CLEAR VALUE---
                     pubSkipClick = True
                     frmSettings.chkSendHTMonWakeup.ForeColor = Color.Navy
                     frmSettings.chkSendHTMonWakeup.Tag = ""
                     frmSettings.chkSendHTMonWakeup.Checked = False
                     pubSkipClick = False
-                Case 2 '---RESTORE VALUE---
+                Case SETTINGS_RESET '---RESTORE VALUE---
                     pubSkipClick = True
                     frmSettings.chkSendHTMonWakeup.Checked = CBool(frmSettings.chkSendHTMonWakeup.Tag)
                     frmSettings.chkSendHTMonWakeup.ForeColor = Color.Navy
@@ -243,7 +243,7 @@ Partial Module modSettings
         If (pubUnits.IsAV) Then
 
             Select Case ReadValues
-                Case 0 '---READ VALUE---
+                Case SETTINGS_READ '---READ VALUE---
                     If comReadParam(eTNT_ID.ID_fVerticalMount, "Error reading Vertical Mount", lngValue) Then
                         If frmSettings.chkVerticalMount.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkVerticalMount.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
@@ -258,13 +258,13 @@ Partial Module modSettings
                     Else
                         If frmSettings.chkVerticalMount.ForeColor <> Color.Red Then frmSettings.chkVerticalMount.ForeColor = Color.Red
                     End If
-                Case 1 '---CLEAR VALUE---
+                Case SETTINGS_CLEAR '---CLEAR VALUE---
                     pubSkipClick = True
                     frmSettings.chkVerticalMount.ForeColor = Color.Navy
                     frmSettings.chkVerticalMount.Tag = ""
                     frmSettings.chkVerticalMount.Checked = False
                     pubSkipClick = False
-                Case 2 '---RESTORE VALUE---
+                Case SETTINGS_RESET '---RESTORE VALUE---
                     pubSkipClick = True
                     frmSettings.chkVerticalMount.Checked = CBool(frmSettings.chkVerticalMount.Tag)
                     frmSettings.chkVerticalMount.ForeColor = Color.Navy
@@ -272,7 +272,7 @@ Partial Module modSettings
             End Select
 
             Select Case ReadValues
-                Case 0 '---READ VALUE---
+                Case SETTINGS_READ '---READ VALUE---
                     If comReadParam(eTNT_ID.ID_fEnableZ_Gyro, "Error reading Enable Heading Complementary Filter", lngValue) Then
                         If frmSettings.chkHGyroEnabled.ForeColor <> System.Drawing.Color.Navy Then frmSettings.chkHGyroEnabled.ForeColor = System.Drawing.Color.Navy
                         pubSkipClick = True
@@ -287,13 +287,13 @@ Partial Module modSettings
                     Else
                         If frmSettings.chkHGyroEnabled.ForeColor <> Color.Red Then frmSettings.chkHGyroEnabled.ForeColor = Color.Red
                     End If
-                Case 1 '---CLEAR VALUE---
+                Case SETTINGS_CLEAR '---CLEAR VALUE---
                     pubSkipClick = True
                     frmSettings.chkHGyroEnabled.ForeColor = Color.Navy
                     frmSettings.chkHGyroEnabled.Tag = ""
                     frmSettings.chkHGyroEnabled.Checked = False
                     pubSkipClick = False
-                Case 2 '---RESTORE VALUE---
+                Case SETTINGS_RESET '---RESTORE VALUE---
                     pubSkipClick = True
                     frmSettings.chkHGyroEnabled.Checked = CBool(frmSettings.chkHGyroEnabled.Tag)
                     frmSettings.chkHGyroEnabled.ForeColor = Color.Navy
@@ -302,7 +302,7 @@ Partial Module modSettings
 
             Select Case ReadValues
 
-                Case 0 '---READ VALUE---
+                Case SETTINGS_READ '---READ VALUE---
                     If comReadParam(eTNT_ID.ID_cGyroH_TC, "Error reading Heading Crossover TC", lngValue) Then
                         If frmSettings.txtGyroHTC.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtGyroHTC.ForeColor = System.Drawing.Color.Black
                         pubSkipClick = True
@@ -323,7 +323,7 @@ Partial Module modSettings
                         frmSettings.trkGyroHTC.Value = CDbl(frmSettings.txtGyroHTC.Text) * 10
                         pubSkipClick = False
                     End If
-                Case 1 '---CLEAR VALUE---
+                Case SETTINGS_CLEAR '---CLEAR VALUE---
                     pubSkipClick = True
                     frmSettings.txtGyroHTC.ForeColor = Color.Black
                     frmSettings.txtGyroHTC.Tag = ""
@@ -332,7 +332,7 @@ Partial Module modSettings
                     ' follow.
                     frmSettings.trkGyroHTC.Value = frmSettings.trkGyroHTC.Minimum
                     pubSkipClick = False
-                Case 2 '---RESTORE VALUE---
+                Case SETTINGS_RESET '---RESTORE VALUE---
                     pubSkipClick = True
                     frmSettings.txtGyroHTC.Text = CStr(frmSettings.txtGyroHTC.Tag)
                     frmSettings.txtGyroHTC.ForeColor = Color.Black
@@ -341,7 +341,7 @@ Partial Module modSettings
             End Select
         End If
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_cStrobeModeCount, "Error reading Sample Mode Count", lngValue) Then
                     If frmSettings.txtSample.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtSample.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
@@ -358,14 +358,14 @@ Partial Module modSettings
                     frmSettings.trkSample.Value = CDbl(frmSettings.txtSample.Text) * 10
                     pubSkipClick = False
                 End If
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtSample.ForeColor = Color.Black
                 frmSettings.txtSample.Tag = ""
                 frmSettings.txtSample.Text = ""
                 frmSettings.trkSample.Value = frmSettings.trkSample.Minimum
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 frmSettings.txtSample.Text = CStr(frmSettings.txtSample.Tag)
                 frmSettings.txtSample.ForeColor = Color.Black
@@ -373,7 +373,7 @@ Partial Module modSettings
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_wL, "Error reading Difference Knee", lngValue) Then
                     If frmSettings.txtKnee.ForeColor <> System.Drawing.Color.Black Then frmSettings.txtKnee.ForeColor = System.Drawing.Color.Black
                     pubSkipClick = True
@@ -390,7 +390,7 @@ Partial Module modSettings
                     If frmSettings.txtKnee.ForeColor <> Color.Red Then frmSettings.txtKnee.ForeColor = Color.Red
                 End If
                 frmSettings.lblKneeUnits.Text = comGetAnglesString(pubUnits.Angles)
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtKnee.ForeColor = Color.Black
                 ' Unlike the other fields, a clear keeps the shown knee text in Tag, so a later
@@ -398,7 +398,7 @@ Partial Module modSettings
                 frmSettings.txtKnee.Tag = frmSettings.txtKnee.Text
                 frmSettings.txtKnee.Text = ""
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 frmSettings.txtKnee.Text = CStr(frmSettings.txtKnee.Tag)
                 frmSettings.txtKnee.ForeColor = Color.Black
@@ -407,7 +407,7 @@ Partial Module modSettings
 
         Select Case ReadValues
 
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_wSLResetDiff, "Error reading Reset Level", lngValue) Then
                     ' Reset level is grayed and its tooltip flagged while the knee is 0. This
                     ' block runs after the knee block, so txtKnee.Text already holds this pass's
@@ -436,13 +436,13 @@ Partial Module modSettings
                     If frmSettings.txtResetLevel.ForeColor <> Color.Red Then frmSettings.txtResetLevel.ForeColor = Color.Red
                 End If
                 frmSettings.lblResetLevelUnits.Text = comGetAnglesString(pubUnits.Angles)
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtResetLevel.ForeColor = Color.Black
                 frmSettings.txtResetLevel.Tag = ""
                 frmSettings.txtResetLevel.Text = ""
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 frmSettings.txtResetLevel.Text = CStr(frmSettings.txtResetLevel.Tag)
                 ' A restore reapplies the gray-or-black rule against the knee text as it stands
@@ -460,7 +460,7 @@ Partial Module modSettings
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0 '---READ VALUE---
+            Case SETTINGS_READ '---READ VALUE---
                 If comReadParam(eTNT_ID.ID_wS, "Error reading Difference Gain", lngValue) Then
                     ' Same knee rule as reset level: gain is shown gray while knee is 0.
                     If utilCSng(frmSettings.txtKnee.Text) = 0 Then
@@ -500,14 +500,14 @@ Partial Module modSettings
                     frmSettings.trkDiffGain.Value = CDbl(frmSettings.txtDiffGain.Text) * 10000
                     pubSkipClick = False
                 End If
-            Case 1 '---CLEAR VALUE---
+            Case SETTINGS_CLEAR '---CLEAR VALUE---
                 pubSkipClick = True
                 frmSettings.txtDiffGain.ForeColor = Color.Black
                 frmSettings.txtDiffGain.Tag = ""
                 frmSettings.txtDiffGain.Text = ""
                 frmSettings.trkDiffGain.Value = frmSettings.trkDiffGain.Minimum
                 pubSkipClick = False
-            Case 2 '---RESTORE VALUE---
+            Case SETTINGS_RESET '---RESTORE VALUE---
                 pubSkipClick = True
                 ' A restore reformats the stored text to four places. After a clear the Tag is "",
                 ' Round fails, and the text stays empty.

@@ -20,7 +20,7 @@ Partial Module modSettings
         ' rest of the tab still updates, and the pubSkipClick = False after it still runs.
         On Error Resume Next
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 ' Every field below follows this pattern. Tag keeps the last value read, and case
                 ' 2 copies it back into Text. pubSkipClick is held True only while the control is
                 ' changed from code. On a failed read the old text stays and only a color turns
@@ -34,7 +34,7 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblLabelX.ForeColor <> Color.Red Then frmSettings.lblLabelX.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtX.ForeColor = Color.Black
                 ' Clearing Tag as well as Text means a later restore brings back the blank, not
@@ -42,14 +42,14 @@ Partial Module modSettings
                 frmSettings.txtX.Tag = ""
                 frmSettings.txtX.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtX.Text = frmSettings.txtX.Tag
                 frmSettings.txtX.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wMagYoffset, "Error reading Mag Y Offset", lValue) Then
                     If frmSettings.txtY.ForeColor <> Color.Black Then frmSettings.txtY.ForeColor = Color.Black
                     pubSkipClick = True
@@ -59,20 +59,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.txtY.ForeColor <> Color.Red Then frmSettings.txtY.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtY.ForeColor = Color.Black
                 frmSettings.txtY.Tag = ""
                 frmSettings.txtY.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtY.ForeColor = Color.Black
                 frmSettings.txtY.Text = frmSettings.txtY.Tag
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wMagZoffset, "Error reading Mag Z Offset", lValue) Then
                     If frmSettings.lblZ.ForeColor <> Color.Black Then frmSettings.lblZ.ForeColor = Color.Black
                     pubSkipClick = True
@@ -82,20 +82,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblZ.ForeColor <> Color.Red Then frmSettings.lblZ.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.lblZ.ForeColor = Color.Black
                 frmSettings.lblZ.Tag = ""
                 frmSettings.lblZ.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.lblZ.Text = frmSettings.lblZ.Tag
                 frmSettings.lblZ.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wMagZoffset2, "Error reading Mag Zr Offset", lValue) Then
                     If frmSettings.txtZr.ForeColor <> Color.Black Then frmSettings.txtZr.ForeColor = Color.Black
                     pubSkipClick = True
@@ -105,13 +105,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.txtZr.ForeColor <> Color.Red Then frmSettings.txtZr.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtZr.ForeColor = Color.Black
                 frmSettings.txtZr.Tag = ""
                 frmSettings.txtZr.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtZr.Text = frmSettings.txtZr.Tag
                 frmSettings.txtZr.ForeColor = Color.Black
@@ -119,7 +119,7 @@ Partial Module modSettings
         End Select
         Dim sValue As String
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrXgain, "Error reading X Gain", lValue) Then
                     If frmSettings.txtXGain.ForeColor <> Color.Black Then frmSettings.txtXGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -132,13 +132,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblXGain.ForeColor <> Color.Red Then frmSettings.lblXGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtXGain.ForeColor = Color.Black
                 frmSettings.txtXGain.Tag = ""
                 frmSettings.txtXGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 ' Restore parses Tag again and reformats it to four decimals. FormatNumber with
                 ' TriState.False as its last argument turns off digit grouping.
@@ -147,7 +147,7 @@ Partial Module modSettings
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrXYgain, "Error reading Xy Gain", lValue) Then
                     If frmSettings.txtXyGain.ForeColor <> Color.Black Then frmSettings.txtXyGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -158,20 +158,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblXyGain.ForeColor <> Color.Red Then frmSettings.lblXyGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtXyGain.ForeColor = Color.Black
                 frmSettings.txtXyGain.Tag = ""
                 frmSettings.txtXyGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtXyGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtXyGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtXyGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrXZgain, "Error reading Xz Gain", lValue) Then
                     If frmSettings.txtXzGain.ForeColor <> Color.Black Then frmSettings.txtXzGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -182,20 +182,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblXzGain.ForeColor <> Color.Red Then frmSettings.lblXzGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtXzGain.ForeColor = Color.Black
                 frmSettings.txtXzGain.Tag = ""
                 frmSettings.txtXzGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtXzGain.Text = frmSettings.txtXzGain.Tag
                 frmSettings.txtXzGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrYgain, "Error reading Y Gain", lValue) Then
                     If frmSettings.txtYGain.ForeColor <> Color.Black Then frmSettings.txtYGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -206,20 +206,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblYGain.ForeColor <> Color.Red Then frmSettings.lblYGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtYGain.ForeColor = Color.Black
                 frmSettings.txtYGain.Tag = ""
                 frmSettings.txtYGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtYGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtYGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtYGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrYXgain, "Error reading Yx Gain", lValue) Then
                     If frmSettings.txtYxGain.ForeColor <> Color.Black Then frmSettings.txtYxGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -230,20 +230,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblYxGain.ForeColor <> Color.Red Then frmSettings.lblYxGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtYxGain.ForeColor = Color.Black
                 frmSettings.txtYxGain.Tag = ""
                 frmSettings.txtYxGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtYxGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtYxGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtYxGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrYZgain, "Error reading Yz Gain", lValue) Then
                     If frmSettings.txtYzGain.ForeColor <> Color.Black Then frmSettings.txtYzGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -256,20 +256,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblYzGain.ForeColor <> Color.Red Then frmSettings.lblYzGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtYzGain.ForeColor = Color.Black
                 frmSettings.txtYzGain.Tag = ""
                 frmSettings.txtYzGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtYzGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtYzGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtYzGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrZgain, "Error reading Z Gain", lValue) Then
                     If frmSettings.txtZGain.ForeColor <> Color.Black Then frmSettings.txtZGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -280,20 +280,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblZGain.ForeColor <> Color.Red Then frmSettings.lblZGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtZGain.ForeColor = Color.Black
                 frmSettings.txtZGain.Tag = ""
                 frmSettings.txtZGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtZGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtZGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtZGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrZXgain, "Error reading Zx Gain", lValue) Then
                     If frmSettings.txtZxGain.ForeColor <> Color.Black Then frmSettings.txtZxGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -304,20 +304,20 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblZxGain.ForeColor <> Color.Red Then frmSettings.lblZxGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtZxGain.ForeColor = Color.Black
                 frmSettings.txtZxGain.Tag = ""
                 frmSettings.txtZxGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtZxGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtZxGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtZxGain.ForeColor = Color.Black
                 pubSkipClick = False
         End Select
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wUsrZYgain, "Error reading Zy Gain", lValue) Then
                     If frmSettings.txtZyGain.ForeColor <> Color.Black Then frmSettings.txtZyGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -328,13 +328,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.lblZyGain.ForeColor <> Color.Red Then frmSettings.lblZyGain.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtZyGain.ForeColor = Color.Black
                 frmSettings.txtZyGain.Tag = ""
                 frmSettings.txtZyGain.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtZyGain.Text = FormatNumber(Math.Round(utilCSng(frmSettings.txtZyGain.Tag), 4), 4, , , TriState.False)
                 frmSettings.txtZyGain.ForeColor = Color.Black
@@ -345,7 +345,7 @@ Partial Module modSettings
         ' units the option buttons are left untouched in all three modes.
         If pubUnits.IsGyro Or pubUnits.IsAV Then
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     If comReadParam(eTNT_ID.ID_fOnBoardMagCal, "Error reading OnboardMagCal", lValue) Then
                         ' Both option buttons are recolored together, keyed on the first one, so
                         ' they always share a color.
@@ -373,7 +373,7 @@ Partial Module modSettings
                             frmSettings.optCalExternal.ForeColor = Color.Red
                         End If
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     pubSkipClick = True
                     frmSettings.optCalOnboard.ForeColor = Color.Navy
                     frmSettings.optCalOnboard.Tag = ""
@@ -382,7 +382,7 @@ Partial Module modSettings
                     frmSettings.optCalExternal.Tag = ""
                     frmSettings.optCalExternal.Checked = False
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     pubSkipClick = True
                     ' An empty Tag, left by a clear, is mapped to unchecked here because CBool("")
                     ' raises an error.
@@ -403,7 +403,7 @@ Partial Module modSettings
         End If
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_fDoSoftIron, "Error reading Do Soft Iron", lValue) Then
                     If frmSettings.chkDoSoftIron.ForeColor <> Color.Navy Then frmSettings.chkDoSoftIron.ForeColor = Color.Navy
 
@@ -421,13 +421,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.chkDoSoftIron.ForeColor <> Color.Red Then frmSettings.chkDoSoftIron.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.chkDoSoftIron.ForeColor = Color.Navy
                 frmSettings.chkDoSoftIron.Tag = ""
                 frmSettings.chkDoSoftIron.Checked = False
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 ' After a clear the Tag is "", so CBool raises an error. Under Resume Next,
                 ' Checked then stays False from the clear.
@@ -437,7 +437,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error reading 3D Soft Iron", lValue) Then
                     If frmSettings.chk3DSoftIron.ForeColor <> Color.Navy Then frmSettings.chk3DSoftIron.ForeColor = Color.Navy
 
@@ -453,13 +453,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.chk3DSoftIron.ForeColor <> Color.Red Then frmSettings.chk3DSoftIron.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.chk3DSoftIron.ForeColor = Color.Navy
                 frmSettings.chk3DSoftIron.Tag = ""
                 frmSettings.chk3DSoftIron.Checked = False
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.chk3DSoftIron.Checked = CBool(frmSettings.chk3DSoftIron.Tag)
                 frmSettings.chk3DSoftIron.ForeColor = Color.Navy
@@ -468,7 +468,7 @@ Partial Module modSettings
 
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_cMagGainPot, "Error reading Mag Gain", lValue) Then
                     If frmSettings.lblGain.ForeColor <> Color.Black Then frmSettings.lblGain.ForeColor = Color.Black
                     pubSkipClick = True
@@ -489,14 +489,14 @@ Partial Module modSettings
                     If frmSettings.lblGain.ForeColor <> Color.Red Then frmSettings.lblGain.ForeColor = Color.Red
                 End If
 
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.lblGain.ForeColor = Color.Black
                 frmSettings.lblGain.Tag = ""
                 frmSettings.lblGain.Text = ""
                 frmSettings.lblGainHidden.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.lblGain.Text = frmSettings.lblGain.Tag
                 frmSettings.lblGain.ForeColor = Color.Black
@@ -505,7 +505,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wMagZreference, "Error reading V Reference", lValue) Then
                     If frmSettings.txtVRef.ForeColor <> Color.Black Then frmSettings.txtVRef.ForeColor = Color.Black
                     pubSkipClick = True
@@ -522,13 +522,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.txtVRef.ForeColor <> Color.Red Then frmSettings.txtVRef.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtVRef.ForeColor = Color.Black
                 frmSettings.txtVRef.Tag = ""
                 frmSettings.txtVRef.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtVRef.Text = frmSettings.txtVRef.Tag
                 frmSettings.txtVRef.ForeColor = Color.Black
@@ -536,7 +536,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_cMagTC, "Error reading Magnetic Time Constant", lValue) Then
                     If frmSettings.txtMagTC.ForeColor <> Color.Black Then frmSettings.txtMagTC.ForeColor = Color.Black
                     pubSkipClick = True
@@ -558,7 +558,7 @@ Partial Module modSettings
                     frmSettings.trkMagTC.Value = CInt(CDbl(frmSettings.txtMagTC.Text) * 10)
                     pubSkipClick = False
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtMagTC.ForeColor = Color.Black
                 frmSettings.txtMagTC.Tag = ""
@@ -566,7 +566,7 @@ Partial Module modSettings
                 ' A cleared box holds no number, so the slider parks at its Minimum.
                 frmSettings.trkMagTC.Value = frmSettings.trkMagTC.Minimum
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtMagTC.Text = frmSettings.txtMagTC.Tag
                 frmSettings.txtMagTC.ForeColor = Color.Black
@@ -577,7 +577,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_cMagAlarmTC, "Error reading AlarmTC", lValue) Then
                     If frmSettings.txtAlarmTC.ForeColor <> Color.Black Then frmSettings.txtAlarmTC.ForeColor = Color.Black
                     pubSkipClick = True
@@ -592,14 +592,14 @@ Partial Module modSettings
                     frmSettings.trkAlarmTC.Value = CInt(CDbl(frmSettings.txtAlarmTC.Text) * 10)
                     pubSkipClick = False
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtAlarmTC.ForeColor = Color.Black
                 frmSettings.txtAlarmTC.Tag = ""
                 frmSettings.txtAlarmTC.Text = ""
                 frmSettings.trkAlarmTC.Value = frmSettings.trkAlarmTC.Minimum
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtAlarmTC.Text = frmSettings.txtAlarmTC.Tag
                 frmSettings.txtAlarmTC.ForeColor = Color.Black
@@ -608,7 +608,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_cMagAlarmAcquire, "Error reading Acquire Time", lValue) Then
                     If frmSettings.txtAcquireTime.ForeColor <> Color.Black Then frmSettings.txtAcquireTime.ForeColor = Color.Black
                     pubSkipClick = True
@@ -629,14 +629,14 @@ Partial Module modSettings
                     frmSettings.trkAcquireTime.Value = CInt(CDbl(frmSettings.txtAcquireTime.Text) * 10)
                     pubSkipClick = False
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtAcquireTime.ForeColor = Color.Black
                 frmSettings.txtAcquireTime.Tag = ""
                 frmSettings.txtAcquireTime.Text = ""
                 frmSettings.trkAcquireTime.Value = frmSettings.trkAcquireTime.Minimum
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtAcquireTime.Text = frmSettings.txtAcquireTime.Tag
                 frmSettings.txtAcquireTime.ForeColor = Color.Black
@@ -645,7 +645,7 @@ Partial Module modSettings
         End Select
 
         Select Case ReadValues
-            Case 0
+            Case SETTINGS_READ
                 If comReadParam(eTNT_ID.ID_wMagAlarmLim, "Error reading Alarm Limit", lValue) Then
                     If frmSettings.txtAlarmLimit.ForeColor <> Color.Black Then frmSettings.txtAlarmLimit.ForeColor = Color.Black
                     pubSkipClick = True
@@ -659,13 +659,13 @@ Partial Module modSettings
                 Else
                     If frmSettings.txtAlarmLimit.ForeColor <> Color.Red Then frmSettings.txtAlarmLimit.ForeColor = Color.Red
                 End If
-            Case 1
+            Case SETTINGS_CLEAR
                 pubSkipClick = True
                 frmSettings.txtAlarmLimit.ForeColor = Color.Black
                 frmSettings.txtAlarmLimit.Tag = ""
                 frmSettings.txtAlarmLimit.Text = ""
                 pubSkipClick = False
-            Case 2
+            Case SETTINGS_RESET
                 pubSkipClick = True
                 frmSettings.txtAlarmLimit.Text = frmSettings.txtAlarmLimit.Tag
                 frmSettings.txtAlarmLimit.ForeColor = Color.Black

@@ -48,7 +48,7 @@ Partial Module modSettings
             '- geo offset
             '------------------------------------------------------------------------
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardUseVref, "Error reading OnBoardUseVRef", tmpVal) Then
 
@@ -80,7 +80,7 @@ Partial Module modSettings
                         End If
                     End If
                 ' Empty Tags mark the cleared state, which mode 2 restores as unchecked.
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .optGeo2D.ForeColor = Color.Navy
@@ -90,7 +90,7 @@ Partial Module modSettings
                     .optGeo2DVRef.Checked = False
                     .optGeo2DVRef.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .optGeo2D.Tag = "" Then
@@ -115,7 +115,7 @@ Partial Module modSettings
             '------------------------------------------------------------------------
             .frmOnBoardIs3D = False
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error reading OnBoardIs3D", tmpVal) Then
 
@@ -136,14 +136,14 @@ Partial Module modSettings
                     Else
                         If .optGeo3D.ForeColor <> Color.Red Then .optGeo3D.ForeColor = Color.Red
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .optGeo3D.ForeColor = Color.Navy
                     .optGeo3D.Checked = False
                     .optGeo3D.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .optGeo3D.Tag = "" Then
@@ -160,7 +160,7 @@ Partial Module modSettings
             '------------------------------------------------------------------------
             .frmOnBoardIsTimed = False
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardIsTimed, "Error reading OnBoardIsTimed", tmpVal) Then
 
@@ -188,7 +188,7 @@ Partial Module modSettings
                             .optColContinuousTime.ForeColor = Color.Red
                         End If
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .optColContinuousAngle.ForeColor = Color.Navy
@@ -198,7 +198,7 @@ Partial Module modSettings
                     .optColContinuousTime.Checked = False
                     .optColContinuousTime.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .optColContinuousAngle.Tag = "" Then
@@ -221,7 +221,7 @@ Partial Module modSettings
             '------------------------------------------------------------------------
             .frmOnBoardIsMultiStep = False
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error reading OnBoardIsMultiStep", tmpVal) Then
 
@@ -241,14 +241,14 @@ Partial Module modSettings
                     Else
                         If .optColMultiStep.ForeColor <> Color.Red Then .optColMultiStep.ForeColor = Color.Red
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .optColMultiStep.ForeColor = Color.Navy
                     .optColMultiStep.Checked = False
                     .optColMultiStep.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .optColMultiStep.Tag = "" Then
@@ -295,7 +295,7 @@ Partial Module modSettings
             .frmOnBoardSampleCount = 1
             ' frmOnBoardSampleCount stays 1 unless a read succeeds.
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_cOnBoardSampleCount, "Error reading OnBoardSampleCount", tmpVal) Then
 
@@ -310,7 +310,7 @@ Partial Module modSettings
                     Else
                         If .txtNumReadings.ForeColor <> Color.Red Then .txtNumReadings.ForeColor = Color.Red
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .txtNumReadings.ForeColor = Color.Black
@@ -318,7 +318,7 @@ Partial Module modSettings
                     ' An empty Tag makes a later restore leave the field empty.
                     .txtNumReadings.Tag = .txtNumReadings.Text
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     ' This restores the last read or cleared text, whichever happened last.
@@ -332,7 +332,7 @@ Partial Module modSettings
             '------------------------------------------------------------------------
             .frmOnBoardNoCALMsg = False
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardNoCALmsg, "Error reading OnBoardNoCALMsg", tmpVal) Then
 
@@ -347,14 +347,14 @@ Partial Module modSettings
                     Else
                         If .chkProgSampleCompletion.ForeColor <> Color.Red Then .chkProgSampleCompletion.ForeColor = Color.Red
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .chkProgSampleCompletion.ForeColor = Color.Navy
                     .chkProgSampleCompletion.Checked = False
                     .chkProgSampleCompletion.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .chkProgSampleCompletion.Tag = "" Then
@@ -371,7 +371,7 @@ Partial Module modSettings
             '------------------------------------------------------------------------
             .frmOnBoardAutoApply = False
             Select Case ReadValues
-                Case 0
+                Case SETTINGS_READ
                     'read values from sensor
                     If comReadParam(Compass.eTNT_ID.ID_fOnBoardAutoApply, "Error reading OnBoardAutoApply", tmpVal) Then
 
@@ -384,14 +384,14 @@ Partial Module modSettings
                     Else
                         If .chkCompAuto.ForeColor <> Color.Red Then .chkCompAuto.ForeColor = Color.Red
                     End If
-                Case 1
+                Case SETTINGS_CLEAR
                     'Update font
                     pubSkipClick = True 'disable click events
                     .chkCompAuto.ForeColor = Color.Navy
                     .chkCompAuto.Checked = False
                     .chkCompAuto.Tag = ""
                     pubSkipClick = False
-                Case 2
+                Case SETTINGS_RESET
                     'return to stored time value
                     pubSkipClick = True 'disable click events
                     If .chkCompAuto.Tag = "" Then

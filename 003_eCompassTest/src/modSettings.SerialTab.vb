@@ -59,7 +59,7 @@ Partial Module modSettings
 		
 		'----------- Baud Rate for RJ12 ----------------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadParam(Compass.eTNT_ID.ID_cBaudIndex, "Error reading Baud Rate of RJ12 port", L) Then
 					If frmSettings.cboBaudRJ12.ForeColor <> System.Drawing.Color.Black Then
 						frmSettings.cboBaudRJ12.ForeColor = System.Drawing.Color.Black
@@ -88,13 +88,13 @@ Partial Module modSettings
 						frmSettings.cboBaudRJ12.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboBaudRJ12.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboBaudRJ12.Tag = ""
 				frmSettings.cboBaudRJ12.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				' After mode 1, Tag is "" and CInt fails. The error is skipped, so the selection
 				' stays at -1 and only the colour is set.
@@ -106,7 +106,7 @@ Partial Module modSettings
 		'----------- Baud Rate for j2 ----------------
 		If pubUnits.IsGyro Or pubUnits.IsAV Then
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					' The J2 baud uses the same pubBaudRates table and index rule as RJ12.
 					If comReadParam(Compass.eTNT_ID.ID_cBaudIndexJ2, "Error reading Baud Rate of J2 port", L) Then
 						If frmSettings.cboBaudJ2.ForeColor <> System.Drawing.Color.Black Then
@@ -127,13 +127,13 @@ Partial Module modSettings
 							frmSettings.cboBaudJ2.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.cboBaudJ2.ForeColor = System.Drawing.Color.Black
 					frmSettings.cboBaudJ2.Tag = ""
 					frmSettings.cboBaudJ2.SelectedIndex = -1
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					' As with RJ12, an empty Tag leaves the selection unchanged.
 					frmSettings.cboBaudJ2.SelectedIndex = CInt(frmSettings.cboBaudJ2.Tag)
@@ -143,7 +143,7 @@ Partial Module modSettings
 			
 			'------------ Autodata for RJ12 ------------
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					If comReadParam(Compass.eTNT_ID.ID_fEnableAutoDataOnRJ12, "Error reading Enable Auto Data on RJ12 port", L) Then
 						' lblAutoData is shared with the J2 auto-data read below, so whichever
 						' read runs last decides its final colour.
@@ -166,7 +166,7 @@ Partial Module modSettings
 							frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
 					' The cleared Tag is "", which CBool cannot convert. A mode 2 restore after a
@@ -174,7 +174,7 @@ Partial Module modSettings
 					frmSettings.chkAutoDataRJ12.Tag = ""
 					frmSettings.chkAutoDataRJ12.Checked = False
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					frmSettings.chkAutoDataRJ12.Checked = CBool(frmSettings.chkAutoDataRJ12.Tag)
 					frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
@@ -183,7 +183,7 @@ Partial Module modSettings
 			
 			'------------ Autodata for J2 --------------
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					If comReadParam(Compass.eTNT_ID.ID_fEnableAutoDataOnJ2, "Error reading Enable Auto Data on J2 port", L) Then
 						If frmSettings.lblAutoData.ForeColor <> System.Drawing.Color.Navy Then
 							frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
@@ -202,13 +202,13 @@ Partial Module modSettings
 							frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
 					frmSettings.chkAutoDataJ2.Tag = ""
 					frmSettings.chkAutoDataJ2.Checked = False
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					frmSettings.chkAutoDataJ2.Checked = CBool(frmSettings.chkAutoDataJ2.Tag)
 					frmSettings.lblAutoData.ForeColor = System.Drawing.Color.Navy
@@ -219,7 +219,7 @@ Partial Module modSettings
 		' ----------------  RS485 Multidrop -----------------
 		If pubUnits.IsLowPower = False Then
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					If comReadParam(Compass.eTNT_ID.ID_fRS485MultiDropMode, "Error reading RS-485 Multidrop Mode", L) Then
 						If frmSettings.lblRS485Multidrop.ForeColor <> System.Drawing.Color.Navy Then
 							frmSettings.lblRS485Multidrop.ForeColor = System.Drawing.Color.Navy
@@ -238,13 +238,13 @@ Partial Module modSettings
 							frmSettings.lblRS485Multidrop.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.lblRS485Multidrop.ForeColor = System.Drawing.Color.Navy
 					frmSettings.chkRS485Multidrop.Tag = ""
 					frmSettings.chkRS485Multidrop.Checked = False
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					' The Tag is assigned straight to Checked through an implicit conversion
 					' allowed by Option Strict Off. An empty Tag fails here just as CBool does
@@ -257,7 +257,7 @@ Partial Module modSettings
 		
 		'-------------- CCDRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_CCD, "Error reading CCD Rate", L) Then
 					' The device value is stored in pubUnits before matching, so pubUnits holds it
 					' even when no combo entry matches.
@@ -284,13 +284,13 @@ Partial Module modSettings
 						frmSettings.lblCCDRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboCCDRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboCCDRate.Tag = ""
 				frmSettings.cboCCDRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboCCDRate.SelectedIndex = CInt(frmSettings.cboCCDRate.Tag)
 				frmSettings.cboCCDRate.ForeColor = System.Drawing.Color.Black
@@ -299,7 +299,7 @@ Partial Module modSettings
 		
 		'-------------- HDGRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_HDG, "Error reading HDG Rate", L) Then
 					pubUnits.HDGRate = L
 					If frmSettings.cboHDGRate.ForeColor <> System.Drawing.Color.Black Then
@@ -320,13 +320,13 @@ Partial Module modSettings
 						frmSettings.cboHDGRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboHDGRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboHDGRate.Tag = ""
 				frmSettings.cboHDGRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboHDGRate.SelectedIndex = CInt(frmSettings.cboHDGRate.Tag)
 				frmSettings.cboHDGRate.ForeColor = System.Drawing.Color.Black
@@ -335,7 +335,7 @@ Partial Module modSettings
 		
 		'-------------- HDTRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_HDT, "Error reading HDT Rate", L) Then
 					pubUnits.HDTRate = L
 					If frmSettings.cboHDTRate.ForeColor <> System.Drawing.Color.Black Then
@@ -357,13 +357,13 @@ Partial Module modSettings
 						frmSettings.cboHDTRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboHDTRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboHDTRate.Tag = ""
 				frmSettings.cboHDTRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboHDTRate.SelectedIndex = CInt(frmSettings.cboHDTRate.Tag)
 				frmSettings.cboHDTRate.ForeColor = System.Drawing.Color.Black
@@ -372,7 +372,7 @@ Partial Module modSettings
 		
 		'-------------- HTMRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_HTM, "Error reading HTM Rate", L) Then
 					pubUnits.HTMRate = L
 					If frmSettings.cboHTMRate.ForeColor <> System.Drawing.Color.Black Then
@@ -393,13 +393,13 @@ Partial Module modSettings
 						frmSettings.cboHTMRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboHTMRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboHTMRate.Tag = ""
 				frmSettings.cboHTMRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboHTMRate.SelectedIndex = CInt(frmSettings.cboHTMRate.Tag)
 				frmSettings.cboHTMRate.ForeColor = System.Drawing.Color.Black
@@ -408,7 +408,7 @@ Partial Module modSettings
 		
 		'-------------- NCDRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_NCD, "Error reading NCD Rate", L) Then
 					pubUnits.NCDRate = L
 					If frmSettings.cboNCDRate.ForeColor <> System.Drawing.Color.Black Then
@@ -429,13 +429,13 @@ Partial Module modSettings
 						frmSettings.cboNCDRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboNCDRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboNCDRate.Tag = ""
 				frmSettings.cboNCDRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboNCDRate.SelectedIndex = CInt(frmSettings.cboNCDRate.Tag)
 				frmSettings.cboNCDRate.ForeColor = System.Drawing.Color.Black
@@ -444,7 +444,7 @@ Partial Module modSettings
 		
 		'-------------- RCDRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadRate(Compass.eNmeaType.QUERY_RCD, "Error reading RCD Rate", L) Then
 					pubUnits.RCDRate = L
 					If frmSettings.cboRCDRate.ForeColor <> System.Drawing.Color.Black Then
@@ -465,13 +465,13 @@ Partial Module modSettings
 						frmSettings.cboRCDRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboRCDRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboRCDRate.Tag = ""
 				frmSettings.cboRCDRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboRCDRate.SelectedIndex = CInt(frmSettings.cboRCDRate.Tag)
 				frmSettings.cboRCDRate.ForeColor = System.Drawing.Color.Black
@@ -480,7 +480,7 @@ Partial Module modSettings
 		
 		'-------------- XDRRate ------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				' Both cases read the same eRATE_MSG.XDR rate; only the error text differs.
 				If pubUnits.UsingJ1939 Then
 					ErrMsg = "Error reading J9139 Rate"
@@ -507,13 +507,13 @@ Partial Module modSettings
 						frmSettings.cboXDRRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.cboXDRRate.ForeColor = System.Drawing.Color.Black
 				frmSettings.cboXDRRate.Tag = ""
 				frmSettings.cboXDRRate.SelectedIndex = -1
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.cboXDRRate.SelectedIndex = CInt(frmSettings.cboXDRRate.Tag)
 				frmSettings.cboXDRRate.ForeColor = System.Drawing.Color.Black
@@ -523,7 +523,7 @@ Partial Module modSettings
 		'-------------- BINRate ------
 		If pubUnits.IsGyro Then
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					If comReadRate(Compass.eNmeaType.QUERY_BIN, "Error reading BIN Rate", L) Then
 						pubUnits.BINRate = L
 						If frmSettings.cboBINRate.ForeColor <> System.Drawing.Color.Black Then
@@ -547,13 +547,13 @@ Partial Module modSettings
 							frmSettings.cboBINRate.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.cboBINRate.ForeColor = System.Drawing.Color.Black
 					frmSettings.cboBINRate.Tag = ""
 					frmSettings.cboBINRate.SelectedIndex = -1
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					frmSettings.cboBINRate.SelectedIndex = CInt(frmSettings.cboBINRate.Tag)
 					frmSettings.cboBINRate.ForeColor = System.Drawing.Color.Black
@@ -564,7 +564,7 @@ Partial Module modSettings
 		'-------------- BNRRate ------
 		If pubUnits.IsAV Then
 			Select Case ReadValues
-				Case 0
+				Case SETTINGS_READ
 					If comReadRate(Compass.eNmeaType.QUERY_BNR, "Error reading BNR Rate", L) Then
 						pubUnits.BNRRate = L
 						If frmSettings.cboBNRRate.ForeColor <> System.Drawing.Color.Black Then
@@ -586,13 +586,13 @@ Partial Module modSettings
 							frmSettings.cboBNRRate.ForeColor = System.Drawing.Color.Red
 						End If
 					End If
-				Case 1
+				Case SETTINGS_CLEAR
 					pubSkipClick = True
 					frmSettings.cboBNRRate.ForeColor = System.Drawing.Color.Black
 					frmSettings.cboBNRRate.Tag = ""
 					frmSettings.cboBNRRate.SelectedIndex = -1
 					pubSkipClick = False
-				Case 2
+				Case SETTINGS_RESET
 					pubSkipClick = True
 					frmSettings.cboBNRRate.SelectedIndex = CInt(frmSettings.cboBNRRate.Tag)
 					frmSettings.cboBNRRate.ForeColor = System.Drawing.Color.Black
@@ -602,7 +602,7 @@ Partial Module modSettings
 		
 		'------------------  XDR Fields ----------------
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				' The XDR field checkboxes turn Navy after a good read and red after a failed one.
 				' Modes 1 and 2 set them Black instead.
 				If (comReadParam(Compass.eTNT_ID.ID_fXDRhasPitch, "Error reading XDR Has Pitch value", L)) Then
@@ -623,13 +623,13 @@ Partial Module modSettings
 						frmSettings.chkXDRPitch.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.chkXDRPitch.ForeColor = System.Drawing.Color.Black
 				frmSettings.chkXDRPitch.Tag = ""
 				frmSettings.chkXDRPitch.Checked = False
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				' A restore from an empty Tag fails and is skipped, leaving the box as mode 1 left
 				' it.
@@ -638,7 +638,7 @@ Partial Module modSettings
 				pubSkipClick = False
 		End Select
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadParam(Compass.eTNT_ID.ID_fXDRhasRoll, "Error reading XDR Has Roll value", L) Then
 					If frmSettings.chkXDRRoll.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRRoll.ForeColor = System.Drawing.Color.Navy
@@ -657,20 +657,20 @@ Partial Module modSettings
 						frmSettings.chkXDRRoll.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.chkXDRRoll.ForeColor = System.Drawing.Color.Black
 				frmSettings.chkXDRRoll.Tag = ""
 				frmSettings.chkXDRRoll.Checked = False
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.chkXDRRoll.Checked = frmSettings.chkXDRRoll.Tag 'as Boolean type
 				frmSettings.chkXDRRoll.ForeColor = System.Drawing.Color.Black
 				pubSkipClick = False
 		End Select
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagX, "Error reading XDR Has MagX value", L) Then
 					If frmSettings.chkXDRMagX.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagX.ForeColor = System.Drawing.Color.Navy
@@ -689,20 +689,20 @@ Partial Module modSettings
 						frmSettings.chkXDRMagX.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.chkXDRMagX.ForeColor = System.Drawing.Color.Black
 				frmSettings.chkXDRMagX.Tag = ""
 				frmSettings.chkXDRMagX.Checked = False
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.chkXDRMagX.Checked = frmSettings.chkXDRMagX.Tag
 				frmSettings.chkXDRMagX.ForeColor = System.Drawing.Color.Black
 				pubSkipClick = False
 		End Select
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagY, "Error reading XDR Has MagY value", L) Then
 					If frmSettings.chkXDRMagY.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagY.ForeColor = System.Drawing.Color.Navy
@@ -721,20 +721,20 @@ Partial Module modSettings
 						frmSettings.chkXDRMagY.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.chkXDRMagY.ForeColor = System.Drawing.Color.Black
 				frmSettings.chkXDRMagY.Tag = ""
 				frmSettings.chkXDRMagY.Checked = False
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.chkXDRMagY.Checked = frmSettings.chkXDRMagY.Tag
 				frmSettings.chkXDRMagY.ForeColor = System.Drawing.Color.Black
 				pubSkipClick = False
 		End Select
 		Select Case ReadValues
-			Case 0
+			Case SETTINGS_READ
 				If comReadParam(Compass.eTNT_ID.ID_fXDRhasMagZ, "Error reading XDR Has MagZ value", L) Then
 					If frmSettings.chkXDRMagZ.ForeColor <> System.Drawing.Color.Navy Then
 						frmSettings.chkXDRMagZ.ForeColor = System.Drawing.Color.Navy
@@ -753,13 +753,13 @@ Partial Module modSettings
 						frmSettings.chkXDRMagZ.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
-			Case 1
+			Case SETTINGS_CLEAR
 				pubSkipClick = True
 				frmSettings.chkXDRMagZ.ForeColor = System.Drawing.Color.Black
 				frmSettings.chkXDRMagZ.Tag = ""
 				frmSettings.chkXDRMagZ.Checked = False
 				pubSkipClick = False
-			Case 2
+			Case SETTINGS_RESET
 				pubSkipClick = True
 				frmSettings.chkXDRMagZ.Checked = frmSettings.chkXDRMagZ.Tag
 				frmSettings.chkXDRMagZ.ForeColor = System.Drawing.Color.Black

@@ -182,13 +182,13 @@ Leave:
 
         ' Only tabs 0 to 3 exist, and any other index is reported as an error.
         Select Case TabIndex
-            Case 0
+            Case SETTINGS_GENERALTAB
                 propRefreshGeneralTab(TabIndex, ReadValues)
-            Case 1
+            Case SETTINGS_TILTTAB
                 propRefreshTiltTab(TabIndex, ReadValues)
-            Case 2
+            Case SETTINGS_MAGNETICTAB
                 propRefreshMagneticTab(TabIndex, ReadValues)
-            Case 3
+            Case SETTINGS_SERIALTAB
                 propRefreshSerialTab(TabIndex, ReadValues)
             Case Else
                 mainReportError("Invalid Settings tab", "TabIndex = " & CStr(TabIndex), REPORT_ERROR)

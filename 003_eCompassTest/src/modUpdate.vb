@@ -131,8 +131,8 @@ Module modUpdate
         End If
 
         If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
-            modSettings.propRefresh(0, 0)      'Reset compass set up dialog box
-            modSettings.propRefresh(1, 0)
+            modSettings.propRefresh(SETTINGS_GENERALTAB, SETTINGS_READ)      'Reset compass set up dialog box
+            modSettings.propRefresh(SETTINGS_TILTTAB, SETTINGS_READ)
         End If
         System.Windows.Forms.Application.DoEvents()
     End Sub
