@@ -159,27 +159,27 @@ Module modUpdate
         ' Status letters map to 2 for an error (L, P), 1 for a warning (M, O) and 0 for normal
         ' (N), in either case. Any other letter leaves the status at 0, so it shows as normal.
         Select Case Asc(HTMSentence.magStatus)
-            Case 76, 80, 108, 112   'L, P, l, p
+            Case STATUS_LOWALARM, STATUS_HIGHALARM, STATUS_lLOWALARM, STATUS_lHIGHALARM   'L, P, l, p
                 tempMagStatus = 2
-            Case 77, 79, 109, 111    'M, O, m, o
+            Case STATUS_LOWWARNING, STATUS_HIGHWARNING, STATUS_lLOWWARNING, STATUS_lHIGHWARNING    'M, O, m, o
                 tempMagStatus = 1
-            Case 78, 110   'N, n
+            Case STATUS_NORMAL, STATUS_lNORMAL   'N, n
                 tempMagStatus = 0
         End Select
         Select Case Asc(HTMSentence.pitchStatus)
-            Case 76, 80, 108, 112   'L, P, l, p
+            Case STATUS_LOWALARM, STATUS_HIGHALARM, STATUS_lLOWALARM, STATUS_lHIGHALARM   'L, P, l, p
                 tempPitchStatus = 2
-            Case 77, 79, 109, 111    'M, O, m, o
+            Case STATUS_LOWWARNING, STATUS_HIGHWARNING, STATUS_lLOWWARNING, STATUS_lHIGHWARNING    'M, O, m, o
                 tempPitchStatus = 1
-            Case 78, 110   'N, n
+            Case STATUS_NORMAL, STATUS_lNORMAL   'N, n
                 tempPitchStatus = 0
         End Select
         Select Case Asc(HTMSentence.rollStatus)
-            Case 76, 80, 108, 112   'L, P, l, p
+            Case STATUS_LOWALARM, STATUS_HIGHALARM, STATUS_lLOWALARM, STATUS_lHIGHALARM   'L, P, l, p
                 tempRollStatus = 2
-            Case 77, 79, 109, 111   'M, O, m, o
+            Case STATUS_LOWWARNING, STATUS_HIGHWARNING, STATUS_lLOWWARNING, STATUS_lHIGHWARNING   'M, O, m, o
                 tempRollStatus = 1
-            Case 78, 110   'N, n
+            Case STATUS_NORMAL, STATUS_lNORMAL   'N, n
                 tempRollStatus = 0
         End Select
 
