@@ -401,18 +401,18 @@ Public Function fileGetCustomSettings(ByVal FileName As String, ByRef TheArray()
             End If
 
             ' Check for 4th field
-            TheArray(I).Code = 0
+            TheArray(I).Code = CUSTOM_NORMAL
             ' The optional fourth field maps to a code from 1 to 6 without regard to case. A
             ' missing or unrecognised tag leaves Code at 0.
             If Vals.Length > 3 Then
                 InLine = Trim(Vals(3))
                 Select Case UCase(Trim(InLine))
-                    Case "X10" : TheArray(I).Code = 1
-                    Case "SEC" : TheArray(I).Code = 2
-                    Case "SCALE" : TheArray(I).Code = 3
-                    Case "ALM" : TheArray(I).Code = 4
-                    Case "BAUD" : TheArray(I).Code = 5
-                    Case "MODE" : TheArray(I).Code = 6
+                    Case "X10" : TheArray(I).Code = CUSTOM_X10
+                    Case "SEC" : TheArray(I).Code = CUSTOM_SEC
+                    Case "SCALE" : TheArray(I).Code = CUSTOM_SCALE
+                    Case "ALM" : TheArray(I).Code = CUSTOM_ALM
+                    Case "BAUD" : TheArray(I).Code = CUSTOM_BAUD
+                    Case "MODE" : TheArray(I).Code = CUSTOM_MODE
                 End Select
             End If
 
