@@ -68,8 +68,8 @@ Public Class clsRecord
 	End Sub
 
 	''' <summary>
-	''' FileIndex selects the test or view; SubIndex is read only for FileIndex 7 and 8. Every
-	''' header ends with a Time Received column, and all columns are joined by pubCSVSeparator.
+	''' FileIndex is a RECORD_*INDEX; SubIndex is read only for RECORD_BININDEX and RECORD_BNRINDEX.
+	''' Every header ends with a Time Received column, and all columns are joined by pubCSVSeparator.
 	''' </summary>
 	Public Function GetFileHeading(ByVal FileIndex As Integer, ByVal SubIndex As Integer) As String
 
@@ -77,31 +77,31 @@ Public Class clsRecord
 		Dim sString As String = ""
 
 		Select Case FileIndex
-			Case 0	'= Auto Updates / Data logging / Data test
+			Case RECORD_CCDINDEX	'= Auto Updates / Data logging / Data test
 				sTemp = "Tan P" & pubCSVSeparator & "Tan R" & pubCSVSeparator & "Mag X" & _
 						pubCSVSeparator & "Mag Y" & pubCSVSeparator & "Mag Z" & pubCSVSeparator & _
 						"Mag Total" & pubCSVSeparator & "Heading" & pubCSVSeparator & "Time Received"
 
-			Case 1	'= Headings
+			Case RECORD_HDGINDEX	'= Headings
 				sTemp = "Heading" & pubCSVSeparator & "Deviation" & pubCSVSeparator & _
 						"Dev Direction" & pubCSVSeparator & "Variation" & pubCSVSeparator & _
 						"Var Direction" & pubCSVSeparator & "Time Received"
 
-			Case 2	'= Request Head.
+			Case RECORD_HDTINDEX	'= Request Head.
 				sTemp = "Heading" & pubCSVSeparator & "Time Received"
 
-			Case 3	'= Request Status
+			Case RECORD_HTMINDEX	'= Request Status
 				sTemp = "Heading" & pubCSVSeparator & "Head. Status" & pubCSVSeparator & _
 						"Pitch" & pubCSVSeparator & "Pitch Status" & pubCSVSeparator & "Roll" & _
 						pubCSVSeparator & "Roll Status" & pubCSVSeparator & "Dip" & pubCSVSeparator & _
 						"Mag H" & pubCSVSeparator & "Time Received"
 
-			Case 4	'= Report Magnetics
+			Case RECORD_NCDINDEX	'= Report Magnetics
 				sTemp = "Tan P" & pubCSVSeparator & "Tan R" & pubCSVSeparator & "Mag N" & _
 						pubCSVSeparator & "Mag E" & pubCSVSeparator & "Mag H" & pubCSVSeparator & _
 						"Mag V" & pubCSVSeparator & "Heading" & pubCSVSeparator & "Time Received"
 
-			Case 5	'= Diagnostic / Bug report
+			Case RECORD_RCDINDEX	'= Diagnostic / Bug report
 				' The column set follows the unit type and the tilt reference setting; each of the
 				' three variants has 11 columns.
 				If pubUnits.IsAV Then
@@ -129,61 +129,61 @@ Public Class clsRecord
 							"Time Received"
 				End If
 
-			Case 6	'= Transducer orientation test
+			Case RECORD_XDRINDEX	'= Transducer orientation test
 				sTemp = "Pitch" & pubCSVSeparator & "Roll" & pubCSVSeparator & "Mag X" & pubCSVSeparator & _
 						"Mag Y" & pubCSVSeparator & "Mag Z" & pubCSVSeparator & "Time Received"
 
-			Case 7	'= Debug
+			Case RECORD_BININDEX	'= Debug
 				' Only SubIndex 1 to 7 are handled here; any other value leaves the header empty.
 				Select Case SubIndex
-					Case 1	'= Tilts
+					Case BININDEX_RAWTILT	'= Tilts
 						sTemp = "Tilt Ap" & pubCSVSeparator & "Tilt Am" & pubCSVSeparator & _
 								"Tilt Bp" & pubCSVSeparator & "Tilt Bm" & pubCSVSeparator & _
 								"Ref Ap" & pubCSVSeparator & "Ref Am" & pubCSVSeparator & _
 								"Ref Bp" & pubCSVSeparator & "Ref Bm" & pubCSVSeparator & _
 								"Time Received"
 
-					Case 2	'= Magnetics
+					Case BININDEX_RAWMAG	'= Magnetics
 						sTemp = "Mag A" & pubCSVSeparator & "Mag B" & pubCSVSeparator & _
 								"Mag C" & pubCSVSeparator & "Mag Sum A" & pubCSVSeparator & _
 								"Mag Sum B" & pubCSVSeparator & "Mag Sum C" & pubCSVSeparator & _
 								"Bridge" & pubCSVSeparator & "Time Received"
 
-					Case 3	'= Accelerometers
+					Case BININDEX_RAWACCEL	'= Accelerometers
 						sTemp = "Accel Ax" & pubCSVSeparator & "Accel Ay" & pubCSVSeparator & _
 								"Accel Bx" & pubCSVSeparator & "Accel By" & pubCSVSeparator & _
 								"Accel Avref" & pubCSVSeparator & "Accel Bvref" & pubCSVSeparator & _
 								"Accel A Temp" & pubCSVSeparator & "Accel B Temp" & pubCSVSeparator & _
 								"Time Received"
 
-					Case 4	'= Gyros
+					Case BININDEX_RAWGYRO	'= Gyros
 						sTemp = "Gyro A" & pubCSVSeparator & "Gyro B" & pubCSVSeparator & _
 								"A VRef" & pubCSVSeparator & "B VRef" & pubCSVSeparator & _
 								"A Temp" & pubCSVSeparator & "B Temp" & pubCSVSeparator & _
 								"Time Received"
 
-					Case 5	'= Tan + Mag
+					Case BININDEX_NORMTILT	'= Tan + Gyro
 						sTemp = "Tan X" & pubCSVSeparator & "TanY" & pubCSVSeparator & _
 								"Gyro A" & pubCSVSeparator & "Gyro B" & pubCSVSeparator & _
 								"Bridge Meas" & pubCSVSeparator & "Time Received"
 
-					Case 6	'= Accel + Mag orientation test
+					Case BININDEX_NORMMAG	'= Accel + Mag orientation test
 						sTemp = "Tan X" & pubCSVSeparator & "Tan Y" & pubCSVSeparator & _
 								"Mag X" & pubCSVSeparator & "Mag Y" & pubCSVSeparator & _
 								"Mag Z" & pubCSVSeparator & "Mag N" & pubCSVSeparator & _
 								"Mag E" & pubCSVSeparator & "Mag V" & pubCSVSeparator & _
 								"Time Received"
 
-					Case 7	'AV orientation test
+					Case BININDEX_ANGLE	'AV orientation test
 						sTemp = "Heading" & pubCSVSeparator & "Pitch" & pubCSVSeparator & _
 								"Roll" & pubCSVSeparator & "Dip" & pubCSVSeparator & _
 								"Mag H" & pubCSVSeparator & "Inpub mV" & pubCSVSeparator & _
 								"Temp (C)" & pubCSVSeparator & "Time Received"
 				End Select
-			Case 8	'= IS Debug
+			Case RECORD_BNRINDEX	'= IS Debug
 				' Here SubIndex runs from 0 to 7; other values leave the header empty.
 				Select Case SubIndex
-					Case 0	'= Gyros
+					Case BNRINDEX_MIXDATA	'= Mixed tilt, accel, gyro and angle
 						sTemp = "eTilt X Now" & pubCSVSeparator & "Accel X" & _
 								pubCSVSeparator & "Gyro X Now" & pubCSVSeparator & "Gyro P" & _
 								pubCSVSeparator & "Angle P Now" & pubCSVSeparator & "eTilt Y Now" & _
@@ -205,7 +205,7 @@ Public Class clsRecord
 						End If
 						sTemp = sTemp & "Gyro Z" & pubCSVSeparator & "Heading" & pubCSVSeparator & "Status Flags" & pubCSVSeparator & "Time Received"
 
-					Case 1	'= Angles
+					Case BNRINDEX_COMPASS	'= Angles
 						sTemp = "Heading" & pubCSVSeparator & "Pitch" & pubCSVSeparator & _
 								"Roll" & pubCSVSeparator & "Incline" & pubCSVSeparator & _
 								"Dip" & pubCSVSeparator & "MagH" & pubCSVSeparator & _
@@ -213,7 +213,7 @@ Public Class clsRecord
 								pubCSVSeparator & "Input_mV" & pubCSVSeparator & "Ambient Temp" & _
 								pubCSVSeparator & "Gyro P" & pubCSVSeparator & "Gyro R" & _
 								pubCSVSeparator & "Gyro H" & pubCSVSeparator & "Time Received"
-					Case 2	'= Present Tilts
+					Case BNRINDEX_IMU	'= Present accel, mag and gyro
 						sTemp = "Accel X Now" & pubCSVSeparator & _
 								"Accel Y Now" & pubCSVSeparator & "Accel Z Now" & _
 								pubCSVSeparator & "Mag X Now" & pubCSVSeparator & _
@@ -222,13 +222,13 @@ Public Class clsRecord
 								"Gyro Y Now" & pubCSVSeparator & "Gyro Z Now" & _
 								pubCSVSeparator & "eTilt X Now" & pubCSVSeparator & _
 								"eTilt Y Now" & pubCSVSeparator & "Time Received"
-					Case 3	'= Tans & Mags
+					Case BNRINDEX_NORMMAG	'= Tans & Mags
 						sTemp = "Mag X" & pubCSVSeparator & "Mag Y" & pubCSVSeparator & _
 								"Mag Z" & pubCSVSeparator & "Mag N" & pubCSVSeparator & _
 								"Mag E" & pubCSVSeparator & "Mag V" & pubCSVSeparator & _
 								"Angle P" & pubCSVSeparator & "Angle R" & pubCSVSeparator & _
 								"Angle H" & pubCSVSeparator & "Time Received"
-					Case 4	'= Accel & Gyro
+					Case BNRINDEX_NORMTILT	'= Accel & Gyro
 						sTemp = "Accel X Now" & pubCSVSeparator & _
 								"Accel Y Now" & pubCSVSeparator & "Accel Z Now" & _
 								pubCSVSeparator & "Gyro X Now" & pubCSVSeparator & _
@@ -237,12 +237,12 @@ Public Class clsRecord
 								"Angle R Now" & pubCSVSeparator & "Angle H Now" & _
 								pubCSVSeparator & "eTilt X Now" & pubCSVSeparator & _
 								"eTilt Y Now" & pubCSVSeparator & "Time Received"
-					Case 5	'= Magentc
+					Case BNRINDEX_RAWMAG	'= Magentc
 						sTemp = "Mag A" & pubCSVSeparator & "Mag B" & pubCSVSeparator & _
 								"Mag C" & pubCSVSeparator & "Mag Sum A" & pubCSVSeparator & _
 								"Mag Sum B" & pubCSVSeparator & "Mag Sum C" & pubCSVSeparator & _
 								"Bridge Meas" & pubCSVSeparator & "Time Received"
-					Case 6	'= Accel orientation test
+					Case BNRINDEX_RAWTILT	'= Accel orientation test
 						sTemp = "Raw Accel A" & pubCSVSeparator & "Raw Accel B" & pubCSVSeparator & _
 								"Raw Accel C" & pubCSVSeparator & "Accel Temp" & pubCSVSeparator & _
 								"Tilt Ap" & pubCSVSeparator & "Tilt Am" & pubCSVSeparator & _
@@ -251,7 +251,7 @@ Public Class clsRecord
 								"Ref Bp" & pubCSVSeparator & "Ref Bm" & pubCSVSeparator & _
 								"Bridge Meas" & pubCSVSeparator & "Temp Gain" & pubCSVSeparator & _
 								"Time Received"
-					Case 7	'= Gyro orientation test
+					Case BNRINDEX_RAWGYRO	'= Gyro orientation test
 						sTemp = "Gyro A" & pubCSVSeparator & "Gyro B" & pubCSVSeparator & _
 								"Gyro C" & pubCSVSeparator & "Gyro A Temp" & pubCSVSeparator & _
 								"Gyro B Temp" & pubCSVSeparator & "Gyro C Temp" & pubCSVSeparator & _

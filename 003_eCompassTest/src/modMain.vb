@@ -1464,17 +1464,16 @@ Module modMain
         pubRecord.Status = False
         pubRecord.SentenceType = RECORD_NONE
         ReDim pubRecord.Sentence(NUMSENTENCETYPES - 1)
-        ' Slot i gets bit 2^i and matches RECORD_*INDEX i. Slot order here must stay in step with
-        ' those index constants and with the Abbreviation lines below.
-        pubRecord.Sentence(0).ThisType = RECORD_CCD
-        pubRecord.Sentence(1).ThisType = RECORD_HDG
-        pubRecord.Sentence(2).ThisType = RECORD_HDT
-        pubRecord.Sentence(3).ThisType = RECORD_HTM
-        pubRecord.Sentence(4).ThisType = RECORD_NCD
-        pubRecord.Sentence(5).ThisType = RECORD_RCD
-        pubRecord.Sentence(6).ThisType = RECORD_XDR
-        pubRecord.Sentence(7).ThisType = RECORD_BIN
-        pubRecord.Sentence(8).ThisType = RECORD_BNR
+        ' Slot i gets bit 2^i, so each RECORD_* bit must stay in step with its RECORD_*INDEX.
+        pubRecord.Sentence(RECORD_CCDINDEX).ThisType = RECORD_CCD
+        pubRecord.Sentence(RECORD_HDGINDEX).ThisType = RECORD_HDG
+        pubRecord.Sentence(RECORD_HDTINDEX).ThisType = RECORD_HDT
+        pubRecord.Sentence(RECORD_HTMINDEX).ThisType = RECORD_HTM
+        pubRecord.Sentence(RECORD_NCDINDEX).ThisType = RECORD_NCD
+        pubRecord.Sentence(RECORD_RCDINDEX).ThisType = RECORD_RCD
+        pubRecord.Sentence(RECORD_XDRINDEX).ThisType = RECORD_XDR
+        pubRecord.Sentence(RECORD_BININDEX).ThisType = RECORD_BIN
+        pubRecord.Sentence(RECORD_BNRINDEX).ThisType = RECORD_BNR
 
         pubRecord.Sentence(RECORD_CCDINDEX).Abbreviation = NMEA_SMOOTH
         pubRecord.Sentence(RECORD_HDGINDEX).Abbreviation = NMEA_DEVIATION

@@ -770,7 +770,7 @@ Partial Module modSettings
 		frmSettings.lblGyroWarning.Visible = propShowGyroWarning()
 		
 		'---------------- Recording Checked - Visible ----------------
-		For I = 0 To 8
+		For I = 0 To NUMSENTENCETYPES - 1
 			pubSkipClick = True
 			
 			' A slot shows Yes only when every bit of its ThisType is set in SentenceType. For
