@@ -460,7 +460,7 @@ Module modMain
     ''' <summary>
     ''' Starts equal to DEFAULT_BAUDINDEX.
     ''' </summary>
-    Public pubBaudIndex As Integer = 3
+    Public pubBaudIndex As Integer = DEFAULT_BAUDINDEX
 
     ' Serial port related values
     ' NOTE  We currently stop checking for ports at COM255 due to some PCs
@@ -2299,7 +2299,7 @@ Module modMain
         Else
             ' Blank means 1, which is time mode. Only 0 (step) and 2 (angle) are kept. Anything
             ' else falls back to time mode and is saved.
-            pubLongRes = 1
+            pubLongRes = CALEXTERNAL_TIME
         End If
         Select Case pubLongRes
             Case CALEXTERNAL_STEP

@@ -511,7 +511,7 @@ Partial Module modSettings
                     pubSkipClick = True
                     ' 32767, the largest Int16, is shown as dashes instead of a number. The dashes
                     ' are stored in Tag, so restore shows them too.
-                    If lValue <> 32767 Then
+                    If lValue <> NOVREF Then
                         frmSettings.txtVRef.Tag = lValue.ToString()
                         frmSettings.txtVRef.Text = CStr(lValue)
                     Else
