@@ -479,14 +479,14 @@ Partial Module modSettings
                         ' A negative value is the 16-bit word read as signed, so 1 - |v|/65536
                         ' equals (65536 + v)/65536. For example, -32768 gives 0.5000 and -1 gives
                         ' 0.999985, which shows as "1.0000".
-                        s = Format(CDbl(System.Math.[Round]((0.5 - System.Math.Abs(lngValue) / 65536) + 0.5, 4)), "0.0000")
+                        s = Format(System.Math.[Round]((0.5 - System.Math.Abs(lngValue) / 65536) + 0.5, 4), "0.0000")
                         frmSettings.txtDiffGain.Tag = s
                         frmSettings.txtDiffGain.Text = s
                     Else
                         ' Gain is a fraction of 65536 with four places shown. For example, 6554
                         ' gives "0.1000" and 32768 gives "0.5000". The tooltip maximum 0.999985 is
                         ' 65535/65536.
-                        s = Format(CDbl(System.Math.[Round]((lngValue / 65536), 4)), "0.0000")
+                        s = Format(System.Math.[Round]((lngValue / 65536), 4), "0.0000")
                         frmSettings.txtDiffGain.Tag = s
                         frmSettings.txtDiffGain.Text = s
                     End If

@@ -35,7 +35,7 @@ Partial Module modSettings
                     ' With AnglesX10 set and Angles = 0 the raw value is in tenths, so 455 shows
                     ' as "45.5". Otherwise the raw integer is shown as it is.
                     If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp / 10, 1), "0.0")
                         ' Tag keeps the text exactly as read, so UseTag can restore it without
                         ' another read from the unit.
                         frmSettings.txtPitch.Tag = strTemp
@@ -73,7 +73,7 @@ Partial Module modSettings
                     If frmSettings.txtRoll.ForeColor <> Color.Black Then frmSettings.txtRoll.ForeColor = Color.Black
                     pubSkipClick = True
                     If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp / 10, 1), "0.0")
                         frmSettings.txtRoll.Tag = strTemp
                         frmSettings.txtRoll.Text = strTemp
                     Else
@@ -156,7 +156,7 @@ Partial Module modSettings
                         pubSkipClick = True
                         ' Raw counts are scaled by 64/880, so 275 gives 20.0 and 100 gives 7.3.
                         ' The track bar runs in tenths, so 20.0 sets it to 200.
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp * (64 / 880), 1), "0.0")
                         frmSettings.txtGyroTC.Tag = strTemp
                         frmSettings.txtGyroTC.Text = strTemp
                         ' The track bar is set from the formatted text rather than from lngTemp,
@@ -210,12 +210,12 @@ Partial Module modSettings
                                 ' Option Tags are stored as "-1" and "0" so that UseTag can assign
                                 ' them straight to Checked. VB converts "-1" to True and "0" to
                                 ' False.
-                                frmSettings.optAVAccel.Tag = CInt(-1).ToString
-                                frmSettings.optAVeTilt.Tag = CInt(0).ToString
+                                frmSettings.optAVAccel.Tag = (-1).ToString
+                                frmSettings.optAVeTilt.Tag = (0).ToString
                                 frmSettings.optAVAccel.Checked = True
                             Else
-                                frmSettings.optAVAccel.Tag = CInt(0).ToString
-                                frmSettings.optAVeTilt.Tag = CInt(-1).ToString
+                                frmSettings.optAVAccel.Tag = (0).ToString
+                                frmSettings.optAVeTilt.Tag = (-1).ToString
                                 frmSettings.optAVeTilt.Checked = True
                             End If
                             pubSkipClick = False
@@ -284,19 +284,19 @@ Partial Module modSettings
                             ' Both flags at 1 select the combined option. If neither flag is 1, no
                             ' option and no Tag is changed.
                             If lngAccel = 1 And lngBubble = 1 Then
-                                frmSettings.optAVAccel.Tag = CInt(0).ToString
-                                frmSettings.optAVeTilt.Tag = CInt(0).ToString
-                                frmSettings.optAVBoth.Tag = CInt(-1).ToString
+                                frmSettings.optAVAccel.Tag = (0).ToString
+                                frmSettings.optAVeTilt.Tag = (0).ToString
+                                frmSettings.optAVBoth.Tag = (-1).ToString
                                 frmSettings.optAVBoth.Checked = True
                             ElseIf lngAccel = 1 Then
-                                frmSettings.optAVAccel.Tag = CInt(-1).ToString
-                                frmSettings.optAVeTilt.Tag = CInt(0).ToString
-                                frmSettings.optAVBoth.Tag = CInt(0).ToString
+                                frmSettings.optAVAccel.Tag = (-1).ToString
+                                frmSettings.optAVeTilt.Tag = (0).ToString
+                                frmSettings.optAVBoth.Tag = (0).ToString
                                 frmSettings.optAVAccel.Checked = True
                             ElseIf lngBubble = 1 Then
-                                frmSettings.optAVAccel.Tag = CInt(0).ToString
-                                frmSettings.optAVeTilt.Tag = CInt(-1).ToString
-                                frmSettings.optAVBoth.Tag = CInt(0).ToString
+                                frmSettings.optAVAccel.Tag = (0).ToString
+                                frmSettings.optAVeTilt.Tag = (-1).ToString
+                                frmSettings.optAVBoth.Tag = (0).ToString
                                 frmSettings.optAVeTilt.Checked = True
                             End If
                             pubSkipClick = False
@@ -354,7 +354,7 @@ Partial Module modSettings
                     If comReadParam(Compass.eTNT_ID.ID_cGyro_TC, "Error reading " & Left$(frmSettings.lblGyroTC.Text, frmSettings.lblGyroTC.Text.Length - 1), lngTemp) Then
                         If frmSettings.txtGyroTC.ForeColor <> Color.Black Then frmSettings.txtGyroTC.ForeColor = Color.Black
                         pubSkipClick = True
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp * (64 / 880), 1), "0.0")
                         frmSettings.txtGyroTC.Tag = strTemp
                         frmSettings.txtGyroTC.Text = strTemp
                         frmSettings.trkGyroTC.Value = CInt(CDbl(frmSettings.txtGyroTC.Text) * 10)
@@ -429,7 +429,7 @@ Partial Module modSettings
                         If frmSettings.txtGyroPTC.ForeColor <> Color.Black Then frmSettings.txtGyroPTC.ForeColor = Color.Black
                         pubSkipClick = True
                         ' Same 64/880 scaling and tenths track bar as the other time constants.
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp * (64 / 880), 1), "0.0")
                         frmSettings.txtGyroPTC.Tag = strTemp
                         frmSettings.txtGyroPTC.Text = strTemp
                         frmSettings.trkGyroPTC.Value = CInt(CDbl(frmSettings.txtGyroPTC.Text) * 10)
@@ -466,7 +466,7 @@ Partial Module modSettings
                     If comReadParam(Compass.eTNT_ID.ID_cGyroR_TC, "Error reading Roll Crossover TC", lngTemp) Then
                         If frmSettings.txtGyroRTC.ForeColor <> Color.Black Then frmSettings.txtGyroRTC.ForeColor = Color.Black
                         pubSkipClick = True
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp * (64 / 880), 1), "0.0")
                         frmSettings.txtGyroRTC.Tag = strTemp
                         frmSettings.txtGyroRTC.Text = strTemp
                         frmSettings.trkGyroRTC.Value = CInt(CDbl(frmSettings.txtGyroRTC.Text) * 10)
@@ -547,7 +547,7 @@ Partial Module modSettings
                 If comReadParam(Compass.eTNT_ID.ID_cTiltTC, "Error reading Tilt Time Constant", lngTemp) Then
                     If frmSettings.txtTiltTC.ForeColor <> Color.Black Then frmSettings.txtTiltTC.ForeColor = Color.Black
                     pubSkipClick = True
-                    strTemp = Format(System.Math.Round(CDbl(lngTemp * (64 / 880)), 1), "0.0")
+                    strTemp = Format(System.Math.Round(lngTemp * (64 / 880), 1), "0.0")
                     frmSettings.txtTiltTC.Tag = strTemp
                     frmSettings.txtTiltTC.Text = strTemp
                     frmSettings.trkTiltTC.Value = CInt(CDbl(frmSettings.txtTiltTC.Text) * 10)
@@ -626,7 +626,7 @@ Partial Module modSettings
                     ' Alarm and warning limits follow the same tenths rule as the offsets, so raw
                     ' 300 shows as "30.0".
                     If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp / 10, 1), "0.0")
                         frmSettings.txtAlarm.Tag = strTemp
                         frmSettings.txtAlarm.Text = strTemp
                     Else
@@ -665,7 +665,7 @@ Partial Module modSettings
                     End If
                     pubSkipClick = True
                     If pubUnits.AnglesX10 And (pubUnits.Angles = ANGLES_DEGREES) Then
-                        strTemp = Format(System.Math.Round(CDbl(lngTemp / 10), 1), "0.0")
+                        strTemp = Format(System.Math.Round(lngTemp / 10, 1), "0.0")
                         frmSettings.txtWarn.Tag = strTemp
                         frmSettings.txtWarn.Text = strTemp
                     Else
@@ -704,7 +704,7 @@ Partial Module modSettings
                     pubSkipClick = True
                     ' A raw value of 16384 is 1.000, so 20480 shows as "1.250". The track bar runs
                     ' in hundredths, so that value sets it to 125.
-                    strTemp = Format(System.Math.Round(CDbl(lngTemp / 16384), 3), "0.000")
+                    strTemp = Format(System.Math.Round(lngTemp / 16384, 3), "0.000")
                     frmSettings.txtScaleAdjust.Tag = strTemp
                     frmSettings.txtScaleAdjust.Text = strTemp
                     ' CInt rounds away the third decimal, so 1.234 sets the track bar to 123.
