@@ -10,9 +10,6 @@ Public Class clsRecord
 	''' </summary>
 	Public Valid As Boolean = False
 
-	Const FileDoesntExist As Integer = 53
-	Const FileInUse As Integer = 57
-
 	Private RecFileStream As FileStream
 	Private RecFile As StreamWriter
 	
@@ -74,7 +71,6 @@ Public Class clsRecord
 	Public Function GetFileHeading(ByVal FileIndex As Integer, ByVal SubIndex As Integer) As String
 
 		Dim sTemp As String = ""
-		Dim sString As String = ""
 
 		Select Case FileIndex
 			Case RECORD_CCDINDEX	'= Auto Updates / Data logging / Data test

@@ -168,8 +168,7 @@ Public Class clsSettingsLog
         Dim TempStr As String
         Dim NewSerialNum As String
         Dim NewSettingName As String
-        Dim CRLF As String = vbCrLf
-        Dim Separator() As Char = CRLF.ToCharArray
+        Dim Separator() As Char = vbCrLf.ToCharArray
         Dim MyGraphics As Graphics
         Dim longestStringLength As Integer
         Dim LogString As String

@@ -191,10 +191,8 @@ End Function
 
 Public Sub fileLogCalReturn(ByVal CalRes As Compass.eCalibrateStates)
 
-    Dim L_Msg As String = comGeteCalibrateStateString(CalRes)
-
     ' The state appears as its numeric value, followed by its text, with a millisecond timestamp.
-    frmLog.LogIt(Format(Now, "HH:mm:ss.fff") & " Error " & CalRes & ":  " & L_Msg)
+    frmLog.LogIt(Format(Now, "HH:mm:ss.fff") & " Error " & CalRes & ":  " & comGeteCalibrateStateString(CalRes))
 
 End Sub
 
@@ -342,8 +340,7 @@ Public Function fileGetCustomSettings(ByVal FileName As String, ByRef TheArray()
     Dim I As Integer
     fileGetCustomSettings = 0
 
-    Dim LineSplit As String = "|"
-    Dim SplitAry As Char() = LineSplit.ToCharArray()
+    Dim SplitAry As Char() = "|".ToCharArray()
 
     Dim Vals As String()
 

@@ -1127,8 +1127,7 @@ Module modMain
 #Region "Application specific Subs and Functions"
 
     Public Sub Main()
-        Dim delimList As String = "|"
-        Dim delimCh() As Char = delimList.ToCharArray
+        Dim delimCh() As Char = "|".ToCharArray
         Dim strRes As String
         Dim count As Integer
 
@@ -1917,10 +1916,7 @@ Module modMain
         ' Abbreviation and ThisType for that slot must already be set, because they form the node
         ' names, for example "CCDReadings". OldPaths, NewPaths and NumPathsChanged accumulate
         ' across calls.
-        Dim delimList As String = ","
-        Dim delimCh() As Char = delimList.ToCharArray
         Dim recordValue As Integer
-        Dim result() As String = Nothing
 
         ' Any failing step, such as a missing XML node, is skipped and the routine goes on.
         On Error Resume Next
@@ -2232,7 +2228,6 @@ Module modMain
         ' Appropriately enables View log file item in the main menu based
         ' on whtaever compass unit is currently attached
         On Error Resume Next
-        Dim b As Boolean
 
         ' The comm log items follow whether the log stream was opened. The settings log item
         ' follows whether a settings log exists.
@@ -2926,8 +2921,7 @@ Module modMain
     Public Function mainGetINISaveSettingsStrings(ByRef INIStrings() As String) As Integer
         ' Gets list of valid INI strings based on revision value for the SaveSettings list
         ' Returns # strings that were found
-        Dim delim As String = "|"
-        Dim delimCh() As Char = delim.ToCharArray
+        Dim delimCh() As Char = "|".ToCharArray
         Dim entry As String
         Dim priListIndex As Integer
         Dim priRightIndex As Integer

@@ -10,7 +10,7 @@ Partial Module modSettings
 
         Dim lngTemp As Long
         Dim strTemp As String
-        Dim blnRateLimit As Boolean, blnAccel As Boolean, blnBubble As Boolean
+        Dim blnAccel As Boolean, blnBubble As Boolean
         Dim lngAccel As Long, lngBubble As Long
 
         ' Nothing on the page is touched unless the 512 bit of pubForms is set.
