@@ -63,24 +63,24 @@ End Function
 Public Function fileSetIniEntry(ByVal IniSection As String, ByVal IniLine As String, ByVal IniValue As String) As Long
 
 	Dim Result As Long
-	Dim securline As String
-	Dim secValue As String
+	Dim keyName As String
+	Dim keyValue As String
 
 	On Error Resume Next
 	
 	If IniLine = "" Then	' If line is "" then delete the section
-		securline = 0
-		secValue = 0
-		Result = WritePrivateProfileString(IniSection, securline, secValue, pubIniFile)
+		keyName = 0
+		keyValue = 0
+		Result = WritePrivateProfileString(IniSection, keyName, keyValue, pubIniFile)
 	Else
 		If IniValue = "" Then
-			securline = IniLine
-			secValue = 0
-			Result = WritePrivateProfileString(IniSection, securline, secValue, pubIniFile)
+			keyName = IniLine
+			keyValue = 0
+			Result = WritePrivateProfileString(IniSection, keyName, keyValue, pubIniFile)
 		Else
-			securline = IniLine
-			secValue = IniValue
-			Result = WritePrivateProfileString(IniSection, securline, secValue, pubIniFile)
+			keyName = IniLine
+			keyValue = IniValue
+			Result = WritePrivateProfileString(IniSection, keyName, keyValue, pubIniFile)
 		End If
 	End If
 	fileSetIniEntry = Result

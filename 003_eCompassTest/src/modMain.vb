@@ -2242,11 +2242,9 @@ Module modMain
         ' only CalVRefMaxTilt is written back there.
         Dim iniSection As String
         Dim s As String
-        Dim unit As String
-        Dim drive As String
-        ' The local named path hides System.IO.Path, so the Path methods below are written out in
-        ' full. drive holds the folder, unit the name without extension, and path the extension.
-        Dim path As String
+        Dim baseName As String
+        Dim folder As String
+        Dim extension As String
 
         iniSection = "CalMag"
 
@@ -2381,29 +2379,29 @@ Module modMain
             pubExtDataFile = "CalData.txt"
             s = pubExtDataFile
         End If
-        drive = System.IO.Path.GetDirectoryName(s)
-        unit = System.IO.Path.GetFileNameWithoutExtension(s)
-        path = System.IO.Path.GetExtension(s)
+        folder = System.IO.Path.GetDirectoryName(s)
+        baseName = System.IO.Path.GetFileNameWithoutExtension(s)
+        extension = System.IO.Path.GetExtension(s)
         ' No folder means the file goes under APPDATA_PATH & LOGPATH. A Program Files folder on
         ' Vista or later, or a folder that does not exist, is replaced by APPDATA_PATH & LOGPATH
         ' with the same file name. Otherwise the given path is kept. The chosen base is always
         ' saved back.
-        If drive = "" Then
-            ' No drive given, so assume it is in the application directory
+        If folder = "" Then
+            ' No folder given, so assume it is in the application directory
             pubExtBaseDataFile = APPDATA_PATH & LOGPATH & s
 
             pubXmlCalMagNode("DataFile").InnerText = pubExtBaseDataFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf (utilGetTopLevelDirectory(drive).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
+        ElseIf (utilGetTopLevelDirectory(folder).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
                 utilGetTopLevelDirectory(s).ToUpper = UCase(Environment.GetEnvironmentVariable("ProgramW6432"))) And Environment.OSVersion.Version.Major > 5 Then
             ' Specified to write in program files
-            pubExtBaseDataFile = APPDATA_PATH & LOGPATH & unit & path
+            pubExtBaseDataFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("DataFile").InnerText = pubExtBaseDataFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf Not My.Computer.FileSystem.DirectoryExists(drive) Then
-            ' Drive specified that doesn't exist.
-            pubExtBaseDataFile = APPDATA_PATH & LOGPATH & unit & path
+        ElseIf Not My.Computer.FileSystem.DirectoryExists(folder) Then
+            ' Folder specified that doesn't exist.
+            pubExtBaseDataFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("DataFile").InnerText = pubExtBaseDataFile
             pubXmlFile.Save(pubXmlFileName)
@@ -2423,29 +2421,29 @@ Module modMain
             pubExtResultsFile = "CalResults.txt"
             s = pubExtResultsFile
         End If
-        drive = System.IO.Path.GetDirectoryName(s)
-        unit = System.IO.Path.GetFileNameWithoutExtension(s)
-        path = System.IO.Path.GetExtension(s)
+        folder = System.IO.Path.GetDirectoryName(s)
+        baseName = System.IO.Path.GetFileNameWithoutExtension(s)
+        extension = System.IO.Path.GetExtension(s)
         ' Same choice as for the data file, except that the Program Files test here does not check
         ' the Windows version.
-        If drive = "" Then
-            ' No drive given, so assume it is in the application directory
+        If folder = "" Then
+            ' No folder given, so assume it is in the application directory
             pubExtBaseResultsFile = APPDATA_PATH & LOGPATH & s
 
             pubXmlCalMagNode("ResultsFile").InnerText = pubExtBaseResultsFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf utilGetTopLevelDirectory(drive).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
+        ElseIf utilGetTopLevelDirectory(folder).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
                 utilGetTopLevelDirectory(s).ToUpper = UCase(Environment.GetEnvironmentVariable("ProgramW6432")) Then
             ' Specified to write in program files
-            pubExtBaseResultsFile = APPDATA_PATH & LOGPATH & unit & path
+            pubExtBaseResultsFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("ResultsFile").InnerText = pubExtBaseResultsFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf Not My.Computer.FileSystem.DirectoryExists(drive) Or
-                utilGetTopLevelDirectory(drive).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
+        ElseIf Not My.Computer.FileSystem.DirectoryExists(folder) Or
+                utilGetTopLevelDirectory(folder).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
                 utilGetTopLevelDirectory(s).ToUpper = UCase(Environment.GetEnvironmentVariable("ProgramW6432")) Then
-            ' Drive specified that doesn't exist.
-            pubExtBaseResultsFile = APPDATA_PATH & LOGPATH & unit & path
+            ' Folder specified that doesn't exist.
+            pubExtBaseResultsFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("ResultsFile").InnerText = pubExtBaseResultsFile
             pubXmlFile.Save(pubXmlFileName)
@@ -2464,28 +2462,28 @@ Module modMain
             pubExtProgressFile = "CalProgress.txt"
             s = pubExtProgressFile
         End If
-        drive = System.IO.Path.GetDirectoryName(s)
-        unit = System.IO.Path.GetFileNameWithoutExtension(s)
-        path = System.IO.Path.GetExtension(s)
+        folder = System.IO.Path.GetDirectoryName(s)
+        baseName = System.IO.Path.GetFileNameWithoutExtension(s)
+        extension = System.IO.Path.GetExtension(s)
         ' Same rules as for the results file.
-        If drive = "" Then
-            ' No drive given, so assume it is in the application directory
+        If folder = "" Then
+            ' No folder given, so assume it is in the application directory
             pubExtBaseProgressFile = APPDATA_PATH & LOGPATH & s
 
             pubXmlCalMagNode("ProgressFile").InnerText = pubExtBaseProgressFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf utilGetTopLevelDirectory(drive).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
+        ElseIf utilGetTopLevelDirectory(folder).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
                 utilGetTopLevelDirectory(s).ToUpper = UCase(Environment.GetEnvironmentVariable("ProgramW6432")) Then
             ' Specified to write in program files
-            pubExtBaseProgressFile = APPDATA_PATH & LOGPATH & unit & path
+            pubExtBaseProgressFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("ProgressFile").InnerText = pubExtBaseProgressFile
             pubXmlFile.Save(pubXmlFileName)
-        ElseIf Not My.Computer.FileSystem.DirectoryExists(drive) Or
-            utilGetTopLevelDirectory(drive).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
+        ElseIf Not My.Computer.FileSystem.DirectoryExists(folder) Or
+            utilGetTopLevelDirectory(folder).ToUpper = UCase(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles)) Or
                 utilGetTopLevelDirectory(s).ToUpper = UCase(Environment.GetEnvironmentVariable("ProgramW6432")) Then
-            ' Drive specified that doesn't exist.
-            pubExtBaseProgressFile = APPDATA_PATH & LOGPATH & unit & path
+            ' Folder specified that doesn't exist.
+            pubExtBaseProgressFile = APPDATA_PATH & LOGPATH & baseName & extension
 
             pubXmlCalMagNode("ProgressFile").InnerText = pubExtBaseProgressFile
             pubXmlFile.Save(pubXmlFileName)

@@ -11,7 +11,7 @@ Partial Module modSettings
     Public Sub propRefreshGeneralTab(ByVal TabIndex As Integer, ByVal ReadValues As Integer)
 
         Dim lngValue As Long
-        Dim lngColor As System.Drawing.Color
+        Dim textColor As System.Drawing.Color
 
         ' Returns without touching any control unless bit 512 of pubForms is set. In that case
         ' pubNeedToReadGeneral also keeps its value.
@@ -413,15 +413,15 @@ Partial Module modSettings
                     ' block runs after the knee block, so txtKnee.Text already holds this pass's
                     ' value.
                     If utilCSng(frmSettings.txtKnee.Text) = 0 Then
-                        lngColor = System.Drawing.Color.DarkGray
+                        textColor = System.Drawing.Color.DarkGray
                         frmSettings.ToolTip.SetToolTip(frmSettings.txtResetLevel, _
                                                        "When D is above this angle, reset IIR filters (0 to disable) (Irrelevant while Knee = 0)")
                     Else
-                        lngColor = System.Drawing.Color.Black
+                        textColor = System.Drawing.Color.Black
                         frmSettings.ToolTip.SetToolTip(frmSettings.txtResetLevel, _
                                                        "When D is above this angle, reset IIR filters (0 to disable)")
                     End If
-                    If frmSettings.txtResetLevel.ForeColor <> lngColor Then frmSettings.txtResetLevel.ForeColor = lngColor
+                    If frmSettings.txtResetLevel.ForeColor <> textColor Then frmSettings.txtResetLevel.ForeColor = textColor
                     pubSkipClick = True
                     If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
                         Dim s As String = Format(System.Math.Round(lngValue / 10, 1), "0.0")
@@ -448,15 +448,15 @@ Partial Module modSettings
                 ' A restore reapplies the gray-or-black rule against the knee text as it stands
                 ' now.
                 If utilCSng(frmSettings.txtKnee.Text) = 0 Then
-                    lngColor = System.Drawing.Color.DarkGray
+                    textColor = System.Drawing.Color.DarkGray
                     frmSettings.ToolTip.SetToolTip(frmSettings.txtResetLevel, _
                                                    "When D is above this angle, reset IIR filters (0 to disable) (Irrelevant while Knee = 0)")
                 Else
-                    lngColor = System.Drawing.Color.Black
+                    textColor = System.Drawing.Color.Black
                     frmSettings.ToolTip.SetToolTip(frmSettings.txtResetLevel, _
                                                    "When D is above this angle, reset IIR filters (0 to disable)")
                 End If
-                frmSettings.txtResetLevel.ForeColor = lngColor
+                frmSettings.txtResetLevel.ForeColor = textColor
                 pubSkipClick = False
         End Select
         Select Case ReadValues
@@ -464,15 +464,15 @@ Partial Module modSettings
                 If comReadParam(eTNT_ID.ID_wS, "Error reading Difference Gain", lngValue) Then
                     ' Same knee rule as reset level: gain is shown gray while knee is 0.
                     If utilCSng(frmSettings.txtKnee.Text) = 0 Then
-                        lngColor = System.Drawing.Color.DarkGray
+                        textColor = System.Drawing.Color.DarkGray
                         frmSettings.ToolTip.SetToolTip(frmSettings.txtDiffGain, _
                                                        "Smoothing amount for sL filter (0=disable, max=0.999985) (Irrelevant while Knee = 0)")
                     Else
-                        lngColor = System.Drawing.Color.Black
+                        textColor = System.Drawing.Color.Black
                         frmSettings.ToolTip.SetToolTip(frmSettings.txtDiffGain, _
                                                        "Smoothing amount for sL filter (0=disable, max=0.999985)")
                     End If
-                    If frmSettings.txtDiffGain.ForeColor <> lngColor Then frmSettings.txtDiffGain.ForeColor = lngColor
+                    If frmSettings.txtDiffGain.ForeColor <> textColor Then frmSettings.txtDiffGain.ForeColor = textColor
                     pubSkipClick = True
                     Dim s As String
                     If (lngValue < 0) Then
@@ -513,15 +513,15 @@ Partial Module modSettings
                 ' Round fails, and the text stays empty.
                 frmSettings.txtDiffGain.Text = Format(System.Math.[Round](frmSettings.txtDiffGain.Tag, 4), "0.0000")
                 If utilCSng(frmSettings.txtKnee.Text) = 0 Then
-                    lngColor = System.Drawing.Color.DarkGray
+                    textColor = System.Drawing.Color.DarkGray
                     frmSettings.ToolTip.SetToolTip(frmSettings.txtDiffGain, _
                                                    "Smoothing amount for sL filter (0=disable, max=0.999985) (Irrelevant while Knee = 0)")
                 Else
-                    lngColor = System.Drawing.Color.Black
+                    textColor = System.Drawing.Color.Black
                     frmSettings.ToolTip.SetToolTip(frmSettings.txtDiffGain, _
                                                    "Smoothing amount for sL filter (0=disable, max=0.999985)")
                 End If
-                frmSettings.txtDiffGain.ForeColor = lngColor
+                frmSettings.txtDiffGain.ForeColor = textColor
                 frmSettings.trkDiffGain.Value = CDbl(frmSettings.txtDiffGain.Text) * 10000
                 pubSkipClick = False
         End Select
