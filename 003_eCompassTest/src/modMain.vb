@@ -35,7 +35,7 @@ Module modMain
     Public Const ZIPPATH As String = "ZipFiles\"        ' Zip file folder name
 
     ' General retry message and events that can cause a retry.
-    ' If strings are changed, modComm.comAddRetryCount() and Compass.CommBase.GenerateResponse need updating as well.
+    ' If strings are changed, the same text in Compass.CNmea.SendRaw and in the retry lines the forms log needs updating as well.
     Public Const RETRYMSG As String = "Retrying to send sentence"                       ' event that causes a retry
     Public Const WIRELESSCARRIERLOST As String = "Wireless Carrier Lost"                ' event regarding wireless
     Public Const WIRELESSNOTCLEARTOSEND As String = "Not Clear to Send"                 ' event regarding wireless

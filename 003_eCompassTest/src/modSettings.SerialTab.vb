@@ -481,7 +481,7 @@ Partial Module modSettings
 		'-------------- XDRRate ------
 		Select Case ReadValues
 			Case SETTINGS_READ
-				' Both cases read the same eRATE_MSG.XDR rate; only the error text differs.
+				' Both cases read the same QUERY_XDR rate; only the error text differs.
 				If pubUnits.UsingJ1939 Then
 					ErrMsg = "Error reading J9139 Rate"
 				Else
