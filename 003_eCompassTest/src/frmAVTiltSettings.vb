@@ -19,7 +19,7 @@ Public Class frmAVTiltSettings
         ' Stops a tick that has not fired yet from reading the device after the form closes.
         timDelayLoad.Enabled = False
         ' Load sets this same bit in pubForms, and clearing it here keeps the two in step.
-        pubForms = pubForms And (Not 16777216L)
+        pubForms = pubForms And (Not FORM_AVTILT)
     End Sub
 
     ''' <summary>
@@ -53,7 +53,7 @@ Public Class frmAVTiltSettings
         SetStyle(ctrl, True)
 
         Icon = frmSplash.Icon
-        pubForms = pubForms Or 16777216L
+        pubForms = pubForms Or FORM_AVTILT
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 
         ' The initial bias boxes exist only on firmware above revision 725. They stay hidden

@@ -49,7 +49,7 @@ Partial Public Class frmBIN
 
         ' This clears only bit 64, which Load set to mark the window open; other bits are kept.
         ' Example: 65 becomes 1.
-        pubForms = pubForms And (Not 64L)
+        pubForms = pubForms And (Not FORM_BIN)
     End Sub
 
     Private Sub frmBIN_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
@@ -101,7 +101,7 @@ Partial Public Class frmBIN
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint _
                  Or ControlStyles.OptimizedDoubleBuffer, True)
         ' Bit 64 in pubForms marks this window as open. FormClosed clears it.
-        pubForms = pubForms Or 64L
+        pubForms = pubForms Or FORM_BIN
 
         ' This window uses the same help file as frmHidden.
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace

@@ -76,7 +76,7 @@ Partial Public Class frmBNR
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
         ' Clears the same pubForms bit (1048576, &H100000) that Load sets, so the flag is set only
         ' while this form is open.
-        pubForms = pubForms And Not 1048576L
+        pubForms = pubForms And Not FORM_BNR
     End Sub
 
     ''' <summary>
@@ -129,7 +129,7 @@ Partial Public Class frmBNR
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
 
         ' Marks this form as open in the shared pubForms bit mask; FormClosed clears the same bit.
-        pubForms = pubForms Or 1048576L
+        pubForms = pubForms Or FORM_BNR
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 
         ' The output checkboxes are locked while pubRecord.Status is True.

@@ -69,7 +69,7 @@ Public Class frmCompass
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
 
         ' Clears only bit 16, which matches the form's Tag. For example, 48 becomes 32.
-        pubForms = pubForms And Not 16   ''Compass form flag
+        pubForms = pubForms And Not FORM_COMPASS   ''Compass form flag
     End Sub
 
     Private Sub frmCompass_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
@@ -98,7 +98,7 @@ Public Class frmCompass
 
         ' Set before the handler is added at the end of Load, so ShowHTM and HTMHandler see the
         ' form as open from the first reading.
-        pubForms = pubForms Or 16   ''Compass form flag
+        pubForms = pubForms Or FORM_COMPASS   ''Compass form flag
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace  ''Pick up the help file from frmHidden
 
         lblHeading.Text = ""                                              ''If no HTM data arrives display blanks
@@ -275,7 +275,7 @@ Public Class frmCompass
         On Error Resume Next
         ' Bit 16 is cleared in FormClosed, so readings that arrive or were queued after the form
         ' closed are dropped here.
-        If (pubForms And 16) <> 16 Then Exit Sub
+        If (pubForms And FORM_COMPASS) <> FORM_COMPASS Then Exit Sub
         ' The reading may arrive off the UI thread. BeginInvoke queues the same call on the form's
         ' thread and returns at once, so the labels are not updated yet when this call returns.
         If Me.InvokeRequired Then
@@ -490,11 +490,11 @@ Public Class frmCompass
         mHTM.magH = pubCompass.mHTM.magH
         mHTM.TimeRcvd = pubCompass.mHTM.timeRcvd
 
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             Call ShowHTM(mHTM.pitchX10, mHTM.pitchStatus, mHTM.rollX10, mHTM.rollStatus, CInt(mHTM.dipX10), mHTM.magH, mHTM.magStatus, mHTM.headingX10, mHTM.TimeRcvd)
         End If
         Application.DoEvents()
-        If (pubForms And 32) = 32 Then   ''NMEA form flag
+        If (pubForms And FORM_NMEA) = FORM_NMEA Then   ''NMEA form flag
             frmNMEA.ShowHTM(mHTM.pitchX10, mHTM.pitchStatus, mHTM.rollX10, mHTM.rollStatus, mHTM.dipX10, mHTM.magH, mHTM.magStatus, mHTM.headingX10, mHTM.TimeRcvd)
         End If
         Application.DoEvents()

@@ -97,7 +97,7 @@ Public Class frmConvert
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
 
         'Reset the form's flag
-        pubForms = pubForms And (Not 67108864L)
+        pubForms = pubForms And (Not FORM_CONVERT)
     End Sub
 
     Private Sub frmConvert_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
@@ -127,7 +127,7 @@ Public Class frmConvert
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
 
         'Set the flag
-        pubForms = pubForms Or 67108864L
+        pubForms = pubForms Or FORM_CONVERT
 
         'Set the form's MDI parent
         Me.MdiParent = mdiMain

@@ -55,7 +55,7 @@ Public Class frmCustom
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_Custom)
         ' The separator shows only while more than seven items remain in the Windows menu.
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7
-        pubForms = pubForms And (Not &H8000000)
+        pubForms = pubForms And (Not FORM_CUSTOM)
     End Sub
 
     Private Sub frmCustom_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -102,7 +102,7 @@ Public Class frmCustom
           True)
         ' 134217728 is &H8000000. It is the same bit that FormClosed clears and that the form's
         ' Tag holds, and all three must agree.
-        pubForms = pubForms Or 134217728
+        pubForms = pubForms Or FORM_CUSTOM
         Me.MdiParent = mdiMain
         RestoreForm()
         pubCustomSettingsFileCount = 0

@@ -78,7 +78,7 @@ Public Class frmExtendedProperties
         ' after this form's entry is removed.
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7 'Ensure windows menu separator shows properly
         ' Only this form's bit is cleared, and the other open-form bits are kept.
-        pubForms = pubForms And (Not 131072L)
+        pubForms = pubForms And (Not FORM_EXTENDEDPROPERTIES)
     End Sub
 
     Private Sub frmExtendedProperties_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -135,7 +135,7 @@ Public Class frmExtendedProperties
 
         ' Bit 131072 of pubForms marks this form as open and matches the form's Tag. FormClosed
         ' clears the same bit.
-        pubForms = pubForms Or 131072L
+        pubForms = pubForms Or FORM_EXTENDEDPROPERTIES
 
         Me.Icon = frmSplash.Icon
 
@@ -314,7 +314,7 @@ Public Class frmExtendedProperties
                             End If
                             ' Bit 16 of pubForms is tested before frmCompass is touched. Bits 32
                             ' and 512 guard the updRates and frmSettings calls the same way.
-                            If (pubForms And 16L) = 16L Then
+                            If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
                                 'Change ProgressBar.Maximum to reflect sample compared to run rate
                                 Call frmCompass.SetQueryTimer()
                             End If
@@ -335,31 +335,31 @@ Public Class frmExtendedProperties
                             ' rate is the table entry at that index. The same holds for the other
                             ' rate settings.
                             pubUnits.CCDRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cHDGrate
                             pubUnits.HDGRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cHDTrate
                             pubUnits.HDTRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cHTMrate
                             pubUnits.HTMRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cNCDrate
                             pubUnits.NCDRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cRCDrate
                             pubUnits.RCDRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_cXDRrate
                             pubUnits.XDRRate = pubUpdateRates(lngTempValue).Rate
-                            If (pubForms And 32L) = 32L Then updRates()
+                            If (pubForms And FORM_NMEA) = FORM_NMEA Then updRates()
 
                         Case Compass.eTNT_ID.ID_fGyroZinstalled
                             ' Any nonzero value counts as enabled or installed.
@@ -375,7 +375,7 @@ Public Class frmExtendedProperties
                     End Select
 
                     'Update properties form if extended selected
-                    If (pubForms And 512L) = 512L Then
+                    If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
                         Call propRefresh(frmSettings.TabSettings.TabIndex, 0)
                     End If
                     UpdatingAngles = False
@@ -395,7 +395,7 @@ Public Class frmExtendedProperties
 
                 ' The NMEA captions are refreshed after both successful and failed writes,
                 ' whenever bit 32 of pubForms is set.
-                If (pubForms And 32L) = 32L Then
+                If (pubForms And FORM_NMEA) = FORM_NMEA Then
                     If pubUnits.IsAV Then
                         'UNIT IS AV SENSOR
                         If pubProperties(lngIndex).Index = Compass.eTNT_ID.ID_fSendTiltRef And lngTempValue = 1 Then

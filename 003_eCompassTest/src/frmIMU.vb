@@ -122,7 +122,7 @@ Public Class frmIMU
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_IMU)
         ' The separator stays visible only while more than 7 items remain after removal.
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
-        pubForms = pubForms And Not &H10000000
+        pubForms = pubForms And Not FORM_IMU
     End Sub
 
     Private Sub frmIMU_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
@@ -154,7 +154,7 @@ Public Class frmIMU
         ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
         ' Bit &H10000000 in pubForms marks this form as open. It is cleared in FormClosed, and the
         ' form's Tag holds the same value in decimal.
-        pubForms = pubForms Or &H10000000
+        pubForms = pubForms Or FORM_IMU
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 
         AddHandler pubCnmea.raise_IMU, AddressOf LocalIMUDataHandler

@@ -5,14 +5,14 @@ Public Class frmIntro
 
         ' Clears bit 2 of pubForms, the same bit set in Load and matching this form's Tag of "2",
         ' so other code can tell the dialog is no longer open.
-        pubForms = pubForms And (Not 2)
+        pubForms = pubForms And (Not FORM_INTRO)
 
     End Sub
     ' Load event handler
     Private Sub frmIntro_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
 
-        pubForms = pubForms Or 2
+        pubForms = pubForms Or FORM_INTRO
 
         ' Set up help provider
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
@@ -266,7 +266,7 @@ Public Class frmIntro
 
         ' When bit 1 of pubForms is set the dialog just closes; otherwise the user must confirm
         ' leaving the application.
-        If (pubForms And 1) = 1 Then
+        If (pubForms And FORM_MAIN) = FORM_MAIN Then
             pubRes = False
             Close()
         Else

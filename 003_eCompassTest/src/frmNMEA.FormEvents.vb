@@ -94,7 +94,7 @@ Partial Public Class frmNMEA
         End With
 
         ' Record that this form is closing.
-        pubForms = pubForms And Not 32L
+        pubForms = pubForms And Not FORM_NMEA
 
     End Sub
 
@@ -144,7 +144,7 @@ Partial Public Class frmNMEA
             ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)
 
         ' Note that this form is loaded.
-        pubForms = pubForms Or 32L
+        pubForms = pubForms Or FORM_NMEA
 
         ' Support HTML help.
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace

@@ -159,7 +159,7 @@ Public Class frmOptions
         ' The separator shows only while more than seven items remain in the Window menu.
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
         ' Clears only bit 65536 and leaves the other form bits as they are.
-        pubForms = pubForms And Not 65536L
+        pubForms = pubForms And Not FORM_OPTIONS
     End Sub
 
     ''' <summary>
@@ -228,7 +228,7 @@ Public Class frmOptions
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True) ' Reduce Flicker
         ' Sets bit 65536, the same value as the form's Tag, to mark this form open. FormClosed
         ' clears the same bit.
-        pubForms = pubForms Or 65536L
+        pubForms = pubForms Or FORM_OPTIONS
         ' Removed again in FormClosed.
         AddHandler pubOptionsEvent, AddressOf LocalOptionsHandler
 
@@ -530,7 +530,7 @@ Public Class frmOptions
 
             ' Bit 512 in pubForms marks frmSettings as open. Its rate tooltip shows the current
             ' FileName, so it is refreshed only in that case.
-            If (pubForms And 512L) = 512L Then
+            If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
                 frmSettings.ToolTip.SetToolTip(frmSettings.txtRecReadings.Item(counter), "Set Update Rate (messages per minute) (" & pubRecord.Sentence(counter).FileName & ")")
             End If
         Next counter

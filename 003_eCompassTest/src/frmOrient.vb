@@ -96,7 +96,7 @@ Public Class frmOrient
         ' The separator shows only while more than 7 menu entries remain.
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7 'limit to displayed Item ID
         ' Clears the bit set in Load. The form Tag holds the same bit as the decimal 8388608.
-        pubForms = pubForms And Not &H800000
+        pubForms = pubForms And Not FORM_ORIENT
 
     End Sub
 
@@ -156,7 +156,7 @@ Public Class frmOrient
         Me.SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer, True)
         Me.Icon = frmSplash.Icon
 
-        pubForms = pubForms Or &H800000
+        pubForms = pubForms Or FORM_ORIENT
 
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 

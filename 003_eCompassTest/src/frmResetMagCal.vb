@@ -39,7 +39,7 @@ Public Class frmResetMagCal
         RemoveHandler pubMnuItem_ResetMagCal.Click, AddressOf MenuClick
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_ResetMagCal)
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7
-        pubForms = pubForms And Not 16384
+        pubForms = pubForms And Not FORM_RESETMAGCAL
     End Sub
 
     Private Sub frmResetMagCal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
@@ -64,7 +64,7 @@ Public Class frmResetMagCal
                     ControlStyles.UserPaint, True)
 
         ' Sets the 16384 bit, which matches this form's Tag. FormClosed clears the same bit.
-        pubForms = pubForms Or 16384
+        pubForms = pubForms Or FORM_RESETMAGCAL
 
         Me.HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
     End Sub

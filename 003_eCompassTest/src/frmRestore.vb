@@ -54,7 +54,7 @@ Public Class frmRestore
         RemoveHandler pubMnuItem_Restore.Click, AddressOf MenuClick
         mdiMain.mnuWindows.DropDownItems.Remove(pubMnuItem_Restore)
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
-        pubForms = pubForms And Not 262144L
+        pubForms = pubForms And Not FORM_RESTORE
     End Sub
 
     Private Sub frmRestore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -102,7 +102,7 @@ Public Class frmRestore
         Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)
         ' Marks this form open in pubForms with the same value as the form's Tag; FormClosed
         ' clears it.
-        pubForms = pubForms Or 262144L
+        pubForms = pubForms Or FORM_RESTORE
 
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 

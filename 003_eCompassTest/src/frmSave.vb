@@ -62,7 +62,7 @@ Public Class frmSave
         ' The separator stays visible only while more than 7 items remain in the Windows menu.
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7
         ' Clears the same bit that was set in Load.
-        pubForms = pubForms And Not 33554432
+        pubForms = pubForms And Not FORM_SAVE
     End Sub
 
     '-----------------------------------------------------------------------------
@@ -111,7 +111,7 @@ Public Class frmSave
             ControlStyles.OptimizedDoubleBuffer, True)
         ' Sets this form's bit in pubForms. The value equals the form's Tag and must match the bit
         ' cleared in FormClosed.
-        pubForms = pubForms Or 33554432
+        pubForms = pubForms Or FORM_SAVE
 
         ' MdiParent MUST be assigned in the form load!
         Me.MdiParent = mdiMain

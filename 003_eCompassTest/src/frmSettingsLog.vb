@@ -88,7 +88,7 @@ Public Class frmSettingsLog
         '******** Procedure: frmSettingsLog_FormClosed
         '******** Purpose: Show form is closed.
         '********
-        pubForms = pubForms And Not 256
+        pubForms = pubForms And Not FORM_SETTINGSLOG
     End Sub
 
     ''' <summary>
@@ -139,7 +139,7 @@ Public Class frmSettingsLog
         ' The form stays hidden until the saved font and scroll extent have been applied.
         Me.Visible = False           'Don't show the form yet.
         Me.Icon = frmSplash.Icon
-        pubForms = pubForms Or 256
+        pubForms = pubForms Or FORM_SETTINGSLOG
         Me.MdiParent = mdiMain
         Me.HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
         Dim settingsLogFileFontSize As String = pubXmlApplicationNode.Item(SETTINGS_LOG_FONT_SIZE).InnerText

@@ -13,7 +13,7 @@ Public Class frmSwitch
     ''' </summary>
     Private Sub frmSwitch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         'update pubForms
-        pubForms = (pubForms And (Not 4194304L))
+        pubForms = (pubForms And (Not FORM_SWITCH))
     End Sub
 
     ''' <summary>
@@ -32,7 +32,7 @@ Public Class frmSwitch
     Private Sub frmSwitch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' handle the basic form formatting
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
-        pubForms = pubForms Or 4194304L
+        pubForms = pubForms Or FORM_SWITCH
 
         Me.Icon = frmSplash.Icon
 
@@ -54,9 +54,9 @@ Public Class frmSwitch
     Public Sub GetFormText()
         ' 2048 is tested before 4096, so it wins if both bits are set; with neither, the vertical
         ' reference text shows.
-        If (pubForms And 2048L) = 2048L Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             lblMessage.Text = "To switch the compass to Onboard Magnetic Calibration mode, select the desired mode and click Apply."
-        ElseIf (pubForms And 4096L) = 4096L Then
+        ElseIf (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             lblMessage.Text = "To switch the compass to External Magnetic Calibration mode, select the desired mode and click Apply."
         Else
             lblMessage.Text = "To capture a vertical reference, you must switch the compass to External Magnetic Calibration mode."

@@ -75,7 +75,7 @@ Public Class frmZip
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
         ' Clears the same bit that Load sets. If the values differ, the bit is left set after the
         ' form closes.
-        pubForms = pubForms And Not 524288L
+        pubForms = pubForms And Not FORM_ZIP
 
     End Sub
 
@@ -92,7 +92,7 @@ Public Class frmZip
 
         ' This bit equals the form's Tag value. It is set here and cleared in FormClosed, so the
         ' two values must stay the same.
-        pubForms = pubForms Or 524288L
+        pubForms = pubForms Or FORM_ZIP
 
         Me.Icon = frmSplash.Icon
         Me.HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace

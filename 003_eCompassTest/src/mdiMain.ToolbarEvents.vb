@@ -78,7 +78,7 @@ Partial Public Class mdiMain
 
         ' Clears bit 0 only, the bit Load sets with pubForms = 1 for this window, and keeps any
         ' other bits. For example, 5 becomes 4.
-        pubForms = pubForms And &HFFFFFFFE
+        pubForms = pubForms And Not FORM_MAIN
 
         mainShutdown()
 
@@ -114,7 +114,7 @@ Partial Public Class mdiMain
         ' Lets the splash screen paint before the long setup below.
         Application.DoEvents()
 
-        pubForms = 1
+        pubForms = FORM_MAIN
 
         ' Set the pubMainHandler sub to handle events
         AddHandler pubMainEvent, AddressOf LocalMainHandler

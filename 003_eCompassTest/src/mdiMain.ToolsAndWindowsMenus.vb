@@ -14,61 +14,61 @@ Partial Public Class mdiMain
         ' pubForms is a bit mask with one bit per open child form. The same values are used as
         ' menu item tags and in mnuViewRestore_Click. The checks run in this order and only the
         ' first conflict is reported.
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 4096) = 4096 Then
+        If (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 131072) = 131072 Then
+        If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Properties dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 2048) = 2048 Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", _
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -77,7 +77,7 @@ Partial Public Class mdiMain
         ' If the form is already open, it is only brought forward. Otherwise it becomes an MDI
         ' child and gets one Windows menu entry, tagged with its bit and wired to MenuClick.
         ' Repeating this branch would add a duplicate entry.
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             frmResetMagCal.Show()
             frmResetMagCal.Focus()
         Else
@@ -124,7 +124,7 @@ Partial Public Class mdiMain
 
         ' The check mark and the icons follow pubUnits.OperatingMode.
         If pubCnmea.IsIMUmode Then mainEnableDisableForIMU() Else mainEnableDisableForUnit()
-        If (pubForms And 16) = 16 Then frmCompass.SetQueryTimer()
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then frmCompass.SetQueryTimer()
         updRates()
 
     End Sub
@@ -156,7 +156,7 @@ Partial Public Class mdiMain
 
         ' Change the record button on the settings form
         '-----------------------------------------------
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             pubSkipClick = True
             If pubRecord.Status Then
                 frmSettings.btnRecord.Text = "Stop Record"
@@ -170,12 +170,12 @@ Partial Public Class mdiMain
             frmSettings.EnableDisableRecordEntries()
         End If
 
-        If (pubForms And 65536) = 65536 Then frmOptions.EnableDisableForRecord()
+        If (pubForms And FORM_OPTIONS) = FORM_OPTIONS Then frmOptions.EnableDisableForRecord()
 
         ' Checkboxes are enabled only while not recording.
-        If (pubForms And 64) = 64 Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
+        If (pubForms And FORM_BIN) = FORM_BIN Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
 
-        If (pubForms And 1048576) = 1048576 Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
+        If (pubForms And FORM_BNR) = FORM_BNR Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
 
         ' The icons follow the menu check, not pubRecord.Status.
         If mnuToolsRecord.Checked Then
@@ -195,73 +195,73 @@ Partial Public Class mdiMain
 
         ' The connect action checks more forms than the other actions, including the Attitude
         ' Display, the Reset Magnetic Calibration dialog and the Restore Compass Settings dialog.
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             MessageBox.Show("Please close the Attitude Display before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 131072) = 131072 Then
+        If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 2048) = 2048 Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", _
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 262144) = 262144 Then
+        If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -291,7 +291,7 @@ Partial Public Class mdiMain
                 mainEnableDisableForIMU()
             Else
                 ShowIDString()
-                If (pubForms And 268435456) = 268435456 Then frmIMU.Close()
+                If (pubForms And FORM_IMU) = FORM_IMU Then frmIMU.Close()
                 mainEnableDisableForUnit()
             End If
         End If
@@ -304,7 +304,7 @@ Partial Public Class mdiMain
         SetMessage(False, "")
 
         ' Opens the options form
-        If (pubForms And 65536) = 65536 Then
+        If (pubForms And FORM_OPTIONS) = FORM_OPTIONS Then
             frmOptions.Show()
             frmOptions.Focus()
         Else
@@ -329,62 +329,62 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 4096) = 4096 Then
+        If (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", _
                    MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 262144) = 262144 Then
+        If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
 
         ' Opens the extended properties form
-        If (pubForms And 131072) = 131072 Then
+        If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             frmExtendedProperties.Show()
             frmExtendedProperties.Focus()
         Else

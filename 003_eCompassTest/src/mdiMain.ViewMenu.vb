@@ -29,13 +29,13 @@ Partial Public Class mdiMain
         ' pubForms is a bit mask with one single-bit value per form, so several forms can be
         ' flagged at once. "(pubForms And n) = n" is true only when bit n is set. For example,
         ' pubForms = 2048 + 16 passes this test and the test for 16.
-        If (pubForms And 2048) = 2048 Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", _
                                Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", _
                                Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -43,7 +43,7 @@ Partial Public Class mdiMain
 
         ' If the form's bit is set, the form is only re-shown and focused. No second Windows menu
         ' item is added, so the item list holds one entry per form.
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             frmCompass.Show()
             frmCompass.Activate()
         Else
@@ -72,7 +72,7 @@ Partial Public Class mdiMain
     Private Sub mnuViewNMEA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuViewNMEA.Click
         SetMessage(False, "")
 
-        If (pubForms And 32) = 32 Then
+        If (pubForms And FORM_NMEA) = FORM_NMEA Then
             frmNMEA.Show()
             frmNMEA.Activate()
         Else
@@ -94,7 +94,7 @@ Partial Public Class mdiMain
     Private Sub mnuViewBIN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuViewBIN.Click
         SetMessage(False, "")
 
-        If (pubForms And 64) = 64 Then
+        If (pubForms And FORM_BIN) = FORM_BIN Then
             frmBIN.Show()
             frmBIN.Activate()
         Else
@@ -120,7 +120,7 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 128) = 128 Then
+        If (pubForms And FORM_LOG) = FORM_LOG Then
             If Not frmLog.Visible Then
                 mnuWindowsSep2.Visible = True
                 pubMnuItem_Log = mnuWindows.DropDownItems.Add(frmLog.Text)
@@ -146,7 +146,7 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 256) = 256 Then
+        If (pubForms And FORM_SETTINGSLOG) = FORM_SETTINGSLOG Then
             If Not frmSettingsLog.Visible Then
                 mnuWindowsSep2.Visible = True
 
@@ -187,25 +187,25 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 131072) = 131072 Then
+        If (pubForms And FORM_EXTENDEDPROPERTIES) = FORM_EXTENDEDPROPERTIES Then
             MessageBox.Show("Please close the Extended Properties dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 2048) = 2048 Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -213,49 +213,49 @@ Partial Public Class mdiMain
 
         ' This message takes its name from frmRemoteMagCal.Text, so it shows that form's current
         ' caption.
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 4096) = 4096 Then
+        If (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
             MessageBox.Show("Please close the Onboard Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
         ' MsgBox with Exclamation shows the same warning icon as the MessageBox calls around it.
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 262144) = 262144 Then
+        If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             frmSettings.Show()
             frmSettings.Focus()
         Else
@@ -282,65 +282,65 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             MessageBox.Show("Please close the Attitude Display before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 262144) = 262144 Then
+        If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 2048) = 2048 Then
+        If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
             MessageBox.Show("Please close the Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -355,7 +355,7 @@ Partial Public Class mdiMain
                 Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             frmVRef.Show()
             frmVRef.Focus()
         Else
@@ -385,60 +385,60 @@ Partial Public Class mdiMain
 
         SetMessage(False, "")
 
-        If (pubForms And 2097152) = 2097152 Then
+        If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             MessageBox.Show("Please close the Attitude Display before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 1024) = 1024 Then
+        If (pubForms And FORM_VREF) = FORM_VREF Then
             MessageBox.Show("Please close the Vertical Reference dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             MessageBox.Show("Please close the Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 16384) = 16384 Then
+        If (pubForms And FORM_RESETMAGCAL) = FORM_RESETMAGCAL Then
             MessageBox.Show("Please close the Reset Magnetic Calibration dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 33554432) = 33554432 Then
+        If (pubForms And FORM_SAVE) = FORM_SAVE Then
             MsgBox("Please close the Save Compass Settings dialog before continuing.", MsgBoxStyle.Exclamation, Application.ProductName)
             Exit Sub
         End If
 
-        If (pubForms And 262144) = 262144 Then
+        If (pubForms And FORM_RESTORE) = FORM_RESTORE Then
             MessageBox.Show("Please close the Restore Compass Settings dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 8388608) = 8388608 Then
+        If (pubForms And FORM_ORIENT) = FORM_ORIENT Then
             MessageBox.Show("Please close the Compass Orientation dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 524288) = 524288 Then
+        If (pubForms And FORM_ZIP) = FORM_ZIP Then
             MessageBox.Show("Please close the Zip Files dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        If (pubForms And 32768) = 32768 Then
+        If (pubForms And FORM_REMOTEMAGCAL) = FORM_REMOTEMAGCAL Then
             MessageBox.Show("Please close the " & frmRemoteMagCal.Text & " dialog before continuing.", _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
@@ -453,7 +453,7 @@ Partial Public Class mdiMain
             And pubUnits.OnboardCalibration And pubUnits.Valid Then
 
             ' Bit 4096 is the onboard calibration form's flag, matching the Tag set below.
-            If (pubForms And 4096) = 4096 Then
+            If (pubForms And FORM_ONBOARD) = FORM_ONBOARD Then
                 frmOnboard.Show()
                 frmOnboard.Focus()
             Else
@@ -474,7 +474,7 @@ Partial Public Class mdiMain
 
             ' Bit 2048 is the external calibration form's flag. The attitude and vertical
             ' reference handlers check this bit to refuse opening.
-            If (pubForms And 2048) = 2048 Then
+            If (pubForms And FORM_EXTERNAL) = FORM_EXTERNAL Then
                 frmExternal.Show()
                 frmExternal.Focus()
             Else
