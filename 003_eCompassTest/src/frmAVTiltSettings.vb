@@ -450,9 +450,9 @@ DoneApply:
                     TheLower = Math.Round(TheLower / 1650, 0)
             End Select
             If Trim(TheName) = "" Then
-                mainReportError("Valid numeric value required", "(" & TheLower & " <= x <= " & TheUpper & ")", 2)
+                mainReportError("Valid numeric value required", "(" & TheLower & " <= x <= " & TheUpper & ")", REPORT_ERROR)
             Else
-                mainReportError("Valid numeric value required", TheName & ": (" & TheLower & " <= x <= " & TheUpper & ")", 2)
+                mainReportError("Valid numeric value required", TheName & ": (" & TheLower & " <= x <= " & TheUpper & ")", REPORT_ERROR)
             End If
             TheTextBox.Text = TheTextBox.Tag
             TheTextBox.Focus()
@@ -679,11 +679,11 @@ DoRtnStat:
             GoTo RtnStat
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
-            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
             GoTo DoRtnType
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveClearToSend) Then
-            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
             GoTo DoRtnType
         End If
         If RetCount >= pubMaxRetries Then
@@ -721,11 +721,11 @@ RtnType:
             GoTo RetType
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
-            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
             GoTo DoRtnAccelError
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveClearToSend) Then
-            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
             GoTo DoRtnAccelError
         End If
         If RetCount >= pubMaxRetries Then
@@ -755,11 +755,11 @@ RtnAccelError:
             GoTo RtnAccelError2
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
-            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
             GoTo TheEnd
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveClearToSend) Then
-            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
             GoTo TheEnd
         End If
         If RetCount >= pubMaxRetries Then

@@ -350,7 +350,7 @@ Public Class frmCustom
 
             ' Reported only when propGetAngles succeeds.
             If NewCount > 0 Then
-                mainReportError("One or more settings were not written because they are invalid or write protected.", "See the Settings Log for details.", 5)
+                mainReportError("One or more settings were not written because they are invalid or write protected.", "See the Settings Log for details.", REPORT_ERRORNOLOG)
             End If
         End If
         DoCustomSettings = True

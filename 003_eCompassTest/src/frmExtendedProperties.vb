@@ -215,14 +215,14 @@ Public Class frmExtendedProperties
         If Not IsNumeric(txtValue.Text) Then
             'PURPOSE: If non-numeric value is in the textbox then exit
             txtValue.Focus()
-            mainReportError("Invalid value specified for selected property", "", 2)
+            mainReportError("Invalid value specified for selected property", "", REPORT_ERROR)
             Exit Function
         Else
             'PURPOSE: If the value is below the minimum limit then exit
             If Trim(lblMin.Text) <> "" Then
                 If Val(txtValue.Text) < Val(lblMin.Text) Then
                     txtValue.Focus()
-                    mainReportError("Specified value is smaller than minimum value allowed", "", 2)
+                    mainReportError("Specified value is smaller than minimum value allowed", "", REPORT_ERROR)
                     Exit Function
                 End If
             End If
@@ -231,7 +231,7 @@ Public Class frmExtendedProperties
             If Trim(lblMax.Text) <> "" Then
                 If Val(txtValue.Text) > Val(lblMax.Text) Then
                     txtValue.Focus()
-                    mainReportError("Specified value is larger than maximum value allowed", "", 2)
+                    mainReportError("Specified value is larger than maximum value allowed", "", REPORT_ERROR)
                     Exit Function
                 End If
             End If
@@ -270,7 +270,7 @@ Public Class frmExtendedProperties
                 btnApply.Enabled = frmDirty
                 txtValue.Text = txtValue.Tag
                 txtValue.ForeColor = Color.Black
-                mainReportError("Unable to change baud rate of unit through wireless connection", "", 5)
+                mainReportError("Unable to change baud rate of unit through wireless connection", "", REPORT_ERRORNOLOG)
             Else
                 'PURPOSE: Apply new value
                 lngTempValue = CLng(txtValue.Text)
@@ -390,7 +390,7 @@ Public Class frmExtendedProperties
                     'Log the failure
                     pubSettingsLog.LogIt(pubProperties(lngIndex).Name, frmOldValue, Str(lngTempValue), Now, "FAILED", pubUnits.SerialNum, True)
 
-                    mainReportError("Error writing value to selected property", "", 2)
+                    mainReportError("Error writing value to selected property", "", REPORT_ERROR)
                 End If
 
                 ' The NMEA captions are refreshed after both successful and failed writes,
@@ -560,7 +560,7 @@ Public Class frmExtendedProperties
             txtValue.Tag = lngRes
             frmOldValue = txtValue.Text
         Else
-            mainReportError("Error reading selected property", "", 2)
+            mainReportError("Error reading selected property", "", REPORT_ERROR)
             txtValue.Text = ""
             txtValue.Tag = ""
             frmOldValue = ""

@@ -369,7 +369,7 @@ Public Class frmOptions
         For counter = 0 To 8
             If Trim(txtFileName.Item(counter).Text) = "" Then
                 txtFileName.Item(counter).Focus()
-                mainReportError("Please specify a valid file name.", "", 2)
+                mainReportError("Please specify a valid file name.", "", REPORT_ERROR)
                 Exit Sub
             End If
         Next counter
@@ -381,7 +381,7 @@ Public Class frmOptions
                 If Trim(UCase(txtFileName.Item(counter).Text)) = Trim(UCase(txtFileName.Item(counter2).Text)) Then
                     txtFileName.Item(counter2).SelectAll()
                     txtFileName.Item(counter2).Focus()
-                    mainReportError("You must select unique file names for each type of sentence", "", 2)
+                    mainReportError("You must select unique file names for each type of sentence", "", REPORT_ERROR)
                     Exit Sub
                 End If
             Next counter2
@@ -393,17 +393,17 @@ Public Class frmOptions
             If txtNum.Item(counter).Enabled Then
                 If Trim(txtNum.Item(counter).Text) = "" Then
                     txtNum.Item(counter).Focus()
-                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", 2)
+                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", REPORT_ERROR)
                     txtNum.Item(counter).Text = CStr(txtNum.Item(counter).Tag)
                     Exit Sub
                 ElseIf Not (IsNumeric(txtNum.Item(counter).Text)) Then
                     txtNum.Item(counter).Focus()
-                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", 2)
+                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", REPORT_ERROR)
                     txtNum.Item(counter).Text = CStr(txtNum.Item(counter).Tag)
                     Exit Sub
                 ElseIf Val(txtNum.Item(counter).Text) <= 0 Or Val(txtNum.Item(counter).Text) > 100 Then
                     txtNum.Item(counter).Focus()
-                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", 2)
+                    mainReportError("Please specify a valid number of files to maintain in series. (0 < x <= 100)", "", REPORT_ERROR)
                     txtNum.Item(counter).Text = CStr(txtNum.Item(counter).Tag)
                     Exit Sub
                 End If

@@ -191,13 +191,13 @@ Public Class frmRestore
             ' Open failures are reported and end the restore before anything is sent to the unit.
             TextFile = New System.IO.StreamReader(pubRestoreFileSpec)   'open file for Input read-only
         Catch ex As System.IO.FileNotFoundException
-            mainReportError("File " & pubRestoreFileSpec & " does not exist", "Error:  " & ex.Message, 2)
+            mainReportError("File " & pubRestoreFileSpec & " does not exist", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRestore
         Catch ex As System.UnauthorizedAccessException
-            mainReportError("File " & pubRestoreFileSpec & " is already in use", "Error:  " & ex.Message, 2)
+            mainReportError("File " & pubRestoreFileSpec & " is already in use", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRestore
         Catch ex As Exception
-            mainReportError("An error has occurred while reading the settings file", "Error:  " & ex.Message, 2)
+            mainReportError("An error has occurred while reading the settings file", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRestore
         End Try
 
@@ -745,11 +745,11 @@ ExitRestore:
                         'Everything is good (no errors)
                         If pubRes = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
-                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         If pubUsingWireless And Not pubCompass.FreeWaveClearToSend Then
-                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         If J < pubMaxRetries Then
@@ -889,13 +889,13 @@ RestoreSettingsError:
         Try 'to open the file
             TextFile = New System.IO.StreamReader(frmRevertFileSpec)   'open file for Input read-only
         Catch ex As System.IO.FileNotFoundException
-            mainReportError("File " & frmRevertFileSpec & " does not exist", "Error:  " & ex.Message, 2)
+            mainReportError("File " & frmRevertFileSpec & " does not exist", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRevert
         Catch ex As System.UnauthorizedAccessException
-            mainReportError("File " & frmRevertFileSpec & " is already in use", "Error:  " & ex.Message, 2)
+            mainReportError("File " & frmRevertFileSpec & " is already in use", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRevert
         Catch ex As Exception
-            mainReportError("An error has occurred while reading the settings file", "Error:  " & ex.Message, 2)
+            mainReportError("An error has occurred while reading the settings file", "Error:  " & ex.Message, REPORT_ERROR)
             GoTo ExitRevert
         End Try
 
@@ -1298,11 +1298,11 @@ ExitRevert:
                         frmLog.comGetLog(True)
                         If pubRes = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do    'Wrote O.K.
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
-                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         If pubUsingWireless And Not pubCompass.FreeWaveClearToSend Then
-                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         ' Only PutFieldEchoIncorrect is retried here. Any other failure status
@@ -1472,11 +1472,11 @@ StartOver:
                         frmLog.comGetLog(True)
                         If Res = Compass.eReqStatus.TUNE_SUCCESS Then Exit Do
                         If pubUsingWireless And Not pubCompass.FreeWaveCarrierGood Then
-                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", 2)
+                            mainReportError("Error:" & vbTab & "Wireless Carrier Lost", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         If pubUsingWireless And Not pubCompass.FreeWaveClearToSend Then
-                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", 2)
+                            mainReportError("Error:" & vbTab & "Not Clear to Send", "", REPORT_ERROR)
                             GoTo RestoreSettingsError
                         End If
                         If TempResetCount < pubMaxRetries Then

@@ -371,7 +371,7 @@ MayTryAgain:
                     mainReportError("Error in Save Settings string:  " & TheArray(Ndx) _
                                  & vbCrLf & "Expected " & ValueCount & " value(s), but string has " _
                                & ActualValueCount & " value(s):  " & SaveSettingsArray(Ndx) & vbCrLf, _
-                               "Correct the string in the INI file and try again.", 2)
+                               "Correct the string in the INI file and try again.", REPORT_ERROR)
                 End If
 
             End If

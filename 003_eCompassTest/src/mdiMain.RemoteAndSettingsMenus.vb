@@ -282,7 +282,7 @@ Partial Public Class mdiMain
 			' bGPSSeen makes "found" appear once per recovery rather than on every good tick. The
 			' lost branch clears it so the next recovery is announced again.
 			If Not bGPSSeen Then
-				mainReportError("Signal from GPS has been found.", , 3)
+				mainReportError("Signal from GPS has been found.", , REPORT_SILENT)
 				SetGPSMessage(False, "")
 				bGPSSeen = True
 			End If
@@ -296,7 +296,7 @@ Partial Public Class mdiMain
 			updGPS(True, False)
 			bLostGPS = True
 			bGPSSeen = False
-			mainReportError("Signal from GPS has been lost.", , 3)
+			mainReportError("Signal from GPS has been lost.", , REPORT_SILENT)
 			SetGPSMessage(True, "Signal from GPS has been lost.")
 		Else
 			'--- no message from or valid report of being lost
