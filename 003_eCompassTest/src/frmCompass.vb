@@ -341,18 +341,18 @@ Public Class frmCompass
                 ''Here, we assume that if we have a heading, we also have the pitch and roll data.
 
                 Select Case pubUnits.Angles
-                    Case 0  ''Degrees
-                        If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then   ''Tenths of a degree
+                    Case ANGLES_DEGREES  ''Degrees
+                        If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then   ''Tenths of a degree
                             mTemp = CStr(Heading)
                         Else
                             mTemp = CStr(Heading)
                         End If
-                    Case 2  ''Gon
+                    Case ANGLES_MILS  ''Gon
                         ' For example, a raw 6400 becomes 360.0.
                         mTemp = CStr(Heading * 0.05625)                '0.01 degree
-                    Case 1
+                    Case ANGLES_MILLIRAD
                         mTemp = CStr(Heading * 0.057297469361769854)   '0.000001 rad
-                    Case 3
+                    Case ANGLES_16BIT
                         mTemp = CStr(Heading * 0.0054931640625)        '.01 mil
                 End Select
 
@@ -410,17 +410,17 @@ Public Class frmCompass
             End If
 
             Select Case pubUnits.Angles
-                Case 0 ''Degrees
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then   ''Tenths of a degree
+                Case ANGLES_DEGREES ''Degrees
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then   ''Tenths of a degree
                         mTemp = CStr(Pitch)
                     Else
                         mTemp = CStr(Pitch)
                     End If
-                Case 2  ''Gon
+                Case ANGLES_MILS  ''Gon
                     mTemp = CStr(Pitch * 0.05625)                '0.01 degree
-                Case 1
+                Case ANGLES_MILLIRAD
                     mTemp = CStr(Pitch * 0.057297469361769854)   '0.000001 rad
-                Case 3
+                Case ANGLES_16BIT
                     mTemp = CStr(Pitch * 0.0054931640625)        '.01 mil
             End Select
 
@@ -430,17 +430,17 @@ Public Class frmCompass
             lblPitch.Text = Format(AxAirPitchRoll.AHPitch, "0.0")
 
             Select Case pubUnits.Angles
-                Case 0 ''Degrees
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then   ''Tenths of a degree
+                Case ANGLES_DEGREES ''Degrees
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then   ''Tenths of a degree
                         mTemp = CStr(Roll)
                     Else
                         mTemp = CStr(Roll)
                     End If
-                Case 2  ''Gon
+                Case ANGLES_MILS  ''Gon
                     mTemp = CStr(Roll * 0.05625)                '0.01 degree
-                Case 1
+                Case ANGLES_MILLIRAD
                     mTemp = CStr(Roll * 0.057297469361769854)   '0.000001 rad
-                Case 3
+                Case ANGLES_16BIT
                     mTemp = CStr(Roll * 0.0054931640625)        '.01 mil
             End Select
 
@@ -509,7 +509,7 @@ Public Class frmCompass
                     ' Only M, N and O statuses write a value. L and P leave the field empty, but
                     ' the status letter is still written.
                     Case 77, 78, 79, 109, 110, 111     '"Mn""Nm""Om""mn""nm""om"
-                        If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                        If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                             mCSVMagH = Format(mHTM.headingX10, "0.0")
                         Else
                             mCSVMagH = CStr(mHTM.headingX10)
@@ -522,7 +522,7 @@ Public Class frmCompass
 
                 Select Case Asc(mHTM.pitchStatus)
                     Case 77, 78, 79, 109, 110, 111     '"Mn""Nm""Om""mn""nm""om"
-                        If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                        If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                             mCSVPitch = Format(mHTM.pitchX10, "0.0")
                         Else
                             mCSVPitch = CStr(mHTM.pitchX10)
@@ -535,7 +535,7 @@ Public Class frmCompass
 
                 Select Case Asc(mHTM.rollStatus)
                     Case 77, 78, 79, 109, 110, 111     '"Mn""Nm""Om""mn""nm""om"
-                        If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                        If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                             mCSVRoll = Format(mHTM.rollX10, "0.0")
                         Else
                             mCSVRoll = CStr(mHTM.rollX10)
@@ -546,13 +546,13 @@ Public Class frmCompass
 
                 mCSVRStatus = mHTM.rollStatus
 
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     mDipAngle = Format(mHTM.dipX10, "0.0")
                 Else
                     mDipAngle = CStr(mHTM.dipX10)
                 End If
 
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     mMagH = Format(mHTM.magH, "0.0")
                 Else
                     mMagH = CStr(mHTM.magH)

@@ -231,7 +231,7 @@ Public Class frmCustom
                 Case CUSTOM_X10
                     ' Tenths are sent only when the unit uses tenths, decimal radix and Angles =
                     ' 0. In that case 12.3 becomes 123.
-                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = 0) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         cvtValue = CInt(CDbl(pubCustomSettings(i).Value) * 10)
                     Else
                         cvtValue = CInt(pubCustomSettings(i).Value)

@@ -215,8 +215,8 @@ Public Class frmIntro
                 pubCompass.SetAnglesX10(True)
                 pubUnits.AnglesX10 = pubCompass.GetAnglesX10
                 pubUnits.OperatingMode = 1
-                pubUnits.Radix = 1
-                pubUnits.Angles = 0
+                pubUnits.Radix = RADIX_DECIMAL
+                pubUnits.Angles = ANGLES_DEGREES
             End If
 
             ' Update config file

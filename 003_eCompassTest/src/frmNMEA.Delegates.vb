@@ -33,7 +33,7 @@ Partial Public Class frmNMEA
             ' One decimal place is shown only when AnglesX10, a Radix of 1 and degrees all hold,
             ' so 12.34 shows as "12.3". Otherwise the Single is converted to text at full
             ' precision.
-            If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = ANGLES_DEGREES Then
+            If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                 lblXDRPitch.Text = Format(Pitch, "0.0")
             Else
                 lblXDRPitch.Text = Pitch
@@ -45,7 +45,7 @@ Partial Public Class frmNMEA
         End If
 
         If HasRoll Then
-            If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = ANGLES_DEGREES Then
+            If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                 lblXDRRoll.Text = Format(Roll, "0.0")
             Else
                 lblXDRRoll.Text = Roll

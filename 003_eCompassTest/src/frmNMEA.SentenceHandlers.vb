@@ -249,9 +249,9 @@ Partial Public Class frmNMEA
                 ' The one-decimal format applies only when all three unit settings match. For
                 ' example, a heading of 12 shows as "12.0". Every other setting uses the plain
                 ' CStr text.
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     lblCCDHeading.Text = Format(Heading, "0.0")
-                ElseIf pubUnits.Angles = 3 And Heading < 0 Then   'not real physically possible...
+                ElseIf pubUnits.Angles = ANGLES_16BIT And Heading < 0 Then   'not real physically possible...
                     ' With Angles = 3 a negative heading is shifted up by 65536, so -1 shows as
                     ' 65535 and -32768 shows as 32768. Values that are zero or above are shown
                     ' unchanged in the Else branch.
@@ -280,15 +280,15 @@ Partial Public Class frmNMEA
             If NoHeading Then
                 lblHDGHeading.Text = ""
             Else
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     lblHDGHeading.Text = Format(Heading, "0.0")
-                ElseIf pubUnits.Angles = 3 And Heading < 0 Then   'not real physically possible...
+                ElseIf pubUnits.Angles = ANGLES_16BIT And Heading < 0 Then   'not real physically possible...
                     lblHDGHeading.Text = CStr(Heading + 65536)
                 Else
                     lblHDGHeading.Text = CStr(Heading)
                 End If
             End If
-            If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+            If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                 ' Only the size of the deviation is shown. Its sign is dropped, so the direction
                 ' text next to it is the only thing that shows which way it points.
                 lblHDGDeviation.Text = Format(System.Math.Abs(Deviation), "0.0")
@@ -297,7 +297,7 @@ Partial Public Class frmNMEA
             End If
 
             lblHDGDevDirection.Text = DeviationDir
-            If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+            If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                 ' As with the deviation, the variation sign is dropped, and the direction label
                 ' carries it.
                 lblHDGVariation.Text = Format(System.Math.Abs(Variation), "0.0")
@@ -326,9 +326,9 @@ Partial Public Class frmNMEA
             If NoHeading Then
                 lblHDTHeading.Text = ""
             Else
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     lblHDTHeading.Text = Format(Heading, "0.0")
-                ElseIf pubUnits.Angles = 3 And Heading < 0 Then   'not real physically possible...
+                ElseIf pubUnits.Angles = ANGLES_16BIT And Heading < 0 Then   'not real physically possible...
                     lblHDTHeading.Text = CStr(Heading + 65536)
                 Else
                     lblHDTHeading.Text = CStr(Heading)
@@ -356,9 +356,9 @@ Partial Public Class frmNMEA
             ' and any other status blanks it.
             Select Case Asc(MagStatus)
                 Case 77, 78, 79, 109, 110, 111
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                         lblHTMHeading.Text = Format(Heading, "0.0")
-                    ElseIf pubUnits.Angles = 3 And Heading < 0 Then   'not real physically possible...
+                    ElseIf pubUnits.Angles = ANGLES_16BIT And Heading < 0 Then   'not real physically possible...
                         lblHTMHeading.Text = CStr(Heading + 65536)
                     Else
                         lblHTMHeading.Text = CStr(Heading)
@@ -373,7 +373,7 @@ Partial Public Class frmNMEA
             ' The pitch uses the same status rule as the heading, but it has no 65536 shift.
             Select Case Asc(PitchStatus)
                 Case 77, 78, 79, 109, 110, 111
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                         lblHTMPitch.Text = Format(Pitch, "0.0")
                     Else
                         lblHTMPitch.Text = CStr(Pitch)
@@ -385,7 +385,7 @@ Partial Public Class frmNMEA
 
             Select Case Asc(RollStatus)
                 Case 77, 78, 79, 109, 110, 111
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                         lblHTMRoll.Text = Format(Roll, "0.0")
                     Else
                         lblHTMRoll.Text = CStr(Roll)
@@ -395,7 +395,7 @@ Partial Public Class frmNMEA
             End Select
             lblHTMRollStatus.Text = RollStatus
 
-            If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+            If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                 lblHTMDip.Text = Format(Dip, "0.0")
             Else
                 lblHTMDip.Text = CStr(Dip)
@@ -427,9 +427,9 @@ Partial Public Class frmNMEA
             If NoHeading Then
                 lblNCDHeading.Text = ""
             Else
-                If pubUnits.AnglesX10 And pubUnits.Radix = 1 And pubUnits.Angles = 0 Then
+                If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL And pubUnits.Angles = ANGLES_DEGREES Then
                     lblNCDHeading.Text = Format(Heading, "0.0")
-                ElseIf pubUnits.Angles = 3 And Heading < 0 Then   'not real physically possible...
+                ElseIf pubUnits.Angles = ANGLES_16BIT And Heading < 0 Then   'not real physically possible...
                     lblNCDHeading.Text = CStr(Heading + 65536)
                 Else
                     lblNCDHeading.Text = CStr(Heading)

@@ -390,7 +390,7 @@ Public Class frmRestore
         btnCancel.Enabled = False       'don't let user cancel it now, because it will complicate things
 
         'set the operating mode if in 32 point mode
-        If pubRunMode = 1 Then
+        If pubRunMode = MODE_RUN Then
             TempLong = 1
             pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_cConfigFlags, "Error setting Operating Mode", TempLong)
             pubSkipResetMsg = True
@@ -1264,13 +1264,13 @@ ExitRevert:
                         ' with Radix 1. pubUnits.Radix tracks the unit's value so the exit code
                         ' can tell whether it must be put back to 1.
                         If Mid(TheArray(I), 2, 1) = "P" Then
-                            If pubUnits.Radix <> 0 Then
+                            If pubUnits.Radix <> RADIX_HEX Then
                                 pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 0)
-                                pubUnits.Radix = 0
+                                pubUnits.Radix = RADIX_HEX
                             End If
                         Else
                             pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-                            pubUnits.Radix = 1
+                            pubUnits.Radix = RADIX_DECIMAL
                         End If
 
                         TheBinaryMode = False
@@ -1282,12 +1282,12 @@ ExitRevert:
                                 TempLine = Strings.Left(TempLine, J - 1)
                             End If
                             'set pubRunMode flag based on the Run Mode Flag bit
-                            pubRunMode = 0
+                            pubRunMode = MODE_STROBE
                             ' Run mode bit test: 12 And 8 = 8 sets pubRunMode to 1, while 4 gives
                             ' 0. DoRestoreSettings reads pubRunMode afterwards to decide whether
                             ' to write the operating mode.
                             If (CLng(Val(TempLine)) And 8) = 8 Then
-                                pubRunMode = 1
+                                pubRunMode = MODE_RUN
                             End If
                             TheBinaryMode = True
                         End If
@@ -1337,9 +1337,9 @@ ExitRevert:
                     End If
                 Next
 
-                If pubUnits.Radix <> 1 Then
+                If pubUnits.Radix <> RADIX_DECIMAL Then
                     pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-                    pubUnits.Radix = 1
+                    pubUnits.Radix = RADIX_DECIMAL
                 End If
                 'check that SendTiltRef is still set (the unit has not been reset)
                 TempLong = 0
@@ -1358,9 +1358,9 @@ ExitRevert:
                 'reset the unit
                 lblStatus.Text = "Resetting the unit..."
                 comResetUnit()
-                If pubUnits.Radix <> 1 Then
+                If pubUnits.Radix <> RADIX_DECIMAL Then
                     pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-                    pubUnits.Radix = 1
+                    pubUnits.Radix = RADIX_DECIMAL
                 End If
                 lblStatus.Text = ""
                 WriteSettings = 0
@@ -1371,10 +1371,10 @@ ExitRevert:
 RestoreSettingsError:
         ' Every exit with Radix not 1 sets SendTiltRef and puts Radix back to 1, so the unit is
         ' left with Radix 1 whichever path was taken.
-        If pubUnits.Radix <> 1 Then
+        If pubUnits.Radix <> RADIX_DECIMAL Then
             pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
             pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-            pubUnits.Radix = 1
+            pubUnits.Radix = RADIX_DECIMAL
         End If
         lblStatus.Text = ""
         pubCancel = False
@@ -1459,13 +1459,13 @@ StartOver:
                     Do
                         ' Radix is written only when it differs from the tracked value.
                         If Mid(SavedArrayNmeaText(I), 2, 1) = "P" Then
-                            If pubUnits.Radix <> 0 Then
+                            If pubUnits.Radix <> RADIX_HEX Then
                                 pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 0)
-                                pubUnits.Radix = 0
+                                pubUnits.Radix = RADIX_HEX
                             End If
-                        ElseIf pubUnits.Radix <> 1 Then
+                        ElseIf pubUnits.Radix <> RADIX_DECIMAL Then
                             pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-                            pubUnits.Radix = 1
+                            pubUnits.Radix = RADIX_DECIMAL
                         End If
 
                         Res = pubCompass.PutNmeaText(SavedArrayNmeaText(I), TempLine)
@@ -1563,9 +1563,9 @@ StartOver:
                 Flood = Flood + FloodInc
                 If Flood > 100 Then Flood = 100
                 pbrProgressBar.Value = CInt(Flood)
-                If pubUnits.Radix <> 1 Then
+                If pubUnits.Radix <> RADIX_DECIMAL Then
                     pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-                    pubUnits.Radix = 1
+                    pubUnits.Radix = RADIX_DECIMAL
                 End If
                 'check that SendTiltRef is still set (the unit has not been reset)
                 TempLong = 0
@@ -1588,10 +1588,10 @@ StartOver:
 
 RestoreSettingsError:
         ' Same exit rule as WriteSettings: Radix is left at 1.
-        If pubUnits.Radix <> 1 Then
+        If pubUnits.Radix <> RADIX_DECIMAL Then
             pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
             pubRes = comWriteParam(Compass.eTNT_ID.ID_fDecimalHex, "", 1)
-            pubUnits.Radix = 1
+            pubUnits.Radix = RADIX_DECIMAL
         End If
         lblStatus.Text = ""
         pubCancel = False
