@@ -503,7 +503,7 @@ Public Class frmCompass
         If pubUnits.OperatingMode <> 1 Then
             ' The comparison binds tighter than And, so this is Status And ((SentenceType And 8) =
             ' 8).
-            If pubRecord.Status And (pubRecord.SentenceType And 8) = 8 Then   ''HTM sentences are being recorded
+            If pubRecord.Status And (pubRecord.SentenceType And RECORD_HTM) = RECORD_HTM Then   ''HTM sentences are being recorded
 
                 Select Case Asc(mHTM.magStatus)
                     ' Only M, N and O statuses write a value. L and P leave the field empty, but

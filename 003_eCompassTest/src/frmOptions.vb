@@ -279,7 +279,7 @@ Public Class frmOptions
         For counter = 0 To 8
             ' Append is checked only when NewOrAppend is exactly 1; any other value shows new-file
             ' mode.
-            chkAppend.Item(counter).Checked = pubRecord.Sentence(counter).NewOrAppend = 1
+            chkAppend.Item(counter).Checked = pubRecord.Sentence(counter).NewOrAppend = RECORD_APPEND
             ' Each Tag keeps the loaded value for change detection and for the Escape restore.
             chkAppend.Item(counter).Tag = chkAppend.Item(counter).Checked
             ' The series count applies only in new-file mode, so it is disabled while appending.
@@ -414,9 +414,9 @@ Public Class frmOptions
             ' Saving starts only after all nine rows pass, so a failed check never leaves
             ' pubRecord half updated.
             If chkAppend.Item(counter).Checked Then
-                pubRecord.Sentence(counter).NewOrAppend = 1
+                pubRecord.Sentence(counter).NewOrAppend = RECORD_APPEND
             Else
-                pubRecord.Sentence(counter).NewOrAppend = 0
+                pubRecord.Sentence(counter).NewOrAppend = RECORD_NEW
             End If
             If txtNum.Item(counter).Enabled Then
                 pubRecord.Sentence(counter).SeriesAmount = CInt(Val(txtNum.Item(counter).Text))
@@ -469,40 +469,40 @@ Public Class frmOptions
             ' Update base file name
             pubRecord.Sentence(counter).BaseFileName = Trim(txtFileName.Item(counter).Text)
             ' Update FileName
-            If pubRecord.Sentence(counter).NewOrAppend = 0 And txtNum.Item(counter).Enabled Then
+            If pubRecord.Sentence(counter).NewOrAppend = RECORD_NEW And txtNum.Item(counter).Enabled Then
                 pubRecord.Sentence(counter).FileName = utilAppendSeries(pubRecord.Sentence(counter).BaseFileName, pubRecord.Sentence(counter).SeriesNext)
             Else
                 pubRecord.Sentence(counter).FileName = pubRecord.Sentence(counter).BaseFileName
             End If
             ' Update BIN types with new counter.
-            FileBaseDir = IO.Path.GetDirectoryName(pubRecord.Sentence(7).BaseFileName)
-            FileBaseName = IO.Path.GetFileNameWithoutExtension(pubRecord.Sentence(7).BaseFileName)
-            FileExtension = IO.Path.GetExtension(pubRecord.Sentence(7).BaseFileName)
+            FileBaseDir = IO.Path.GetDirectoryName(pubRecord.Sentence(RECORD_BININDEX).BaseFileName)
+            FileBaseName = IO.Path.GetFileNameWithoutExtension(pubRecord.Sentence(RECORD_BININDEX).BaseFileName)
+            FileExtension = IO.Path.GetExtension(pubRecord.Sentence(RECORD_BININDEX).BaseFileName)
             For counter2 = 1 To 7
                 ' Each name is directory + delimiter + base name + the suffix from utilGetFileName
                 ' + extension. The suffix therefore lands before the extension.
                 TmpFile = FileBaseDir + pubAppPathDelimiter + FileBaseName + utilGetFileName(7, counter2) + FileExtension
-                If pubRecord.Sentence(7).NewOrAppend = 0 Then
-                    pubRecord.Sentence(7).BINFileName(counter2) = utilAppendSeries(TmpFile, pubRecord.Sentence(7).SeriesNext)
+                If pubRecord.Sentence(RECORD_BININDEX).NewOrAppend = RECORD_NEW Then
+                    pubRecord.Sentence(RECORD_BININDEX).BINFileName(counter2) = utilAppendSeries(TmpFile, pubRecord.Sentence(RECORD_BININDEX).SeriesNext)
                 Else
-                    pubRecord.Sentence(7).BINFileName(counter2) = TmpFile
+                    pubRecord.Sentence(RECORD_BININDEX).BINFileName(counter2) = TmpFile
                 End If
                 ' Cleared so no file object from the old name stays attached to the renamed entry.
-                pubRecord.Sentence(7).BINTheFile(counter2) = Nothing
+                pubRecord.Sentence(RECORD_BININDEX).BINTheFile(counter2) = Nothing
             Next counter2
             ' Update BNR types with new counter.
-            FileBaseDir = IO.Path.GetDirectoryName(pubRecord.Sentence(8).BaseFileName)
-            FileBaseName = IO.Path.GetFileNameWithoutExtension(pubRecord.Sentence(8).BaseFileName)
-            FileExtension = IO.Path.GetExtension(pubRecord.Sentence(8).BaseFileName)
+            FileBaseDir = IO.Path.GetDirectoryName(pubRecord.Sentence(RECORD_BNRINDEX).BaseFileName)
+            FileBaseName = IO.Path.GetFileNameWithoutExtension(pubRecord.Sentence(RECORD_BNRINDEX).BaseFileName)
+            FileExtension = IO.Path.GetExtension(pubRecord.Sentence(RECORD_BNRINDEX).BaseFileName)
             ' BNR sub-files use indexes 0 to 7, one more than BIN.
             For counter2 = 0 To 7
                 TmpFile = FileBaseDir + pubAppPathDelimiter + FileBaseName + utilGetFileName(8, counter2) + FileExtension
-                If pubRecord.Sentence(8).NewOrAppend = 0 Then
-                    pubRecord.Sentence(8).BNRFileName(counter2) = utilAppendSeries(TmpFile, pubRecord.Sentence(8).SeriesNext)
+                If pubRecord.Sentence(RECORD_BNRINDEX).NewOrAppend = RECORD_NEW Then
+                    pubRecord.Sentence(RECORD_BNRINDEX).BNRFileName(counter2) = utilAppendSeries(TmpFile, pubRecord.Sentence(RECORD_BNRINDEX).SeriesNext)
                 Else
-                    pubRecord.Sentence(8).BNRFileName(counter2) = TmpFile
+                    pubRecord.Sentence(RECORD_BNRINDEX).BNRFileName(counter2) = TmpFile
                 End If
-                pubRecord.Sentence(8).BNRTheFile(counter2) = Nothing
+                pubRecord.Sentence(RECORD_BNRINDEX).BNRTheFile(counter2) = Nothing
             Next counter2
             ' Save new values to INI file
             If (pubRecord.SentenceType And pubRecord.Sentence(counter).ThisType) = pubRecord.Sentence(counter).ThisType Then
