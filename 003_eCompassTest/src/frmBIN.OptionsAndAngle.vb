@@ -67,7 +67,7 @@ Partial Public Class frmBIN
                 chkRawTilt.Tag = CBool(chkRawTilt.Checked)
                 ' Bit masks used in this method: raw tilt 2, raw mag 4, raw gyro 16, normalized
                 ' tilt 32, normalized mag 64, angle 128. Bits 1 and 8 are never touched here.
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 2 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 2
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWTILT Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWTILT
             Else : pubSettingsLog.LogIt("Raw Tilt", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 ' On failure the checkbox is flipped back to its Tag value. pubSkipClick is raised
                 ' around the flip so that handlers testing it ignore this programmatic change.
@@ -92,7 +92,7 @@ Partial Public Class frmBIN
             If comWriteParam(eTNT_ID.ID_fBINhasRawMag, "Error writing BIN Raw Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Magnetic", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkRawMag.Tag = CBool(chkRawMag.Checked)
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 4 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 4
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWMAG Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWMAG
             Else : pubSettingsLog.LogIt("Raw Magnetic", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
                 If chkRawMag.Checked Then chkRawMag.Checked = False Else chkRawMag.Checked = True
@@ -113,7 +113,7 @@ Partial Public Class frmBIN
             If comWriteParam(eTNT_ID.ID_fBINhasGyro, "Error writing BIN Raw Gyroscope Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Gyro", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkRawGyro.Tag = CBool(chkRawGyro.Checked)
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 16 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 16
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWGYRO Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWGYRO
             Else : pubSettingsLog.LogIt("Raw Gyro", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
                 If chkRawGyro.Checked Then chkRawGyro.Checked = False Else chkRawGyro.Checked = True
@@ -134,7 +134,7 @@ Partial Public Class frmBIN
             If comWriteParam(eTNT_ID.ID_fBINhasNormTilt, "Error writing BIN Normalized Tilt Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Tilt", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkNormTilt.Tag = CBool(chkNormTilt.Checked)
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 32 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 32
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_NORMTILT Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_NORMTILT
             Else : pubSettingsLog.LogIt("Normalized Tilt", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
                 If chkNormTilt.Checked Then chkNormTilt.Checked = False Else chkNormTilt.Checked = True
@@ -155,7 +155,7 @@ Partial Public Class frmBIN
             If comWriteParam(eTNT_ID.ID_fBINhasNormMag, "Error writing BIN Normalized Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Mag", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkNormMag.Tag = CBool(chkNormMag.Checked)
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 64 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 64
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_NORMMAG Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_NORMMAG
             Else : pubSettingsLog.LogIt("Normalized Mag", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
                 If chkNormMag.Checked Then chkNormMag.Checked = False Else chkNormMag.Checked = True
@@ -176,7 +176,7 @@ Partial Public Class frmBIN
             If comWriteParam(eTNT_ID.ID_fBINhasAngle, "Error writing BIN Angle Flag", NewVal) Then
                 pubSettingsLog.LogIt("Angle", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
                 chkAngle.Tag = CBool(chkAngle.Checked)
-                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or 128 Else pubUnits.BINFlag = pubUnits.BINFlag And Not 128
+                If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_ANGLE Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_ANGLE
             Else : pubSettingsLog.LogIt("Angle", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
                 If chkAngle.Checked Then chkAngle.Checked = False Else chkAngle.Checked = True

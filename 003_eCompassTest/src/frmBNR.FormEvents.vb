@@ -169,45 +169,45 @@ Partial Public Class frmBNR
                 ' Bit layout of pubUnits.BNRFlag: Compass 128, IMU 64, NormMag 32, NormTilt 16,
                 ' RawMag 8, RawTilt 4, RawGyro 2, MixData 1. Example: only Compass and RawGyro on
                 ' gives 130, and all eight give 255. Each read changes only its own bit.
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 128L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_COMPASS
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 128L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_COMPASS
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasIMUdata, "Error writing BNR IMU Data Flag", BNRFlag) Then
             chkIMU.Checked = (BNRFlag = 1)
             chkIMU.Tag = chkIMU.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 64L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_IMU
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 64L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_IMU
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasNormMag, "Error writing BNR Norm Mag Flag", BNRFlag) Then
             chkNormMag.Checked = (BNRFlag = 1)
             chkNormMag.Tag = chkNormMag.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 32L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_NORMMAG
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 32L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_NORMMAG
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasNormTilt, "Error writing BNR Norm Tilt Flag", BNRFlag) Then
             chkNormTilt.Checked = (BNRFlag = 1)
             chkNormTilt.Tag = chkNormTilt.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 16L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_NORMTILT
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 16L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_NORMTILT
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasRawMag, "Error writing BNR Raw Magnetic Flag", BNRFlag) Then
             chkRawMag.Checked = (BNRFlag = 1)
             chkRawMag.Tag = chkRawMag.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 8L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWMAG
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 8L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_RAWMAG
             End If
         End If
         pubSkipClick = False
@@ -215,27 +215,27 @@ Partial Public Class frmBNR
             chkRawTilt.Checked = (BNRFlag = 1)
             chkRawTilt.Tag = chkRawTilt.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 4L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWTILT
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 4L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_RAWTILT
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasRawGyro, "Error writing BNR Raw Gyro Flag", BNRFlag) Then
             chkRawGyro.Checked = (BNRFlag = 1)
             chkRawGyro.Tag = chkRawGyro.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 2L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_RAWGYRO
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 2L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_RAWGYRO
             End If
         End If
         If comReadParam(eTNT_ID.ID_fBNRhasMixData, "Error writing BNR Mix Data Flag", BNRFlag) Then
             chkMixData.Checked = (BNRFlag = 1)
             chkMixData.Tag = chkMixData.Checked
             If BNRFlag = 1 Then
-                pubUnits.BNRFlag = pubUnits.BNRFlag Or 1L
+                pubUnits.BNRFlag = pubUnits.BNRFlag Or BNR_MIXDATA
             Else
-                pubUnits.BNRFlag = pubUnits.BNRFlag And Not 1L
+                pubUnits.BNRFlag = pubUnits.BNRFlag And Not BNR_MIXDATA
             End If
         End If
         pubSkipClick = False
