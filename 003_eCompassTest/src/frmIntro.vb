@@ -173,7 +173,7 @@ Public Class frmIntro
                 If Trim(buf) <> vbNullString Then
                     pubWireless_ResponseTimeout = Val(buf)
                 Else
-                    pubWireless_ResponseTimeout = 1000
+                    pubWireless_ResponseTimeout = DEFAULT_TIMEOUT
                 End If
                 pubCompass.FreeWaveResponseTimeOut = pubWireless_ResponseTimeout
 

@@ -1998,7 +1998,7 @@ Public Class frmLog
         ' when no earlier log exists, still shows here after the stream was created, and that one
         ' value is let through. Any other error aborts with a message, and pubLogValid stays
         ' False.
-        If Not Err.Number = 0 And Not Err.Number = 53 Then
+        If Not Err.Number = 0 And Not Err.Number = FILEDOESNTEXIST Then
             MessageBox.Show("Unable to create log file" & vbNewLine & "Error:  " & CStr(Err.Number) & ", " & Err.Description, _
                             Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Errors inside LogCloseFile are ignored under its own On Error Resume Next.
