@@ -64,7 +64,7 @@ Partial Public Class frmBIN
             ' write. This keeps both in step with the device.
             If comWriteParam(eTNT_ID.ID_fBINhasRawTilt, "Error writing BIN Raw Tilt Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Tilt", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkRawTilt.Tag = CBool(chkRawTilt.Checked)
+                chkRawTilt.Tag = chkRawTilt.Checked
                 ' Bit masks used in this method: raw tilt 2, raw mag 4, raw gyro 16, normalized
                 ' tilt 32, normalized mag 64, angle 128. Bits 1 and 8 are never touched here.
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWTILT Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWTILT
@@ -91,7 +91,7 @@ Partial Public Class frmBIN
             NewSetting = chkRawMag.Checked
             If comWriteParam(eTNT_ID.ID_fBINhasRawMag, "Error writing BIN Raw Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Magnetic", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkRawMag.Tag = CBool(chkRawMag.Checked)
+                chkRawMag.Tag = chkRawMag.Checked
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWMAG Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWMAG
             Else : pubSettingsLog.LogIt("Raw Magnetic", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
@@ -112,7 +112,7 @@ Partial Public Class frmBIN
             NewSetting = chkRawGyro.Checked
             If comWriteParam(eTNT_ID.ID_fBINhasGyro, "Error writing BIN Raw Gyroscope Flag", NewVal) Then
                 pubSettingsLog.LogIt("Raw Gyro", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkRawGyro.Tag = CBool(chkRawGyro.Checked)
+                chkRawGyro.Tag = chkRawGyro.Checked
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_RAWGYRO Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_RAWGYRO
             Else : pubSettingsLog.LogIt("Raw Gyro", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
@@ -133,7 +133,7 @@ Partial Public Class frmBIN
             NewSetting = chkNormTilt.Checked
             If comWriteParam(eTNT_ID.ID_fBINhasNormTilt, "Error writing BIN Normalized Tilt Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Tilt", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkNormTilt.Tag = CBool(chkNormTilt.Checked)
+                chkNormTilt.Tag = chkNormTilt.Checked
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_NORMTILT Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_NORMTILT
             Else : pubSettingsLog.LogIt("Normalized Tilt", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
@@ -154,7 +154,7 @@ Partial Public Class frmBIN
             NewSetting = chkNormMag.Checked
             If comWriteParam(eTNT_ID.ID_fBINhasNormMag, "Error writing BIN Normalized Magnetic Flag", NewVal) Then
                 pubSettingsLog.LogIt("Normalized Mag", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkNormMag.Tag = CBool(chkNormMag.Checked)
+                chkNormMag.Tag = chkNormMag.Checked
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_NORMMAG Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_NORMMAG
             Else : pubSettingsLog.LogIt("Normalized Mag", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True
@@ -175,7 +175,7 @@ Partial Public Class frmBIN
             NewSetting = chkAngle.Checked
             If comWriteParam(eTNT_ID.ID_fBINhasAngle, "Error writing BIN Angle Flag", NewVal) Then
                 pubSettingsLog.LogIt("Angle", Setting, NewSetting, Now, "", pubUnits.SerialNum, SaveToLog)
-                chkAngle.Tag = CBool(chkAngle.Checked)
+                chkAngle.Tag = chkAngle.Checked
                 If NewSetting Then pubUnits.BINFlag = pubUnits.BINFlag Or BIN_ANGLE Else pubUnits.BINFlag = pubUnits.BINFlag And Not BIN_ANGLE
             Else : pubSettingsLog.LogIt("Angle", Setting, NewSetting, Now, "FAILED", pubUnits.SerialNum, SaveToLog)
                 pubSkipClick = True

@@ -270,7 +270,7 @@ Public Class frmLog
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     ' The one-decimal format is used only when AnglesX10 is set, the radix is base
                     ' 10 and angles are in degrees. Any other unit setting writes the plain
                     ' integer text.
@@ -1027,7 +1027,7 @@ Public Class frmLog
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     tempHdg = Format(pubPrevHDG.headingX10, "0.0")
                 Else
                     tempHdg = CStr(pubPrevHDG.headingX10)
@@ -1035,12 +1035,12 @@ Public Class frmLog
             End If
             ' Deviation and variation are written as absolute values. Their sign is carried by the
             ' direction letter that follows each one in the line.
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+            If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHDGDeviation = Format(Math.Abs(pubPrevHDG.deviationX10), "0.0")
             Else
                 pubPrevHDGDeviation = CStr(Math.Abs(pubPrevHDG.deviationX10))
             End If
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+            If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHDGVariation = Format(Math.Abs(pubPrevHDG.variationX10), "0.0")
             Else
                 pubPrevHDGVariation = CStr(Math.Abs(pubPrevHDG.variationX10))
@@ -1096,7 +1096,7 @@ Public Class frmLog
                 tempHdg = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     tempHdg = Format(pubPrevHDT.headingX10, "0.0")
                 Else
                     tempHdg = CStr(pubPrevHDT.headingX10)
@@ -1150,7 +1150,7 @@ Public Class frmLog
             Select Case Asc(pubPrevHTM.magStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMHeading = Format(pubPrevHTM.headingX10, "0.0")
                     Else
                         pubPrevHTMHeading = CStr(pubPrevHTM.headingX10)
@@ -1162,7 +1162,7 @@ Public Class frmLog
             Select Case Asc(pubPrevHTM.pitchStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMPitch = Format(pubPrevHTM.pitchX10, "0.0")
                     Else
                         pubPrevHTMPitch = CStr(pubPrevHTM.pitchX10)
@@ -1174,7 +1174,7 @@ Public Class frmLog
             Select Case Asc(pubPrevHTM.rollStatus)
                 Case 77, 78, 79, 109, 110, 111
                     ' M, N, O, m, n, o
-                    If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                    If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                         pubPrevHTMRoll = Format(pubPrevHTM.rollX10, "0.0")
                     Else
                         pubPrevHTMRoll = CStr(pubPrevHTM.rollX10)
@@ -1184,12 +1184,12 @@ Public Class frmLog
             End Select
 
             ' Dip and magH use the same unit test as the angles for the one-decimal format.
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+            If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHTMDip = Format(pubPrevHTM.dipX10, "0.0")
             Else
                 pubPrevHTMDip = CStr(pubPrevHTM.dipX10)
             End If
-            If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+            If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                 pubPrevHTMMagH = Format(pubPrevHTM.magH, "0.0")
             Else
                 pubPrevHTMMagH = CStr(pubPrevHTM.magH)
@@ -1259,7 +1259,7 @@ Public Class frmLog
                 pubPreviousNCDHeading = ""
             Else
                 ' If degrees, format nicely
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPreviousNCDHeading = Format(pubPreviousNCD.headingX10, "0.0")
                 Else
                     pubPreviousNCDHeading = CStr(pubPreviousNCD.headingX10)
@@ -1379,7 +1379,7 @@ Public Class frmLog
             ' Each XDR field is written only when the sentence carried it. Absent fields leave an
             ' empty column, so the column count stays fixed at six.
             If pubCompass.mXDR.hasPitch Then
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPrevXDRPitch = Format(pubPrevXDR.pitchX10, "0.0")
                 Else
                     pubPrevXDRPitch = CStr(pubPrevXDR.pitchX10)
@@ -1389,7 +1389,7 @@ Public Class frmLog
             End If
 
             If pubCompass.mXDR.hasRoll Then
-                If pubUnits.AnglesX10 And CBool(pubUnits.Radix = RADIX_DECIMAL) And CBool(pubUnits.Angles = ANGLES_DEGREES) Then
+                If pubUnits.AnglesX10 And (pubUnits.Radix = RADIX_DECIMAL) And (pubUnits.Angles = ANGLES_DEGREES) Then
                     pubPrevXDRRoll = Format(pubPrevXDR.rollX10, "0.0")
                 Else
                     pubPrevXDRRoll = CStr(pubPrevXDR.rollX10)
