@@ -690,7 +690,7 @@ DoRtnStat:
             GoTo DoRtnType
         End If
         RetCount = RetCount + 1
-        frmLog.LogIt(CStr(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence"))
+        frmLog.LogIt(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence")
         GoTo DoRtnStat
 RtnStat:
         ' Strips a leading "@" and everything from the "*" checksum delimiter on, leaving just the
@@ -732,7 +732,7 @@ RtnType:
             GoTo DoRtnAccelError
         End If
         RetCount = RetCount + 1
-        frmLog.LogIt(CStr(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence"))
+        frmLog.LogIt(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence")
         GoTo RtnType
 RetType:
         If Strings.Left(RetStr, 1) = "@" Then
@@ -766,7 +766,7 @@ RtnAccelError:
             GoTo TheEnd
         End If
         RetCount = RetCount + 1
-        frmLog.LogIt(CStr(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence"))
+        frmLog.LogIt(Format(DateTime.Now, "HH:mm:ss.fff") & " Retrying to send sentence")
         GoTo RtnAccelError
 RtnAccelError2:
         If Strings.Left(RetStr, 1) = "@" Then

@@ -131,7 +131,7 @@ Public Class frmCreate
         ' The separator stays visible only while more than 7 entries remain in the Windows menu
         ' after this form's entry is removed.
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
-        pubForms = CLng(pubForms And Not FORM_CREATEMESSAGE)
+        pubForms = pubForms And Not FORM_CREATEMESSAGE
     End Sub
 
     Private Sub frmCreate_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
@@ -142,7 +142,7 @@ Public Class frmCreate
         ' Works together with DoubleBuffered = True set in the designer.
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer, True)
         ' Marks this form as open. FormClosed clears the same bit.
-        pubForms = CLng(pubForms Or FORM_CREATEMESSAGE)
+        pubForms = pubForms Or FORM_CREATEMESSAGE
         Icon = frmSplash.Icon ' Use same icon as MDI form
         ' Takes the help file from frmHidden so that "CreateMessage.htm" is resolved in the same
         ' file.

@@ -262,7 +262,7 @@ JustSayin:
         lblStatus.Text = AppName & "..."
         lblStatus.Refresh()
 
-        frmLog.LogIt(Strings.Format(CDate(Now), "HH:mm:ss.fff") & " " & AppName & " to file " & pubSaveFileSpec)
+        frmLog.LogIt(Strings.Format(Now, "HH:mm:ss.fff") & " " & AppName & " to file " & pubSaveFileSpec)
 
         pSplitCharArray = "?".ToCharArray
         cSplitCharArray = "*".ToCharArray
@@ -325,7 +325,7 @@ MayTryAgain:
                 ' pubMaxRetries + 1 times before the save fails.
                 If rc < pubMaxRetries Then
                     rc += 1
-                    frmLog.LogIt(Strings.Format(CDate(Now), "HH:mm:ss.fff") & " Retrying to send sentence")
+                    frmLog.LogIt(Strings.Format(Now, "HH:mm:ss.fff") & " Retrying to send sentence")
                 Else
                     rc = 0
                     GoTo JustSayin

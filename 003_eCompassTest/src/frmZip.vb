@@ -333,13 +333,13 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName1)
+                    FilesToZip(iFileCnt) = sFileName1
                     iFileCnt += 1
                 Else
                     ' Grows one element per duplicate. The caller must pass SkipFileCount as 0,
                     ' because it is only ever added to.
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName1)
+                    SkippedFiles(SkipFileCount) = sFileName1
                     SkipFileCount += 1
                 End If
 
@@ -362,11 +362,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName2)
+                    FilesToZip(iFileCnt) = sFileName2
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName2)
+                    SkippedFiles(SkipFileCount) = sFileName2
                     SkipFileCount += 1
                 End If
 
@@ -395,11 +395,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName3)
+                    FilesToZip(iFileCnt) = sFileName3
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName3)
+                    SkippedFiles(SkipFileCount) = sFileName3
                     SkipFileCount += 1
                 End If
 
@@ -422,11 +422,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName4)
+                    FilesToZip(iFileCnt) = sFileName4
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName4)
+                    SkippedFiles(SkipFileCount) = sFileName4
                     SkipFileCount += 1
                 End If
 
@@ -449,11 +449,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName5)
+                    FilesToZip(iFileCnt) = sFileName5
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName5)
+                    SkippedFiles(SkipFileCount) = sFileName5
                     SkipFileCount += 1
                 End If
 
@@ -476,11 +476,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName6)
+                    FilesToZip(iFileCnt) = sFileName6
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName6)
+                    SkippedFiles(SkipFileCount) = sFileName6
                     SkipFileCount += 1
                 End If
 
@@ -500,11 +500,11 @@ Public Class frmZip
                 Next
 
                 If Not bExists Then
-                    FilesToZip(iFileCnt) = CStr(sFileName6)
+                    FilesToZip(iFileCnt) = sFileName6
                     iFileCnt += 1
                 Else
                     ReDim Preserve SkippedFiles(SkipFileCount)
-                    SkippedFiles(SkipFileCount) = CStr(sFileName6)
+                    SkippedFiles(SkipFileCount) = sFileName6
                     SkipFileCount += 1
                 End If
 

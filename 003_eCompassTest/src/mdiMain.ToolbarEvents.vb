@@ -122,8 +122,8 @@ Partial Public Class mdiMain
         'Get version information from the assembly
         Dim aTitleAttr As AssemblyTitleAttribute = Attribute.GetCustomAttribute(System.Reflection.Assembly.GetExecutingAssembly, GetType(System.Reflection.AssemblyTitleAttribute))
 
-        mnuHelpAbout.Text = "About " & CStr(aTitleAttr.Title.ToString)
-        Me.Text = CStr(aTitleAttr.Title.ToString)
+        mnuHelpAbout.Text = "About " & aTitleAttr.Title.ToString
+        Me.Text = aTitleAttr.Title.ToString
         Me.Icon = frmSplash.Icon
 
         ' A separator is added only when APP_PATH lacks a trailing backslash. For example,
