@@ -146,19 +146,19 @@ Public Class frmAVTiltSettings
     ''' if DirtyForm finds another pending change.
     ''' </summary>
     Public Sub ToggleEntry(ByVal TheTextBox As System.Windows.Forms.TextBox, ByVal TheButton As System.Windows.Forms.Control)
-        Dim Text1 As Single
-        Dim Text2 As Single
+        Dim CurValue As Single
+        Dim OrigValue As Single
         If Trim(TheTextBox.Text) = "" Or Not IsNumeric(TheTextBox.Text) Then
-            Text1 = 0
+            CurValue = 0
         Else
-            Text1 = CSng(TheTextBox.Text)
+            CurValue = CSng(TheTextBox.Text)
         End If
         If Trim(TheTextBox.Tag) = "" Or Not IsNumeric(TheTextBox.Tag) Then
-            Text2 = 0
+            OrigValue = 0
         Else
-            Text2 = CSng(TheTextBox.Tag)
+            OrigValue = CSng(TheTextBox.Tag)
         End If
-        If Text1 <> Text2 Then
+        If CurValue <> OrigValue Then
             If TheTextBox.ForeColor <> Color.Blue Then
                 TheTextBox.ForeColor = Color.Blue
             End If
@@ -383,7 +383,7 @@ DoneApply:
         Dim TextVal As Long
         Dim TheLower As Single
         Dim TheUpper As Single
-        Dim Radioed1 As Boolean
+        Dim ValueOK As Boolean
         ValidateTextBox = False
         ValidateTextBox = 0
         If TheTextBox.Text = TheTextBox.Tag Then
@@ -391,7 +391,7 @@ DoneApply:
         End If
         TheLower = LowerLimit
         TheUpper = UpperLimit
-        Radioed1 = False
+        ValueOK = False
 
         If Trim(TheTextBox.Text) <> "" Then
             If IsNumeric(TheTextBox.Text) Then
@@ -426,7 +426,7 @@ DoneApply:
                         TheLower = Math.Round(TheLower * 1650, 0)
                 End Select
                 If (TextVal >= TheLower) And (TextVal <= TheUpper) Then
-                    Radioed1 = True
+                    ValueOK = True
                 End If
             End If
         End If
@@ -434,7 +434,7 @@ DoneApply:
         ' On rejection the limits are scaled back to display units for the message. For example,
         ' 910 / 65536 * 360 = 4.998 is shown as 5, and 65529 / 6.4453125 = 10166.9 is shown as
         ' 10167. Text then falls back to Tag, so the box no longer counts as changed.
-        If Not Radioed1 Then
+        If Not ValueOK Then
             Select Case ValidateCode
                 Case 6
                     TheUpper = Math.Round(TheUpper / 65536 * 360.0, 0)
@@ -660,7 +660,7 @@ DoneApply:
         Dim RetVal As Long
         Dim RetStr As String
         Dim RetLng As Integer
-        Dim Rtl As Compass.eReqStatus
+        Dim ReqResult As Compass.eReqStatus
         Dim RetCount As Integer = 0
 
         If comReadParam(eTNT_ID.ID_wAccelBiasError_X, "Error reading Accel Bias Error X", RetVal) Then
@@ -673,9 +673,9 @@ DoneApply:
         RetCount = 0
 DoRtnStat:
         RetStr = ""
-        Rtl = pubCompass.PutNmeaText("@F23.2?", RetStr)
+        ReqResult = pubCompass.PutNmeaText("@F23.2?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.TUNE_SUCCESS Then
+        If ReqResult = eReqStatus.TUNE_SUCCESS Then
             GoTo RtnStat
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
@@ -715,9 +715,9 @@ DoRtnType:
         RetCount = 0
 RtnType:
         RetStr = ""
-        Rtl = pubCompass.PutNmeaText("@F23.3?", RetStr)
+        ReqResult = pubCompass.PutNmeaText("@F23.3?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.TUNE_SUCCESS Then
+        If ReqResult = eReqStatus.TUNE_SUCCESS Then
             GoTo RetType
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then
@@ -749,9 +749,9 @@ DoRtnAccelError:
         RetCount = 0
 RtnAccelError:
         RetStr = ""
-        Rtl = pubCompass.PutNmeaText("@F23.4?", RetStr)
+        ReqResult = pubCompass.PutNmeaText("@F23.4?", RetStr)
         frmLog.comGetLog(True)
-        If Rtl = eReqStatus.TUNE_SUCCESS Then
+        If ReqResult = eReqStatus.TUNE_SUCCESS Then
             GoTo RtnAccelError2
         End If
         If pubUsingWireless And (Not pubCompass.FreeWaveCarrierGood) Then

@@ -674,19 +674,19 @@ Partial Public Class frmBIN
         Me.Focus()
         If pubSkipClick Then Exit Sub
 
-        Dim pubCheckedIs As Windows.Forms.CheckState
+        Dim OldState As Windows.Forms.CheckState
         ' VB converts True to -1 and False to 0. With an empty Tag the baseline is the negation of
         ' the current state, so the box always counts as changed. Example: the box is now checked,
         ' so current is -1 and the baseline is 0.
         If Trim(CStr(chkRawTilt.Tag)) = "" Then
-            pubCheckedIs = CType(CInt(Not chkRawTilt.Checked), CheckState)
+            OldState = CType(CInt(Not chkRawTilt.Checked), CheckState)
         Else
             ' With a Tag present, the baseline is the stored CheckState number.
-            pubCheckedIs = CType(CInt(chkRawTilt.Tag), CheckState)
+            OldState = CType(CInt(chkRawTilt.Tag), CheckState)
         End If
 
         ' The left side is CInt of a Boolean, so it is -1 when checked and 0 when unchecked.
-        If CType(CInt(chkRawTilt.Checked), CheckState) <> pubCheckedIs Then
+        If CType(CInt(chkRawTilt.Checked), CheckState) <> OldState Then
             If chkRawTilt.ForeColor <> Color.Blue Then chkRawTilt.ForeColor = Color.Blue
             btnApply.Enabled = True
         Else
@@ -705,7 +705,7 @@ Partial Public Class frmBIN
     ''' here counts as Unchecked (0).
     ''' </summary>
     Public Function IsDirty() As Boolean
-        Dim pubIsDirty As Boolean = True
+        Dim Dirty As Boolean = True
         Dim ValueIs As CheckState
         If Trim(CStr(chkRawTilt.Tag)) = "" Then
             ValueIs = CheckState.Unchecked
@@ -746,14 +746,14 @@ Partial Public Class frmBIN
                             End If
                             If CInt(chkAngle.Checked) = CInt(ValueIs) Then
                                 ' This is reached only when every one of the six boxes matched.
-                                pubIsDirty = False
+                                Dirty = False
                             End If
                         End If
                     End If
                 End If
             End If
         End If
-        Return pubIsDirty
+        Return Dirty
     End Function
 #End Region
 

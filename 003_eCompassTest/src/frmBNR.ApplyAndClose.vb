@@ -123,66 +123,66 @@ Partial Public Class frmBNR
     ''' </summary>
     Public Function IsDirty() As Boolean
 
-        Dim a1 As CheckState
+        Dim TagState As CheckState
         ' Starts as dirty and drops to False only when every compared box matches its Tag.
         IsDirty = True
         ' An empty Tag counts as unchecked here, so such a box is dirty only while it is checked.
         If Trim(CType(chkNormTilt.Tag, String)) = "" Then
-            a1 = CheckState.Unchecked
+            TagState = CheckState.Unchecked
         Else
-            a1 = CType(chkNormTilt.Tag, CheckState)
+            TagState = CType(chkNormTilt.Tag, CheckState)
         End If
 
-        If CType(chkNormTilt.Checked, Integer) = a1 Then
+        If CType(chkNormTilt.Checked, Integer) = TagState Then
             If Trim(CType(chkIMU.Tag, String)) = "" Then
-                a1 = CheckState.Unchecked
+                TagState = CheckState.Unchecked
             Else
-                a1 = CType(chkIMU.Tag, CheckState)
+                TagState = CType(chkIMU.Tag, CheckState)
             End If
 
-            If CType(chkIMU.Checked, Integer) = a1 Then
+            If CType(chkIMU.Checked, Integer) = TagState Then
                 If Trim(CType(chkCompass.Tag, String)) = "" Then
-                    a1 = CheckState.Unchecked
+                    TagState = CheckState.Unchecked
                 Else
-                    a1 = CType(chkCompass.Tag, CheckState)
+                    TagState = CType(chkCompass.Tag, CheckState)
                 End If
 
-                If CType(chkCompass.Checked, Integer) = a1 Then
+                If CType(chkCompass.Checked, Integer) = TagState Then
                     If Trim(CType(chkRawTilt.Tag, String)) = "" Then
-                        a1 = CheckState.Unchecked
+                        TagState = CheckState.Unchecked
                     Else
-                        a1 = CType(chkRawTilt.Tag, CheckState)
+                        TagState = CType(chkRawTilt.Tag, CheckState)
                     End If
 
-                    If CType(chkRawTilt.Checked, Integer) = a1 Then
+                    If CType(chkRawTilt.Checked, Integer) = TagState Then
                         If Trim(CType(chkMixData.Tag, String)) = "" Then
-                            a1 = CheckState.Unchecked
+                            TagState = CheckState.Unchecked
                         Else
-                            a1 = CType(chkMixData.Tag, CheckState)
+                            TagState = CType(chkMixData.Tag, CheckState)
                         End If
 
-                        If CType(chkMixData.Checked, Integer) = a1 Then
+                        If CType(chkMixData.Checked, Integer) = TagState Then
                             If Trim(CType(chkNormMag.Tag, String)) = "" Then
-                                a1 = CheckState.Unchecked
+                                TagState = CheckState.Unchecked
                             Else
-                                a1 = CType(chkNormMag.Tag, CheckState)
+                                TagState = CType(chkNormMag.Tag, CheckState)
                             End If
 
-                            If CType(chkNormMag.Checked, Integer) = a1 Then
+                            If CType(chkNormMag.Checked, Integer) = TagState Then
                                 If Trim(CType(chkRawMag.Tag, String)) = "" Then
-                                    a1 = CheckState.Unchecked
+                                    TagState = CheckState.Unchecked
                                 Else
-                                    a1 = CType(chkRawMag.Tag, CheckState)
+                                    TagState = CType(chkRawMag.Tag, CheckState)
                                 End If
 
-                                If CType(chkRawMag.Checked, Integer) = a1 Then
+                                If CType(chkRawMag.Checked, Integer) = TagState Then
                                     If Trim(CType(chkNormTilt.Tag, String)) = "" Then
-                                        a1 = CheckState.Unchecked
+                                        TagState = CheckState.Unchecked
                                     Else
-                                        a1 = CType(chkNormTilt.Tag, CheckState)
+                                        TagState = CType(chkNormTilt.Tag, CheckState)
                                     End If
 
-                                    If CType(chkNormTilt.Checked, Integer) = a1 Then
+                                    If CType(chkNormTilt.Checked, Integer) = TagState Then
                                         IsDirty = False
                                     End If
                                 End If

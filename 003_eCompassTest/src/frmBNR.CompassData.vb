@@ -2,11 +2,11 @@ Partial Public Class frmBNR
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Call counters for LocalCompassDataHandler (j) and LocalNormMagDataHandler (k), used to skip
-    ''' every other refresh at high BNRRate.
+    ''' Call counters for LocalCompassDataHandler (gCntrCompass) and LocalNormMagDataHandler
+    ''' (gCntrNormMag), used to skip every other refresh at high BNRRate.
     ''' </summary>
-    Private j As Integer
-    Private k As Integer
+    Private gCntrCompass As Integer
+    Private gCntrNormMag As Integer
 
     ''' <summary>
     ''' The nine lines below rewrite the text already on screen, because the Show methods only apply
@@ -239,14 +239,14 @@ Partial Public Class frmBNR
     Public Sub LocalCompassDataHandler(ByVal iPort As Short)
         ' this routine handles data from the embedded compass only
         On Error Resume Next
-        ' Above a BNRRate of 120, j thins the display to every second call: 1 skips, 2 shows and
-        ' resets to 0. At lower rates every call shows and j is never reset.
-        j += 1
+        ' Above a BNRRate of 120, gCntrCompass thins the display to every second call: 1 skips, 2
+        ' shows and resets to 0. At lower rates every call shows and gCntrCompass is never reset.
+        gCntrCompass += 1
         ' Both branches read the latest values from pubCompass.mBNR rather than from arguments, so
         ' a skipped call loses nothing beyond that refresh.
         If pubUnits.BNRRate > 120 Then
-            If j > 1 Then
-                j = 0
+            If gCntrCompass > 1 Then
+                gCntrCompass = 0
                 ShowCompass(pubCompass.mBNR.heading, pubCompass.mBNR.pitch, pubCompass.mBNR.roll, pubCompass.mBNR.incline, pubCompass.mBNR.dip, _
                     pubCompass.mBNR.magH, pubCompass.mBNR.magTotal, pubCompass.mBNR.accelTotal, pubCompass.mBNR.input_mV, pubCompass.mBNR.ambientTemp, _
                     pubCompass.mBNR.gyroP, pubCompass.mBNR.gyroR, pubCompass.mBNR.gyroH, pubCompass.mBNR.timeRcvd)
@@ -292,12 +292,12 @@ Partial Public Class frmBNR
     Public Sub LocalNormMagDataHandler(ByVal iPort As Short)
         ' here for the embedded compass only
         On Error Resume Next
-        ' k is kept apart from j, so the compass and normalised-magnetic streams are thinned
-        ' independently: 1 skips, 2 shows and resets to 0.
-        k += 1
+        ' gCntrNormMag is kept apart from gCntrCompass, so the compass and normalised-magnetic
+        ' streams are thinned independently: 1 skips, 2 shows and resets to 0.
+        gCntrNormMag += 1
         If pubUnits.BNRRate > 120 Then
-            If k > 1 Then
-                k = 0
+            If gCntrNormMag > 1 Then
+                gCntrNormMag = 0
                 ShowNormMag(pubCompass.mBNR.magX, pubCompass.mBNR.magY, pubCompass.mBNR.magZ, pubCompass.mBNR.magN, pubCompass.mBNR.magE, pubCompass.mBNR.magV, _
                 pubCompass.mBNR.angleP, pubCompass.mBNR.angleR, pubCompass.mBNR.angleH, pubCompass.mBNR.timeRcvd)
 

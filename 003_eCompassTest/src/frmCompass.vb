@@ -117,8 +117,8 @@ Public Class frmCompass
         ' The warning is decided once at load and is not updated while the form is open.
         lblStopModeWarning.Visible = (pubUnits.OperatingMode = 0)   ''If the operating mode is "STOP" this is a very good thing to know.
 
-        Dim mErr As Long
-        pubRes = comReadRate(3, "Error reading HTM Rate", mErr)     ''Read the current HTM rate.  
+        Dim HTMRate As Long
+        pubRes = comReadRate(3, "Error reading HTM Rate", HTMRate)     ''Read the current HTM rate.  
         ' If reading the rate fails, timQuery stays disabled, because the designer does not enable
         ' it.
         If pubRes Then Call SetQueryTimer()

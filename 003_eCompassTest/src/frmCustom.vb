@@ -203,7 +203,7 @@ Public Class frmCustom
 
         DoCustomSettings = False
         Dim OldBaud As Integer = pubBaudIndex
-        Dim OldRate As Boolean = False
+        Dim ResetNeeded As Boolean = False
         Dim NewBaud As Integer = pubBaudIndex
         Dim NewCount As Integer = 0
         Dim NewBaudFound As Boolean = False
@@ -249,7 +249,7 @@ Public Class frmCustom
                     cvtValue = CInt(pubCustomSettings(i).Value)
                     ' The OpMode value is also taken as the new baud entry, and it forces a unit
                     ' reset after the loop.
-                    NewBaud = cvtValue : NewBaudFound = True : OldRate = True
+                    NewBaud = cvtValue : NewBaudFound = True : ResetNeeded = True
                 Case CUSTOM_MODE
                     cvtValue = CInt(pubCustomSettings(i).Value)
                     OpModeFound = True
@@ -284,7 +284,7 @@ Public Class frmCustom
 
         'Baud Rate and NULL MODEL
         If NewBaudFound Then
-            If OldRate Then
+            If ResetNeeded Then
                 lblStatus.Text = "Resetting the unit..."
                 pbrProgressBar.Value = 0
                 ' The caller's pubSkipResetMsg is saved and restored, so the reset message is

@@ -1967,7 +1967,7 @@ Public Class frmLog
     End Sub
 
     Public Sub LogCreateFile(ByRef NextLog As Integer, ByVal MaxLogs As Integer)
-        Dim pubTempLogFile As String = ""
+        Dim LogNumber As String = ""
 
         ' LogIt writes nothing while this is False. It becomes True only after the stream is open,
         ' so nothing is written to a half-created log.
@@ -1977,11 +1977,11 @@ Public Class frmLog
             If NextLog > MaxLogs Then
                 NextLog = 1
             End If
-            pubTempLogFile = CStr(NextLog)
+            LogNumber = CStr(NextLog)
         End If
         ' Str puts a leading space before a positive number and Trim removes it. For example,
         ' NextLog = 3 gives APPDATA_PATH & "LogFiles\" & AssemblyName & "3.log".
-        pubLogFileName = APPDATA_PATH & "LogFiles\" & My.Application.Info.AssemblyName & Trim(Str(pubTempLogFile)) & ".log"
+        pubLogFileName = APPDATA_PATH & "LogFiles\" & My.Application.Info.AssemblyName & Trim(Str(LogNumber)) & ".log"
         'Create Dir?
         If Not My.Computer.FileSystem.DirectoryExists(APPDATA_PATH & Microsoft.VisualBasic.Left("LogFiles\", Len("LogFiles\") - 1)) Then
             ' Left(..., Len - 1) drops the trailing backslash, so the folder checked and created

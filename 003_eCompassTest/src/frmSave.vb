@@ -258,11 +258,11 @@ JustSayin:
 
         Dim SettingsStr As IO.StreamWriter = IO.StreamWriter.Null
 
-        Dim AppName = "Saving settings for unit " & pubUnits.SerialNum
-        lblStatus.Text = AppName & "..."
+        Dim StatusText = "Saving settings for unit " & pubUnits.SerialNum
+        lblStatus.Text = StatusText & "..."
         lblStatus.Refresh()
 
-        frmLog.LogIt(Strings.Format(Now, "HH:mm:ss.fff") & " " & AppName & " to file " & pubSaveFileSpec)
+        frmLog.LogIt(Strings.Format(Now, "HH:mm:ss.fff") & " " & StatusText & " to file " & pubSaveFileSpec)
 
         pSplitCharArray = "?".ToCharArray
         cSplitCharArray = "*".ToCharArray
