@@ -254,15 +254,15 @@ Public Class frmLog
         pubPrevCCDTimeRcvd = pubCompass.mCCD.timeRcvd
 
         If Not pubCompass Is Nothing Then
-            ' The Boolean Not becomes -1 (all bits) or 0 in the bitwise And. So the LOG_NMEA bit
-            ' survives only while no log view is loading, and any nonzero result counts as True.
+            ' The Boolean Not becomes -1 (all bits) or 0 in the bitwise And. So the LOG_SENTENCES
+            ' bit survives only while no log view is loading, and any nonzero result counts as True.
             If (pubLogCode And LOG_SENTENCES) And (Not pubLoadingLogView) Then
                 comGetLog(True)
             Else
                 comGetLog(False)
             End If
         End If
-        ' This holds only when every bit of nmeaCCD is set in both SentenceType and Status, that
+        ' This holds only when every bit of RECORD_CCD is set in both SentenceType and Status, that
         ' is, recording is on and this sentence type is selected.
         If (pubRecord.Status And (pubRecord.SentenceType And RECORD_CCD)) = RECORD_CCD Then
             Dim tempHdg As String
@@ -373,8 +373,8 @@ Public Class frmLog
             & Format(pubPrevBNRTimeRcvd, "MM/dd/yyyy HH:mm:ss.fff") & vbNewLine)
         End If
 
-        ' In VB, = binds tighter than And, so this reads as Status And (Type = nmeaAV). The values
-        ' are copied live from mBNR, not from the snapshot above.
+        ' In VB, = binds tighter than And, so this reads as Status And (Type = CAPTURE_BNR). The
+        ' values are copied live from mBNR, not from the snapshot above.
         If pubCapture.Status And pubCapture.Type = CAPTURE_BNR Then
             pubBNRSentence.CompassHeading = pubCompass.mBNR.heading
             pubBNRSentence.CompassPitch = pubCompass.mBNR.pitch
@@ -433,8 +433,8 @@ Public Class frmLog
             End If
         End If
 
-        ' Like every AV handler, this reads the limit and the per-type counters from the
-        ' AV_COMPASS_DATA entry. Only the BNRReadCount index differs.
+        ' Like every AV handler, this reads the limit and the per-type counters from
+        ' Sentence(RECORD_BNRINDEX). Only the BNRReadCount index differs.
         If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BNR)) = RECORD_BNR And _
             (pubRecord.Sentence(RECORD_BNRINDEX).Readings = 0 Or _
              pubRecord.Sentence(RECORD_BNRINDEX).BNRReadCount(BNRINDEX_IMU) < _
@@ -1481,7 +1481,7 @@ Public Class frmLog
             End If
         End If
 
-        ' The limit and counters come from the BIN_NORM_MAG_DATA entry, which NormTiltData,
+        ' The limit and counters come from Sentence(RECORD_BININDEX), which NormTiltData,
         ' RawGyroData, RawAccelData, RawMagData and RawTiltData also read. Each one counts in its
         ' own BINReadCount slot.
         If (pubRecord.Status And (pubRecord.SentenceType And RECORD_BIN)) = RECORD_BIN And (pubRecord.Sentence(RECORD_BININDEX).Readings = 0 Or _
@@ -1942,7 +1942,8 @@ Public Class frmLog
             pubStatistics(i).Stdev = pubCompass.Stat(j).sixStdDev
             j = j + 1
         Next
-        ' Unlike the sentence handlers, this always pulls the log, whatever the LOG_NMEA setting.
+        ' Unlike the sentence handlers, this always pulls the log, whatever the LOG_SENTENCES
+        ' setting.
         comGetLog(True)
         pubUnits.CalPending = False
     End Sub

@@ -235,7 +235,7 @@ Partial Public Class mdiMain
         SetMessage(False, "")
 
         ' There are no conflict checks for this window. Both the open test and the menu Tag use
-        ' the frmCaps flag, and they must stay the same value for MenuClick and this test to
+        ' FORM_BNR, and they must stay the same value for MenuClick and this test to
         ' agree.
         If (pubForms And FORM_BNR) = FORM_BNR Then
             frmBNR.Show()
@@ -316,7 +316,7 @@ Partial Public Class mdiMain
     Public Sub mnuToolsOrientationClick()
         SetMessage(False, "")
 
-        ' Both the Attitude Display and this tool can be open at the same time, because frmDisplay
+        ' Both the Attitude Display and this tool can be open at the same time, because frmCompass
         ' is not checked.
         If (pubForms And FORM_CREATEMESSAGE) = FORM_CREATEMESSAGE Then
             MessageBox.Show("Please close the Create Message dialog before continuing.", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
