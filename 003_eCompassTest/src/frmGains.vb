@@ -100,7 +100,7 @@ Public Class frmGains
 
         ' This mask is every bit except &H2000, so it clears only the flag set in the Load handler
         ' and leaves the other forms' flags alone.
-        pubForms = pubForms And &HFFFFFFFFFFFFDFFFL
+        pubForms = pubForms And Not FORM_GAINS
 
     End Sub
 
@@ -118,7 +118,7 @@ Public Class frmGains
         Me.Icon = frmSplash.Icon
 
         ' Set the forms loaded flag
-        pubForms = pubForms Or &H2000L
+        pubForms = pubForms Or FORM_GAINS
 
         ' Populate the controls
         GetFormData()

@@ -120,12 +120,12 @@ Partial Public Class frmOnboard
         mdiMain.mnuWindowsSep2.Visible = mdiMain.mnuWindows.DropDownItems.Count > 7
         pubLineCount = 0
         ' The connect controls are re-enabled only while bit 2048 of pubForms is clear.
-        If (pubForms And 2048L) <> 2048L Then
+        If (pubForms And FORM_EXTERNAL) <> FORM_EXTERNAL Then
             mdiMain.mnuToolsConnect.Enabled = Not pubCDOnly
             mdiMain.tsbConnect.Enabled = Not pubCDOnly
         End If
         ' Clears this form's bit 4096, which frmOnboard_Load sets.
-        pubForms = (pubForms And (Not 4096L))
+        pubForms = (pubForms And (Not FORM_ONBOARD))
     End Sub
 
     ''' <summary>
@@ -233,7 +233,7 @@ Partial Public Class frmOnboard
         ' Double buffering with user paint cuts flicker while many labels change at once.
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
         ' Bit 4096 of pubForms marks this form open.
-        pubForms = pubForms Or 4096L
+        pubForms = pubForms Or FORM_ONBOARD
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
         ' Removed again in frmOnboard_FormClosed.
         AddHandler pubCompass.NmeaObj.raise_CAL, AddressOf CAL

@@ -348,7 +348,7 @@ Public Class frmRemoteMagCal
 
         mdiMain.mnuWindowsSep2.Visible = (mdiMain.mnuWindows.DropDownItems.Count > 7)
         pubLineCount = 0
-        pubForms = pubForms And (Not 32768L)
+        pubForms = pubForms And (Not FORM_REMOTEMAGCAL)
 
     End Sub
 
@@ -396,7 +396,7 @@ Public Class frmRemoteMagCal
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)
 
         ' Marks this form as open in pubForms. FormClosed clears the same bit.
-        pubForms = pubForms Or 32768L
+        pubForms = pubForms Or FORM_REMOTEMAGCAL
 
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
         Call GetFormData()

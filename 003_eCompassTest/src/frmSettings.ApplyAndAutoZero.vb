@@ -474,12 +474,12 @@ Partial Public Class frmSettings
         End If
         ' Entries are enabled or disabled only after Status has its final value.
         Call EnableDisableRecordEntries()
-        If (pubForms And 65536) = 65536 Then frmOptions.EnableDisableForRecord()
-        If (pubForms And 64) = 64 Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
+        If (pubForms And FORM_OPTIONS) = FORM_OPTIONS Then frmOptions.EnableDisableForRecord()
+        If (pubForms And FORM_BIN) = FORM_BIN Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
         ' pubForms is tested one bit per form, and each form is touched only when its bit is set,
         ' so forms that are not open are left alone.
         If pubForms And FORM_BNR = FORM_BNR Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
-        If (pubForms And 1) = 1 Then
+        If (pubForms And FORM_MAIN) = FORM_MAIN Then
             ' Any handler that tests pubSkipClick exits early while the menu check mark is set
             ' here.
             pubSkipClick = True

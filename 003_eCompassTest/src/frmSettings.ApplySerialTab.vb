@@ -1093,7 +1093,7 @@ ExitApplyComm:
 
         '07/27/99
         '05/04/2002
-        If (pubForms And 16) = 16 Then
+        If (pubForms And FORM_COMPASS) = FORM_COMPASS Then
             ' Runs on every apply, changed or not, and only when bit 16 of pubForms is set. An HTM
             ' rate of 0 starts the query timer; any other rate stops it.
             If (pubUnits.HTMRate = 0) Then

@@ -20,7 +20,7 @@ Partial Public Class frmSettings
             pubSkipClick = False
             EnableDisableRecordEntries()
             ' frmBIN is updated only when bit 64 of pubForms is set.
-            If (pubForms And 64L) = 64L Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
+            If (pubForms And FORM_BIN) = FORM_BIN Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
             ' Masking with -1 keeps every bit, so frmBNR is updated whenever pubForms is non-zero.
             If (pubForms And -1L) <> 0L Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
             ' Indexes 0 to 8 are the nine entries FillCollections adds, so it must have run first,

@@ -149,7 +149,7 @@ Public Class frmVRef
         mdiMain.mnuToolsConnect.Enabled = True
         mdiMain.tsbConnect.Enabled = True
         ' Clears the 1024 bit set in frmVRef_Load, which matches this form's Tag.
-        pubForms = pubForms And Not 1024
+        pubForms = pubForms And Not FORM_VREF
     End Sub
 
 
@@ -244,7 +244,7 @@ Public Class frmVRef
         Me.SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer, True)
 
         'Add to window list
-        pubForms = (pubForms Or 1024)
+        pubForms = (pubForms Or FORM_VREF)
 
         HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 
@@ -749,7 +749,7 @@ Public Class frmVRef
         End If
 
         'Verify that tilt is zero
-        If (pubForms And 512) = 512 Then
+        If (pubForms And FORM_SETTINGS) = FORM_SETTINGS Then
             ' This runs only when bit 512 of pubForms is set.
             propRefresh(2, 0)
         End If
