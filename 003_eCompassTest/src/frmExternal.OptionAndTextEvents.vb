@@ -350,7 +350,7 @@ Partial Public Class frmExternal
             ' Entries outside 0.1 to 50 leave the settings file and the library untouched, and the
             ' box shows the last applied value again.
             If (asNumericDegrees < 0.1) Or (asNumericDegrees > 50) Then
-                mainReportError("Valid numeric value required", "(0.1 <= x <= 50)", 2)
+                mainReportError("Valid numeric value required", "(0.1 <= x <= 50)", REPORT_ERROR)
                 ' With Option Strict Off the number is turned into text implicitly. The box shows
                 ' the rounded value last applied, not the text typed before editing.
                 txtAngleDegrees.Text = pubExtAngleDegrees
@@ -411,7 +411,7 @@ Partial Public Class frmExternal
             ' passes as 1, and "0.5" rounds to 0 and is rejected.
             If (asNumericRevolutions < 1) Or (asNumericRevolutions > 6) Then
                 'Invalid value for NumRevolutions is entered.
-                mainReportError("Valid numeric value required", "(1 <= x <= 6)", 2)
+                mainReportError("Valid numeric value required", "(1 <= x <= 6)", REPORT_ERROR)
                 txtAngleRevolutions.Text = pubExtAngleRevolutions 'Revert back to old value.
             Else
                 'Set the NumRevolutions value
@@ -484,7 +484,7 @@ Partial Public Class frmExternal
             ' readings.
             If (asNumericReadings < 1) Or (asNumericReadings > 550) Then
                 'Invalid value for NumReadingsPerSample is entered.
-                mainReportError("Valid numeric value required", "(1 <= x <= 550)", 2)
+                mainReportError("Valid numeric value required", "(1 <= x <= 550)", REPORT_ERROR)
                 txtStepReadings.Text = pubExtStepReadings 'Revert back to old value.
             Else
                 'Set the NumReadingsPerSample value
@@ -539,7 +539,7 @@ Partial Public Class frmExternal
             ' accepted.
             If (asNumericReadings < 7) Or (asNumericReadings > 3000) Then
                 'Invalid value for NumReadings is entered.
-                mainReportError("Valid numeric value required", "(7 <= x <= 3000)", 2)
+                mainReportError("Valid numeric value required", "(7 <= x <= 3000)", REPORT_ERROR)
                 txtTimeReadings.Text = pubExtTimeReadings 'Revert back to old value.
             Else
                 'Set the NumReadings value
@@ -594,7 +594,7 @@ Partial Public Class frmExternal
             ' collection field whose lower limit is 0.
             If (asNumericSkip < 0) Or (asNumericSkip > 800) Then
                 'Invalid value for NumReadingsBetweenCaptures is entered.
-                mainReportError("Valid numeric value required", "(0 <= x <= 800)", 2)
+                mainReportError("Valid numeric value required", "(0 <= x <= 800)", REPORT_ERROR)
                 txtTimeSkip.Text = pubExtTimeSkip 'Revert back to old value.
             Else
                 'Set the NumReadingsBetweenCaptures value

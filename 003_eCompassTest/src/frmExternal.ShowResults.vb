@@ -403,7 +403,7 @@ TryAgain:
                 ' state is reported with level 2.
                 If eCalState <> eCalibrateStates.CAL_DESTROYING_OBJECT And eCalState <> eCalibrateStates.CAL_READY Then
                     msg = "Unexpected return from Cal Abort command:  " & comGeteCalibrateStateString(eCalState)
-                    mainReportError("", msg, 2)
+                    mainReportError("", msg, REPORT_ERROR)
                 End If
                 ' calExternalStop runs here only if the button no longer reads "&Cancel" once
                 ' EnableOptions has run.

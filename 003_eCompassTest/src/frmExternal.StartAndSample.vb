@@ -549,7 +549,7 @@ skip:
                 calibStatus <> Compass.eCalibrateStates.CAL_READY Then
                     ' Any other reply is reported, but the cancel still goes ahead.
                     str = "Unexpected return from Cal Abort command:  " & comGeteCalibrateStateString(calibStatus)
-                    mainReportError("", str, 2)
+                    mainReportError("", str, REPORT_ERROR)
                 End If
                 ' The abort flags are set before calExternalStop runs.
                 pubExtFinishCalibResults = True

@@ -34,7 +34,7 @@ Partial Public Class frmOnboard
             End If
 
         Else
-            mainReportError("Valid numeric value required", "Offset X: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset X: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         If CLng(Me.lblNewOffsetY.Text) >= -10000 And CLng(Me.lblNewOffsetY.Text) <= 10000 Then
@@ -47,7 +47,7 @@ Partial Public Class frmOnboard
                 pubSettingsLog.LogIt("Y Offset", Me.lblOldOffsetY.Text, Me.lblNewOffsetY.Text, Now, "FAILED", pubUnits.SerialNum, False)
             End If
         Else
-            mainReportError("Valid numeric value required", "Offset Y: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset Y: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         If CLng(Me.lblNewOffsetZ.Text) >= -10000 And CLng(Me.lblNewOffsetZ.Text) <= 10000 Then
@@ -60,7 +60,7 @@ Partial Public Class frmOnboard
                 pubSettingsLog.LogIt("Z Offset", Me.lblOldOffsetZ.Text, Me.lblNewOffsetZ.Text, Now, "FAILED", pubUnits.SerialNum, False)
             End If
         Else
-            mainReportError("Valid numeric value required", "Offset Z: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset Z: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         pubSkipResetMsg = lastSkip
@@ -97,7 +97,7 @@ Partial Public Class frmOnboard
                 pubSettingsLog.LogIt("X Offset", Me.lblNewOffsetX.Text, Me.lblOldOffsetX.Text, Now, "FAILED", pubUnits.SerialNum, False)
             End If
         Else
-            mainReportError("Valid numeric value required", "Offset X: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset X: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         If frmOffsetY >= -10000 And frmOffsetY <= 10000 Then
@@ -110,7 +110,7 @@ Partial Public Class frmOnboard
                 pubSettingsLog.LogIt("Y Offset", Me.lblNewOffsetY.Text, Me.lblOldOffsetY.Text, Now, "FAILED", pubUnits.SerialNum, False)
             End If
         Else
-            mainReportError("Valid numeric value required", "Offset Y: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset Y: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         If frmOffsetZ >= -10000 And frmOffsetZ <= 10000 Then
@@ -123,7 +123,7 @@ Partial Public Class frmOnboard
                 pubSettingsLog.LogIt("Z Offset", Me.lblNewOffsetZ.Text, Me.lblOldOffsetZ.Text, Now, "FAILED", pubUnits.SerialNum, False)
             End If
         Else
-            mainReportError("Valid numeric value required", "Offset Z: (-10000 <= x <= 10000)", 2)
+            mainReportError("Valid numeric value required", "Offset Z: (-10000 <= x <= 10000)", REPORT_ERROR)
         End If
 
         pubSkipResetMsg = lastSkip
@@ -516,7 +516,7 @@ ApplyDone:
         If Status = False Then
             ' Invalid input is reported with its range, the last written value is put back, and
             ' focus returns to the box. Nothing is written to the device.
-            mainReportError("Valid numeric value required", TheName & ": (" & LowBoundary & " <= x <= " & HiBoundary & ")", 2)
+            mainReportError("Valid numeric value required", TheName & ": (" & LowBoundary & " <= x <= " & HiBoundary & ")", REPORT_ERROR)
             TheTextBox.Text = TheTextBox.Tag
             TheTextBox.Focus()
             Exit Function

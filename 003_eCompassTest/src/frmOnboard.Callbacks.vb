@@ -112,7 +112,7 @@ Partial Public Class frmOnboard
             ' SendTiltRef must be accepted before the start command. On failure nothing more is
             ' written and the options stay editable.
             If Not comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
-                mainReportError("Unable to enable OnBoard Calibration", "", 2)
+                mainReportError("Unable to enable OnBoard Calibration", "", REPORT_ERROR)
                 Exit Sub
             End If
             pubSendTiltRef = True
@@ -130,7 +130,7 @@ Partial Public Class frmOnboard
                 btnFinish.Enabled = False
             Else
                 pubSettingsLog.LogIt("Gyro Calibrate Mode", "Normal", "Onboard Cal", Now, "FAILED", pubUnits.SerialNum, True)
-                mainReportError("Unable to enable OnBoard Calibration", "", 2)
+                mainReportError("Unable to enable OnBoard Calibration", "", REPORT_ERROR)
                 Exit Sub
             End If
 
@@ -142,7 +142,7 @@ Partial Public Class frmOnboard
             pubBoolRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1)
             pubSkipResetMsg = CBool(sTempPubSkipResetMsg)
             If Not pubBoolRes Then
-                mainReportError("Unable to cancel OnBoard Calibration", "", 2)
+                mainReportError("Unable to cancel OnBoard Calibration", "", REPORT_ERROR)
                 Exit Sub
             End If
             pubSendTiltRef = True
@@ -158,7 +158,7 @@ Partial Public Class frmOnboard
                 lblStatus.ForeColor = System.Drawing.Color.Black
             Else
                 pubSettingsLog.LogIt("Gyro Calibrate Mode", "Onboard Cal", "Normal", Now, "FAILED", pubUnits.SerialNum, True)
-                mainReportError("Unable to cancel OnBoard Calibration", "", 2)
+                mainReportError("Unable to cancel OnBoard Calibration", "", REPORT_ERROR)
                 Exit Sub
             End If
         End If

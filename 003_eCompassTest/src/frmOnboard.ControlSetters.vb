@@ -296,7 +296,7 @@ Partial Public Class frmOnboard
 
             Case Else
                 ' An unrecognised status changes no controls and is only reported.
-                mainReportError("Unknown CAL sentence status:  " & mCAL.calStatus, "", 3)
+                mainReportError("Unknown CAL sentence status:  " & mCAL.calStatus, "", REPORT_SILENT)
         End Select
 
 

@@ -162,7 +162,7 @@ Partial Public Class frmOnboard
             If pubDialogRes = Windows.Forms.DialogResult.Yes Then
                 'disable tilt reference
                 If Not comWriteParam(eTNT_ID.ID_fSendTiltRef, "Error setting SendTiltRef", 1) Then
-                    mainReportError("Unable to cancel OnBoard Calibration", "", 2)
+                    mainReportError("Unable to cancel OnBoard Calibration", "", REPORT_ERROR)
                     Exit Sub
                 Else
                     pubSendTiltRef = True
@@ -181,7 +181,7 @@ Partial Public Class frmOnboard
                     lblStatus.ForeColor = Color.Black
                 Else
                     pubSettingsLog.LogIt("Gyro Calibrate Mode", "Onboard Cal", "Normal", Now, "FAILED", pubUnits.SerialNum, True)
-                    mainReportError("Unable to cancel OnBoard Calibration", "", 2)
+                    mainReportError("Unable to cancel OnBoard Calibration", "", REPORT_ERROR)
                     Exit Sub
                 End If
             Else

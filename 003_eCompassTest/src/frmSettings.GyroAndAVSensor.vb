@@ -77,10 +77,10 @@ Partial Public Class frmSettings
         Dim szSection_Parameter As String = "Pitch Crossover Time Constant"
         If txtGyroPTC.Text * 10 < trkGyroPTC.Minimum Then
             ' With a slider range of 5 to 100, the message reads "0.5 <= x <= 10.0".
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroPTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroPTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroPTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroPTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroPTC.Text = CType(txtGyroPTC.Tag, String)
         ElseIf txtGyroPTC.Text * 10 > trkGyroPTC.Maximum Then
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroPTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroPTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroPTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroPTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroPTC.Text = CType(txtGyroPTC.Tag, String)
         End If
         ' Rounds to one decimal with no digit grouping, so "2.47" becomes "2.5" and 1234.5 stays
@@ -131,10 +131,10 @@ Partial Public Class frmSettings
         ToggleEntry(txtGyroRTC, btnApply, DB_TYPE)
         Dim szSection_Parameter As String = "Roll Crossover Time Constant"
         If txtGyroRTC.Text * 10 < trkGyroRTC.Minimum Then
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroRTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroRTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroRTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroRTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroRTC.Text = CType(txtGyroRTC.Tag, String)
         ElseIf txtGyroRTC.Text * 10 > trkGyroRTC.Maximum Then
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroRTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroRTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroRTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroRTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroRTC.Text = CType(txtGyroRTC.Tag, String)
         End If
         txtGyroRTC.Text = FormatNumber(Math.Round(utilCSng(txtGyroRTC.Text), 1), 1, , , TriState.False)
@@ -385,10 +385,10 @@ Partial Public Class frmSettings
         ToggleEntry(txtGyroHTC, btnApply, DB_TYPE)
         Dim szSection_Parameter As String = "Heading Crossover Time Constant"
         If txtGyroHTC.Text * 10 < trkGyroHTC.Minimum Then
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroHTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroHTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroHTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroHTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroHTC.Text = CType(txtGyroHTC.Tag, String)
         ElseIf txtGyroHTC.Text * 10 > trkGyroHTC.Maximum Then
-            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroHTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroHTC.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", szSection_Parameter & ": (" & Format(trkGyroHTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroHTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtGyroHTC.Text = CType(txtGyroHTC.Tag, String)
         End If
         txtGyroHTC.Text = FormatNumber(Math.Round(utilCSng(txtGyroHTC.Text), 1), 1, , , TriState.False)

@@ -526,12 +526,12 @@ Partial Public Class frmSettings
             ' The range test uses the raw entry before rounding. With Maximum 100, an entry of
             ' 10.04 gives 100.4 and is rejected, even though it would round to 10.0. The message
             ' shows the limits in tenths, so Minimum 5 and Maximum 600 read "0.5 <= x <= 60.0".
-            Call mainReportError("Valid numeric value required", "Mag Time Constant: (" & Format(trkMagTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkMagTC.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Mag Time Constant: (" & Format(trkMagTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkMagTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             ' The stored value replaces the rejected entry, so the formatting and the thumb update
             ' below always work on a value already known to be in range.
             txtMagTC.Text = CStr(txtMagTC.Tag)
         ElseIf (CDbl(txtMagTC.Text) * 10) > trkMagTC.Maximum Then
-            Call mainReportError("Valid numeric value required", "Mag Time Constant: (" & Format(trkMagTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkMagTC.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Mag Time Constant: (" & Format(trkMagTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkMagTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtMagTC.Text = CStr(txtMagTC.Tag)
         End If
         '
@@ -616,10 +616,10 @@ Partial Public Class frmSettings
         If (CDbl(txtAlarmTC.Text) * 10) < trkAlarmTC.Minimum Then
             ' The range test uses the unrounded entry, and the limits shown are Minimum and
             ' Maximum scaled by 0.1.
-            Call mainReportError("Valid numeric value required", "Alarm Time Constant: (" & Format(trkAlarmTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAlarmTC.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Alarm Time Constant: (" & Format(trkAlarmTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAlarmTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtAlarmTC.Text = CStr(txtAlarmTC.Tag)
         ElseIf (CDbl(txtAlarmTC.Text) * 10) > trkAlarmTC.Maximum Then
-            Call mainReportError("Valid numeric value required", "Alarm Time Constant: (" & Format(trkAlarmTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAlarmTC.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Alarm Time Constant: (" & Format(trkAlarmTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAlarmTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtAlarmTC.Text = CStr(txtAlarmTC.Tag)
         End If
 
@@ -702,10 +702,10 @@ Partial Public Class frmSettings
         If (CDbl(txtAcquireTime.Text) * 10) < trkAcquireTime.Minimum Then
             ' The range test uses the unrounded entry, and the limits shown are Minimum and
             ' Maximum scaled by 0.1.
-            Call mainReportError("Valid numeric value required", "Acquire Time Constant: (" & Format(trkAcquireTime.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAcquireTime.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Acquire Time Constant: (" & Format(trkAcquireTime.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAcquireTime.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtAcquireTime.Text = CStr(txtAcquireTime.Tag)
         ElseIf (CDbl(txtAcquireTime.Text) * 10) > trkAcquireTime.Maximum Then
-            Call mainReportError("Valid numeric value required", "Acquire Time Constant: (" & Format(trkAcquireTime.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAcquireTime.Maximum * 0.1, "0.0") & ")", 2)
+            Call mainReportError("Valid numeric value required", "Acquire Time Constant: (" & Format(trkAcquireTime.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkAcquireTime.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtAcquireTime.Text = CStr(txtAcquireTime.Tag)
         End If
         '

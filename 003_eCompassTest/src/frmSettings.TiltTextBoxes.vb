@@ -139,12 +139,12 @@ Partial Public Class frmSettings
     ' The slider stores tenths, so the typed value is multiplied by 10 before the comparison: 2.5
     ' is checked as 25. The message converts the limits back, so a Minimum of 5 is shown as 0.5.
     If (txtTiltTC.Text * 10) < trkTiltTC.Minimum Then
-      mainReportError("Valid numeric value required", "Tilt Time Constant: (" & Format(trkTiltTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkTiltTC.Maximum * 0.1, "0.0") & ")", 2)
+      mainReportError("Valid numeric value required", "Tilt Time Constant: (" & Format(trkTiltTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkTiltTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
       ' An out-of-range entry is replaced by the Tag value. That value then goes through the same
       ' formatting and slider update below.
       txtTiltTC.Text = txtTiltTC.Tag
     ElseIf (txtTiltTC.Text * 10) > trkTiltTC.Maximum Then
-      mainReportError("Valid numeric value required", "Tilt Time Constant: (" & Format(trkTiltTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkTiltTC.Maximum * 0.1, "0.0") & ")", 2)
+      mainReportError("Valid numeric value required", "Tilt Time Constant: (" & Format(trkTiltTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkTiltTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
       txtTiltTC.Text = txtTiltTC.Tag
     End If
 
@@ -212,10 +212,10 @@ Partial Public Class frmSettings
     If (txtGyroTC.Text * 10) < trkGyroTC.Minimum Then
       ' The message takes the field name from the label text, so renaming the label changes the
       ' message.
-      mainReportError("Valid numeric value required", lblGyroTC.Text & ": (" & Format(trkGyroTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroTC.Maximum * 0.1, "0.0") & ")", 2)
+      mainReportError("Valid numeric value required", lblGyroTC.Text & ": (" & Format(trkGyroTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
       txtGyroTC.Text = txtGyroTC.Tag
     ElseIf (txtGyroTC.Text * 10) > trkGyroTC.Maximum Then
-      mainReportError("Valid numeric value required", lblGyroTC.Text & ": (" & Format(trkGyroTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroTC.Maximum * 0.1, "0.0") & ")", 2)
+      mainReportError("Valid numeric value required", lblGyroTC.Text & ": (" & Format(trkGyroTC.Minimum * 0.1, "0.0") & " <= x <= " & Format(trkGyroTC.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
       txtGyroTC.Text = txtGyroTC.Tag
     End If
 
@@ -391,10 +391,10 @@ Partial Public Class frmSettings
 
     ' This works in hundredths, so 1.25 is checked as 125.
     If (txtScaleAdjust.Text * 100) < trkScaleAdjust.Minimum Then
-      mainReportError("Valid numeric value required", "Scale Adjust: (" & Format(trkScaleAdjust.Minimum * 0.01, "0.000") & " <= x <= " & Format(trkScaleAdjust.Maximum * 0.01, "0.000") & ")", 2)
+      mainReportError("Valid numeric value required", "Scale Adjust: (" & Format(trkScaleAdjust.Minimum * 0.01, "0.000") & " <= x <= " & Format(trkScaleAdjust.Maximum * 0.01, "0.000") & ")", REPORT_ERROR)
       txtScaleAdjust.Text = txtScaleAdjust.Tag
     ElseIf (txtScaleAdjust.Text * 100) > trkScaleAdjust.Maximum Then
-      mainReportError("Valid numeric value required", "Scale Adjust: (" & Format(trkScaleAdjust.Minimum * 0.01, "0.000") & " <= x <= " & Format(trkScaleAdjust.Maximum * 0.01, "0.000") & ")", 2)
+      mainReportError("Valid numeric value required", "Scale Adjust: (" & Format(trkScaleAdjust.Minimum * 0.01, "0.000") & " <= x <= " & Format(trkScaleAdjust.Maximum * 0.01, "0.000") & ")", REPORT_ERROR)
       txtScaleAdjust.Text = txtScaleAdjust.Tag
     End If
 

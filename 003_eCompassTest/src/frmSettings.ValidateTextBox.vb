@@ -143,9 +143,9 @@ Partial Public Class frmSettings
             End Select
 
             If Trim$(TheName) = "" Then
-                mainReportError("Valid numeric value required", "(" & CStr(Low) & " <= x <= " & CStr(High) & ")", 2)
+                mainReportError("Valid numeric value required", "(" & CStr(Low) & " <= x <= " & CStr(High) & ")", REPORT_ERROR)
             Else
-                mainReportError("Valid numeric value required", TheName & ": (" & CStr(Low) & " <= x <= " & CStr(High) & ")", 2)
+                mainReportError("Valid numeric value required", TheName & ": (" & CStr(Low) & " <= x <= " & CStr(High) & ")", REPORT_ERROR)
             End If
 
             ' Restores the last accepted text and returns focus, so the bad entry is never left in
@@ -357,10 +357,10 @@ Partial Public Class frmSettings
         ' The limits come from the trackbar, scaled by 10. An out-of-range entry is reported and
         ' replaced by Tag before reformatting.
         If CDbl(txtSample.Text) * 10.0 < trkSample.Minimum Then
-            mainReportError("Valid numeric value required", "Sample: (" & Format$(trkSample.Minimum * 0.1, "0.0") & " <= x <= " & Format$(trkSample.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", "Sample: (" & Format$(trkSample.Minimum * 0.1, "0.0") & " <= x <= " & Format$(trkSample.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtSample.Text = CStr(txtSample.Tag)
         ElseIf CDbl(txtSample.Text) * 10.0 > trkSample.Maximum Then
-            mainReportError("Valid numeric value required", "Sample: (" & Format$(trkSample.Minimum * 0.1, "0.0") & " <= x <= " & Format$(trkSample.Maximum * 0.1, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", "Sample: (" & Format$(trkSample.Minimum * 0.1, "0.0") & " <= x <= " & Format$(trkSample.Maximum * 0.1, "0.0") & ")", REPORT_ERROR)
             txtSample.Text = CStr(txtSample.Tag)
         End If
 
@@ -516,10 +516,10 @@ Partial Public Class frmSettings
         ' The trackbar holds ten-thousandths, e.g. 0.5 is 5000. The error message prints the
         ' limits with one decimal only.
         If CDbl(txtDiffGain.Text) * 10000.0 < trkDiffGain.Minimum Then
-            mainReportError("Valid numeric value required", "Diff Gain: (" & Format$(trkDiffGain.Minimum / 10000.0, "0.0") & " <= x <= " & Format$(trkDiffGain.Maximum / 10000.0, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", "Diff Gain: (" & Format$(trkDiffGain.Minimum / 10000.0, "0.0") & " <= x <= " & Format$(trkDiffGain.Maximum / 10000.0, "0.0") & ")", REPORT_ERROR)
             txtDiffGain.Text = CStr(txtDiffGain.Tag)
         ElseIf CDbl(txtDiffGain.Text) * 10000.0 > trkDiffGain.Maximum Then
-            mainReportError("Valid numeric value required", "Diff Gain: (" & Format$(trkDiffGain.Minimum / 10000.0, "0.0") & " <= x <= " & Format$(trkDiffGain.Maximum / 10000.0, "0.0") & ")", 2)
+            mainReportError("Valid numeric value required", "Diff Gain: (" & Format$(trkDiffGain.Minimum / 10000.0, "0.0") & " <= x <= " & Format$(trkDiffGain.Maximum / 10000.0, "0.0") & ")", REPORT_ERROR)
             txtDiffGain.Text = CStr(txtDiffGain.Tag)
         End If
 

@@ -804,7 +804,7 @@ Public Class frmVRef
         If Not IsNumeric(txtUnitsPerDiv.Text) Then
 
             'Report Error
-            mainReportError("Invalid amount of units per division  (0 < x <= 100)", "", 2)
+            mainReportError("Invalid amount of units per division  (0 < x <= 100)", "", REPORT_ERROR)
             ' The accepted range is above 0 up to 100. A rejected entry reverts to the Tag value
             ' and focus returns here.
             txtUnitsPerDiv.Text = CStr(txtUnitsPerDiv.Tag)
@@ -813,7 +813,7 @@ Public Class frmVRef
         ElseIf Val(txtUnitsPerDiv.Text) <= 0 Or Val(txtUnitsPerDiv.Text) > 100 Then
 
             'Report Error
-            mainReportError("Invalid amount of units per division  (0 < x <= 100)", "", 2)
+            mainReportError("Invalid amount of units per division  (0 < x <= 100)", "", REPORT_ERROR)
             txtUnitsPerDiv.Text = CStr(txtUnitsPerDiv.Tag)
             txtUnitsPerDiv.Focus()
 
@@ -878,7 +878,7 @@ Public Class frmVRef
         If Not IsNumeric(txtReadings.Text) Then
 
             'Report Error
-            mainReportError("Invalid number of readings to be taken  (2 < x <= 1000)", "", 2)
+            mainReportError("Invalid number of readings to be taken  (2 < x <= 1000)", "", REPORT_ERROR)
             ' The accepted range is 2 to 1000 inclusive. Anything else reverts to the Tag value
             ' and focus returns here.
             txtReadings.Text = CStr(txtReadings.Tag)
@@ -887,7 +887,7 @@ Public Class frmVRef
         ElseIf Val(txtReadings.Text) <= 1 Or Val(txtReadings.Text) > 1000 Then
 
             'Report Error
-            mainReportError("Invalid number of readings to be taken  (2 < x <= 1000)", "", 2)
+            mainReportError("Invalid number of readings to be taken  (2 < x <= 1000)", "", REPORT_ERROR)
             txtReadings.Text = CStr(txtReadings.Tag)
             txtReadings.Focus()
 
@@ -960,7 +960,7 @@ Public Class frmVRef
         ElseIf Val(txtVRef.Text) < -16383 Or Val(txtVRef.Text) > 16383 Then
 
             'Report Error
-            mainReportError("Value is out of range!", "-16383 < x < 16383", 2)
+            mainReportError("Value is out of range!", "-16383 < x < 16383", REPORT_ERROR)
             ' The accepted range is -16383 to 16383 inclusive. Out of range, the text falls back
             ' to the last captured value unless that value is 32767, the no-reference value, in
             ' which case the field is blanked.
@@ -1435,7 +1435,7 @@ Public Class frmVRef
         ' re-enabled, leaving the screen in its capture state.
         If eState <> Compass.eCalibrateStates.CAL_DESTROYING_OBJECT And eState <> Compass.eCalibrateStates.CAL_READY Then
             Msg = "Unexpected return from Cal Abort command:  " & CStr(eState)
-            mainReportError("", Msg, 2)
+            mainReportError("", Msg, REPORT_ERROR)
             Exit Sub
 
         End If
@@ -1608,7 +1608,7 @@ Public Class frmVRef
         If Not IsNumeric(txtVRefMaxTilt.Text) Then
 
             'Report Error
-            mainReportError("Invalid max tilt angle  (2 <= x <= 10)", "", 2)
+            mainReportError("Invalid max tilt angle  (2 <= x <= 10)", "", REPORT_ERROR)
             ' The accepted range is 2 to 10 inclusive. Anything else reverts to the Tag value and
             ' focus returns here.
             txtVRefMaxTilt.Text = CStr(txtVRefMaxTilt.Tag)
@@ -1617,7 +1617,7 @@ Public Class frmVRef
         ElseIf Val(txtVRefMaxTilt.Text) < 2 Or Val(txtVRefMaxTilt.Text) > 10 Then
 
             'Report Error
-            mainReportError("Invalid max tilt angle  (2 <= x <= 10)", "", 2)
+            mainReportError("Invalid max tilt angle  (2 <= x <= 10)", "", REPORT_ERROR)
             txtVRefMaxTilt.Text = CStr(txtVRefMaxTilt.Tag)
             txtVRefMaxTilt.Focus()
 
