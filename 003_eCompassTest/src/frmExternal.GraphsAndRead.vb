@@ -169,7 +169,7 @@ Partial Public Class frmExternal
             btnStart.Text = "&Start"
             ToolTip.SetToolTip(btnStart, "Start calibration")
             btnStart.Enabled = True
-            If pubExternalMode = 0 Then
+            If pubExternalMode = CALEXTERNAL_STEP Then
                 btnSample.Text = "&Sample"
                 ToolTip.SetToolTip(btnSample, "Capture a sample")
             Else
@@ -193,7 +193,7 @@ Partial Public Class frmExternal
             btnStart.Text = "&Cancel"
             ToolTip.SetToolTip(btnStart, "Cancel calibration")
             btnStart.Enabled = True
-            If pubExternalMode = 0 Then
+            If pubExternalMode = CALEXTERNAL_STEP Then
                 btnSample.Text = "&Sample"
                 ToolTip.SetToolTip(btnSample, "Capture a sample")
             Else
@@ -212,7 +212,7 @@ Partial Public Class frmExternal
             lblLabelDiscardedTilt.Visible = False
             lblDiscardedTilt.Visible = False
             pubExtDiscardedTilt = 0
-            If pubExternalMode = 0 Then
+            If pubExternalMode = CALEXTERNAL_STEP Then
                 lblStatus.Text = "Click Sample button to take a reading"
             Else
                 lblStatus.Text = "Magnetic Calibration In Progress"
@@ -266,7 +266,7 @@ Partial Public Class frmExternal
         pubCompass.MinDiff = pubExtMinDiff
 
         pubCompass.CalTiltMaxForV = pubVRefMaxTilt     'limit use of V-Ref
-        pubCompass.CalIs2DwithReference = (pubExternal2D = 2)
+        pubCompass.CalIs2DwithReference = (pubExternal2D = CALEXTERNAL_2DVREF)
 
         ' GetMode reads pubExternal2D, pubExternalFile and pubExternalMode, so those must be set
         ' before this call. btnRead passes the result to StartCalibrate.
@@ -277,23 +277,23 @@ Partial Public Class frmExternal
         ' ignored.
         pubSkipClick = True         'skip any check box click events
         If pubExternalFile And pubSpecial Then  '3D or 2D calibration from file?
-            If pubExternal2D = 0 Then
+            If pubExternal2D = CALEXTERNAL_3D Then
                 optGeo3DFile.Checked = True
             Else
                 optGeo2DFile.Checked = True
             End If
         Else
-            If pubExternal2D = 0 Then
+            If pubExternal2D = CALEXTERNAL_3D Then
                 optGeo3D.Checked = True
                 Select Case pubExternalMode
-                    Case 0 : optColMultiStep.Checked = True
+                    Case CALEXTERNAL_STEP : optColMultiStep.Checked = True
                     Case Else : optColContinuousTime.Checked = True
                 End Select
             Else
                 ' V-Ref is chosen only for pubExternal2D = 2 and only when VRef is not 32767, the
                 ' same test EnableOptions uses to enable it. Any other 2D case falls back to plain
                 ' 2D.
-                If (pubUnits.VRef <> 32767) And pubExternal2D = 2 Then
+                If (pubUnits.VRef <> 32767) And pubExternal2D = CALEXTERNAL_2DVREF Then
                     optGeo2DVRef.Checked = True
                 Else
                     optGeo2D.Checked = True
@@ -304,13 +304,13 @@ Partial Public Class frmExternal
         ' This runs for every branch above and sets the final collection option, replacing
         ' whatever the 3D branch selected.
         Select Case pubExternalMode
-            Case 0 : optColMultiStep.Checked = True
-            Case 2 : optColContinuousAngle.Checked = True
+            Case CALEXTERNAL_STEP : optColMultiStep.Checked = True
+            Case CALEXTERNAL_ANGLE : optColContinuousAngle.Checked = True
             Case Else : optColContinuousTime.Checked = True
         End Select
         ' Runs after EnableOptions, so it decides whether readings by angle are offered. It
         ' follows pubExternal2D rather than the checked geometry option.
-        optColContinuousAngle.Enabled = (pubExternal2D <> 0)        'no readings by angle for 3D calibration
+        optColContinuousAngle.Enabled = (pubExternal2D <> CALEXTERNAL_3D)        'no readings by angle for 3D calibration
         pubSkipClick = False
 
         ' Option Strict Off lets these numbers go straight into Text.
@@ -328,12 +328,12 @@ Partial Public Class frmExternal
         ' 3D gives 8 from file, 6 for multi-step and 5 otherwise. 2D gives 7 from file, 2 for
         ' multi-step, 1 by angle (pubExternalMode 2) and 0 otherwise. File mode wins over
         ' pubExternalMode, and a 3D pubExternalMode of 2 maps to 5.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If pubExternalFile Then
                 GetMode = 8
             Else
                 Select Case pubExternalMode
-                    Case 0 : GetMode = 6
+                    Case CALEXTERNAL_STEP : GetMode = 6
                     Case Else : GetMode = 5
                 End Select
             End If
@@ -342,8 +342,8 @@ Partial Public Class frmExternal
                 GetMode = 7
             Else
                 Select Case pubExternalMode
-                    Case 0 : GetMode = 2
-                    Case 2 : GetMode = 1
+                    Case CALEXTERNAL_STEP : GetMode = 2
+                    Case CALEXTERNAL_ANGLE : GetMode = 1
                     Case Else : GetMode = 0
                 End Select
             End If
@@ -410,7 +410,7 @@ Partial Public Class frmExternal
         Dim Ratio As Double
 
         If pubSkipClick Then Exit Sub
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If chkUseSoftIron.Checked Then
                 ' For 3D the new offset shown is the old offset plus the computed correction,
                 ' soft-iron or hard-iron as the box selects. 2D leaves the offset labels alone.

@@ -37,7 +37,7 @@ Partial Public Class frmExternal
 
         ' pubExternal2D is 1 for a 2D file, 2 for 2D collection and 0 for either 3D mode.
         ' pubExternalFile tells the two 3D modes apart.
-        pubExternal2D = 1
+        pubExternal2D = CALEXTERNAL_2D
         pubExternalFile = True
 
         ' This runs after pubExternal2D and pubExternalFile are set, so the mode is taken from the
@@ -150,7 +150,7 @@ Partial Public Class frmExternal
         ' data collected after leaving a file mode would have no file to go to.
         pubCompass.CalDataFileName = pubExtDataFile
 
-        pubExternal2D = 2
+        pubExternal2D = CALEXTERNAL_2DVREF
         pubExternalFile = False
 
         ' Kept after the two mode values above for the same reason as in the other handlers.
@@ -233,7 +233,7 @@ Partial Public Class frmExternal
 
         pubCompass.CalDataFileName = pubExtDataFile
 
-        pubExternal2D = 0
+        pubExternal2D = CALEXTERNAL_3D
         pubExternalFile = False
 
         ' Kept after the two mode values above for the same reason as in the other handlers.
@@ -267,7 +267,7 @@ Partial Public Class frmExternal
 
         pubSkipClick = False
 
-        pubExternal2D = 0
+        pubExternal2D = CALEXTERNAL_3D
         pubExternalFile = True
 
         ' Kept after the two mode values above for the same reason as in the other handlers.

@@ -62,14 +62,14 @@ Partial Public Class frmExternal
 
                     ' In the non-zero modes the saved count is refreshed on every notification.
                     ' Mode 0 updates it only on eVectorSaved.
-                    If pubExternalMode <> 0 Then lblSaved.Text = CStr(pubMagCal.NumVectors)
+                    If pubExternalMode <> CALEXTERNAL_STEP Then lblSaved.Text = CStr(pubMagCal.NumVectors)
 
                     'Add point to 2D mag graph
                     If pubExternal2D Then
 
                         ' Mode 0 plots onto the single sample series. The other modes plot onto
                         ' the newest line, which needs pubLineCount >= 1.
-                        If pubExternalMode = 0 Then
+                        If pubExternalMode = CALEXTERNAL_STEP Then
                             objPoints = pubSampleX.Points
                         Else
                             objPoints = pubLine(pubLineCount - 1).Points
@@ -129,7 +129,7 @@ Partial Public Class frmExternal
 
                     pubExtDiscardedMag = pubExtDiscardedMag + 1
                     frmLog.LogIt(Format(Date.Now, "HH:mm:ss.fff") & " Mag out of range")
-                    If pubExternalMode = 0 Then
+                    If pubExternalMode = CALEXTERNAL_STEP Then
                         btnSample.Enabled = True
                         If pubExternal2D Then
                             ' Finish needs at least 6 samples in 2D or 10 in 3D. Remove needs at
@@ -150,7 +150,7 @@ Partial Public Class frmExternal
 
                     pubExtDiscardedTilt = pubExtDiscardedTilt + 1
                     frmLog.LogIt(Format(Date.Now, "HH:mm:ss.fff") & " Tilt out of range")
-                    If pubExternalMode = 0 Then
+                    If pubExternalMode = CALEXTERNAL_STEP Then
                         btnSample.Enabled = True
                         If pubExternal2D Then
                             btnFinish.Enabled = pubExtSampleIndex >= 6
@@ -186,8 +186,8 @@ Partial Public Class frmExternal
                                 lblStatus.Text = sTemp
                             End If
 
-                            If pubExternalMode <> 0 Then
-                                btnSample.Enabled = (pubExternalMode <> 2)
+                            If pubExternalMode <> CALEXTERNAL_STEP Then
+                                btnSample.Enabled = (pubExternalMode <> CALEXTERNAL_ANGLE)
                                 If btnSample.Enabled Then btnSample.Focus()
                             End If
                         End If
@@ -195,7 +195,7 @@ Partial Public Class frmExternal
                         ' After the countdown, ignored samples are only counted in the non-zero
                         ' modes. lblDiscarded must already hold numeric text, or the increment is
                         ' skipped.
-                        If pubExternalMode <> 0 Then
+                        If pubExternalMode <> CALEXTERNAL_STEP Then
                             lblDiscarded.Text = CStr(CDbl(lblDiscarded.Text) + 1)
                         Else
                             ' In mode 0 the ignored samples are drawn on the separate
@@ -211,7 +211,7 @@ Partial Public Class frmExternal
                     End If
 
                 Case eCalibrateStates.CAL_COLLECT_ACCUM_DATA
-                    If pubExternalMode = 0 Then
+                    If pubExternalMode = CALEXTERNAL_STEP Then
                         lblSaved.Text = CStr(pubMagCal.NumVectors)
                     End If
 
@@ -219,7 +219,7 @@ Partial Public Class frmExternal
                     lblSaved.Text = CStr(pubMagCal.NumVectors)
                     lblSaved.Refresh()
                     'Keep counter of samples since resuming from Pause
-                    If (pubExternalMode = 1) And (pubExtBeforePauseIgnoreCount > 0) Then
+                    If (pubExternalMode = CALEXTERNAL_TIME) And (pubExtBeforePauseIgnoreCount > 0) Then
                         pubExtCountSincePause = pubExtCountSincePause + 1
                     End If
 
@@ -257,7 +257,7 @@ Partial Public Class frmExternal
                         pubExt2DSamplePoints(pubExtSampleIndex).X = pubMagCal.NotifyMagX
                         pubExtSampleIndex = pubExtSampleIndex + 1
 
-                        If pubExternalMode = 0 Then
+                        If pubExternalMode = CALEXTERNAL_STEP Then
                             objPoints = pubSampleX.Points 'NotifyMagY along X axis
                             If Not IsNothing(objPoints) Then
                                 objPoints.Add(pubMagCal.NotifyMagY, pubMagCal.NotifyMagX)
@@ -273,7 +273,7 @@ Partial Public Class frmExternal
                                 objPoints.Add(pubMagCal.NotifyMagY, pubMagCal.NotifyMagX)
                                 zed2DGraph.Refresh()
                             End If
-                            If pubExternalMode = 2 Then
+                            If pubExternalMode = CALEXTERNAL_ANGLE Then
                                 With pubMagCal
                                     ' accumRotation uses 65536 units per full turn. For example,
                                     ' 16384 shows as 90.0°.
@@ -395,7 +395,7 @@ Partial Public Class frmExternal
                         bar1.Bar.Fill.Type = ZedGraph.FillType.Solid
                         grph3DMagZ.Refresh()
 
-                        If pubExternalMode = 0 Then
+                        If pubExternalMode = CALEXTERNAL_STEP Then
                             btnSample.Enabled = True
                             btnSample.Focus() 'Make sure it doesn't get stuck on the remove button
                             btnRemove.Enabled = True
@@ -432,7 +432,7 @@ Partial Public Class frmExternal
                     If pubMagCal.NotifyMagY = -32768 Or pubMagCal.NotifyMagX = 32768 Then
                         frmLog.LogIt(Format(Date.Now, "HH:mm:ss.fff") & " Overflow:  MagX = " & CStr(pubMagCal.NotifyMagX) & ", MagY = " & CStr(pubMagCal.NotifyMagY))
                     ElseIf pubExternal2D Then
-                        If pubExternalMode = 0 Then
+                        If pubExternalMode = CALEXTERNAL_STEP Then
                             objPoints = pubSampleX.Points 'NotifyMagY along X axis
                         Else
                             objPoints = pubLine(pubLineCount - 1).Points

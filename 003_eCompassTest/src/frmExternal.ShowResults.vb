@@ -114,7 +114,7 @@ Partial Public Class frmExternal
             lblOldOffsetY.Text = CStr(pubExtCompensationData.OldYOffset)
             ' Outside 3D geometry the old Z column shows the Zref offset, so it matches the
             ' new Z column.
-            If pubExternal2D = 0 Then
+            If pubExternal2D = CALEXTERNAL_3D Then
                 lblOldOffsetZ.Text = CStr(pubExtCompensationData.OldZOffset)
             Else
                 lblOldOffsetZ.Text = CStr(pubExtCompensationData.OldZrefOffset)

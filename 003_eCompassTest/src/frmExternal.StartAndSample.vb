@@ -304,7 +304,7 @@ skip:
                 ' pubExtBeforePauseIgnoreCount / (pubExtTimeSkip + 1). For example, 5 with a skip
                 ' of 2 gives 5 / 3 = 1.67, plus 0.5 is 2.17, stored as 2. An exact division is
                 ' used as is.
-                If pubExternalMode = 1 And pubExtBeforePauseIgnoreCount > 0 Then
+                If pubExternalMode = CALEXTERNAL_TIME And pubExtBeforePauseIgnoreCount > 0 Then
                     If pubExtBeforePauseIgnoreCount Mod (pubExtTimeSkip + 1) = 0 Then
                         tmp = pubExtBeforePauseIgnoreCount / (pubExtTimeSkip + 1)
                     Else
@@ -465,7 +465,7 @@ skip:
 
             Case "&Resume"
                 ' now enabled, so we need to restart calibration
-                If pubExternalMode = 1 Then
+                If pubExternalMode = CALEXTERNAL_TIME Then
                     pubExtIgnoreCount = pubExtIgnoreCountMax
                     pubCompass.IgnoreCount = pubExtIgnoreCountMax
                 Else
@@ -520,7 +520,7 @@ skip:
                 Me.ToolTip.SetToolTip(btnStart, "Start calibration")
                 ' The idle caption is restored for the mode. Mode 0 waits for Sample; other modes
                 ' start reading straight away, with Pause shown.
-                If pubExternalMode = 0 Then
+                If pubExternalMode = CALEXTERNAL_STEP Then
                     btnSample.Text = "&Sample"
                     Me.ToolTip.SetToolTip(btnSample, "Capture a sample")
                 Else

@@ -52,9 +52,9 @@ Partial Public Class frmExternal
 
         ' In 3D mode the Z offset goes to MAG_Z_OFF whenever it changed. Otherwise it goes to
         ' MAG_Zr_OFF, and only when chkUseZOffset is checked. Both are logged as "Z Offset".
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If lblNewOffsetZ.Text <> frmCurrentOffsetZ Then
-                If pubExternal2D = 0 Or chkUseZOffset.Checked Then
+                If pubExternal2D = CALEXTERNAL_3D Or chkUseZOffset.Checked Then
                     tempValue = CInt(lblNewOffsetZ.Text)
                     pubRes = comWriteParam(eTNT_ID.ID_wMagZoffset, "Error writing Mag Z Offset", tempValue)
                     If pubRes Then

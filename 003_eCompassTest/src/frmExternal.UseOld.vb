@@ -39,7 +39,7 @@ Partial Public Class frmExternal
             End If
         End If
         ' 3D writes the saved Z offset back to Z, and 2D the saved Zr offset back to Zr.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If frmOldOffsetZ <> frmCurrentOffsetZ Then
                 temp = Trim(lblOldOffsetZ.Text)
                 pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZoffset, "Error writing Mag Z Offset", temp)
@@ -241,7 +241,7 @@ BadExit:
             Return
         End If
         ' These mode numbers (2, 1, 0) are the same values saved as ExternalMode below.
-        pubExternalMode = 2
+        pubExternalMode = CALEXTERNAL_ANGLE
         pubExtCalMode = GetMode() 'opion
         Dim index As Integer
         ' Each line's points are cleared before the list is dropped. The loop assumes pubLineCount
@@ -282,7 +282,7 @@ BadExit:
         If pubSkipClick Or Not optColContinuousTime.Checked Then
             Return
         End If
-        pubExternalMode = 1
+        pubExternalMode = CALEXTERNAL_TIME
         pubExtCalMode = GetMode() 'option
         ' don't clear the 3D graphs, this is the "old" technique
         pubLineCount = 0
@@ -314,7 +314,7 @@ BadExit:
         If pubSkipClick Or Not optColMultiStep.Checked Then
             Return
         End If
-        pubExternalMode = 0
+        pubExternalMode = CALEXTERNAL_STEP
         pubExtCalMode = GetMode() 'option
         Dim index As Integer
         For index = 0 To pubLineCount - 1
@@ -400,7 +400,7 @@ BadExit:
         ' 2D collects live samples into pubExtDataFile rather than using file mode, so
         ' ExternalFile is saved as "0".
         pubCompass.CalDataFileName = pubExtDataFile
-        pubExternal2D = 1
+        pubExternal2D = CALEXTERNAL_2D
         pubExternalFile = False
         pubExtCalMode = GetMode()
         ' The geometry choice is written to the settings file immediately, like the collection

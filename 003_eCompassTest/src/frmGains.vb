@@ -26,7 +26,7 @@ Public Class frmGains
 
         ' The Z entries are filled only when pubExternal2D is zero. On a 2D system they keep their
         ' empty designer text and are hidden by the Load handler.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             lblXzGain.Text = Microsoft.VisualBasic.Format(pubExtCompensationData.UsrXZGain / 16384, "0.0000")
             lblYzGain.Text = Microsoft.VisualBasic.Format(pubExtCompensationData.UsrYZGain / 16384, "0.0000")
 
@@ -62,7 +62,7 @@ Public Class frmGains
 
         ' This must use the same test as the text block above, so that only the entries that were
         ' filled get checked.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If Not calGainWithinLimits(pubExtCompensationData.UsrXZGain, 0, pubExtGainThreshold) Then
                 lblXzGain.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
             Else

@@ -516,7 +516,7 @@ Public Class frmRemoteMagCal
         ' Offsets are recalculated only for 3D results. In 2D the new offsets keep the hard iron
         ' and Zref values from ShowResults, while the variation and ellipticity below still
         ' switch.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If chkUseSoftIron.Checked Then
                 lblNewOffsetX.Text = pubExtCompensationData.SoftOffsetX + pubExtCompensationData.OldXOffset
                 lblNewOffsetY.Text = pubExtCompensationData.SoftOffsetY + pubExtCompensationData.OldYOffset
@@ -642,7 +642,7 @@ Public Class frmRemoteMagCal
         pubCalibAbort = False
         If pubUnits.Valid Then calReadOldValues(Me, 1, False)
         ' The data comes from a recorded file, read in 3D or 2D as last chosen.
-        If pubExternal2D = 0 Then pubExtCalMode = eCalibrateModes.CAL_MODE_3D_FROM_FILE Else pubExtCalMode = eCalibrateModes.CAL_MODE_2D_FROM_FILE
+        If pubExternal2D = CALEXTERNAL_3D Then pubExtCalMode = eCalibrateModes.CAL_MODE_3D_FROM_FILE Else pubExtCalMode = eCalibrateModes.CAL_MODE_2D_FROM_FILE
         ' The state returned here is checked below, after the run.
         calMode = pubCompass.StartCalibrate(pubExtCalMode)
         pubMagCal = pubCompass.CalibObj
@@ -1093,7 +1093,7 @@ Finished:
 
         ' Here the Z-related gains depend on pubExternal2D, not on D3SoftIron as in
         ' btnUseNew_Click.
-        If pubExternal2D = 0 Then
+        If pubExternal2D = CALEXTERNAL_3D Then
             If frmOldUsrMagXzGain <> frmCurrentUsrMagXzGain Then
                 NewOffset = CInt(frmOldUsrMagXzGain)
                 pubRes = comWriteParam(eTNT_ID.ID_wUsrXZgain, "Error writing Xz Gain", NewOffset)
