@@ -142,7 +142,7 @@ Partial Public Class frmExternal
         optGeo3DFile.Enabled = Enable
         optGeo3DFile.Visible = pubSpecial
         optGeo2D.Enabled = Enable And pubUnits.Valid
-        optGeo2DVRef.Enabled = Enable And (pubUnits.VRef <> 32767) And pubUnits.Valid
+        optGeo2DVRef.Enabled = Enable And (pubUnits.VRef <> NOVREF) And pubUnits.Valid
         optGeo2DFile.Enabled = Enable
         optGeo2DFile.Visible = pubSpecial
         optColContinuousTime.Enabled = Enable
@@ -293,7 +293,7 @@ Partial Public Class frmExternal
                 ' V-Ref is chosen only for pubExternal2D = 2 and only when VRef is not 32767, the
                 ' same test EnableOptions uses to enable it. Any other 2D case falls back to plain
                 ' 2D.
-                If (pubUnits.VRef <> 32767) And pubExternal2D = CALEXTERNAL_2DVREF Then
+                If (pubUnits.VRef <> NOVREF) And pubExternal2D = CALEXTERNAL_2DVREF Then
                     optGeo2DVRef.Checked = True
                 Else
                     optGeo2D.Checked = True

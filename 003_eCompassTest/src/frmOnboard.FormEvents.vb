@@ -301,7 +301,7 @@ Partial Public Class frmOnboard
         SetRadioButtonEnabled(optGeo3D, Enable)
         SetRadioButtonEnabled(optGeo2D, Enable)
         ' 2D with VRef stays disabled while pubUnits.VRef is 32767.
-        SetRadioButtonEnabled(optGeo2DVRef, Enable And Not (pubUnits.VRef = 32767))
+        SetRadioButtonEnabled(optGeo2DVRef, Enable And Not (pubUnits.VRef = NOVREF))
         SetRadioButtonEnabled(optColContinuousTime, Enable)
         ' Continuous-angle collection is never offered together with 3D geometry.
         SetRadioButtonEnabled(optColContinuousAngle, Enable And Not optGeo3D.Checked)

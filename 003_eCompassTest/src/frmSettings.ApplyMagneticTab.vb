@@ -601,9 +601,9 @@ Partial Public Class frmSettings
                 ' After a successful write, 32767 is displayed as "- - - " and Tag takes that
                 ' placeholder, so the field reads as unchanged on the next pass. pubUnits.VRef
                 ' still receives the number 32767.
-                If CDbl(txtVRef.Text) = 32767 Then
+                If CDbl(txtVRef.Text) = NOVREF Then
                     txtVRef.Text = "- - - "
-                    pubUnits.VRef = 32767
+                    pubUnits.VRef = NOVREF
                 Else
                     ' With Option Strict Off the text is converted implicitly, and non-numeric
                     ' text throws here.

@@ -356,7 +356,7 @@ Public Class frmVRef
     Public Sub ClearVRef()
 
         'If no V Ref
-        If pubUnits.VRef = 32767 Then
+        If pubUnits.VRef = NOVREF Then
             ' 32767 is the value Clear VRef writes and is shown as "- - -"; there is nothing to
             ' clear then.
             lblVRef.Text = "- - - "
@@ -414,7 +414,7 @@ Public Class frmVRef
         ' This works out to half the units per division; 100 gives a major step of 50.
         myPane.YAxis.Scale.MajorStep = (pubVRefUnitsPerDiv * 10) / 10 / 2
 
-        If pubUnits.VRef = 32767 Then
+        If pubUnits.VRef = NOVREF Then
 
             ' Without a stored reference, the Y window is centred on a live vertical reading plus
             ' or minus 5 divisions. A magZ of 6000 with 100 per division gives 5500 to 6500.
@@ -682,7 +682,7 @@ Public Class frmVRef
         If pubDialogRes = DialogResult.No Then Return
 
         'Setup request (clear VRef)
-        LongRes = Str(32767)
+        LongRes = NOVREF
 
         'Write value
         pubRes = comWriteParam(Compass.eTNT_ID.ID_wMagZreference, "Error writing Vertical Reference", LongRes)
@@ -696,7 +696,7 @@ Public Class frmVRef
         End If
 
         'Update units
-        pubUnits.VRef = 32767
+        pubUnits.VRef = NOVREF
         ' After a successful write the form treats the unit as having no reference, the same way
         ' ClearVRef treats 32767.
         lblVRef.Text = "- - - "
@@ -964,7 +964,7 @@ Public Class frmVRef
             ' The accepted range is -16383 to 16383 inclusive. Out of range, the text falls back
             ' to the last captured value unless that value is 32767, the no-reference value, in
             ' which case the field is blanked.
-            If Val(frmNewVRef) <> 32767 Then
+            If Val(frmNewVRef) <> NOVREF Then
                 txtVRef.Text = frmNewVRef
                 btnApply.Enabled = (Val(frmNewVRef) <> pubUnits.VRef) And (Trim(txtVRef.Text) <> "") And (Trim(txtVRef.Text) <> "-")
             Else
@@ -1490,7 +1490,7 @@ Public Class frmVRef
         Application.DoEvents()
 
         'Only clear if not VRef
-        btnClear.Enabled = (pubUnits.VRef <> 32767)
+        btnClear.Enabled = (pubUnits.VRef <> NOVREF)
 
         'Update buttons
         btnReadData.Text = "&Read Data"
