@@ -184,18 +184,18 @@ Partial Public Class frmSettings
         Dim L As Long
         Dim PITCH, ROLL As Single
         Select Case pubUnits.Angles
-            Case 0 'Degrees
+            Case ANGLES_DEGREES 'Degrees
                 If comReadParam(eTNT_ID.ID_wPitchOffset, "Error reading Pitch Offset", L) Then
                     ' The = binds tighter than And, so this reads as AnglesX10 And (Radix = 1).
                     ' Tenths are applied only when both hold: a raw 125 becomes 12.5.
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 Then
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL Then
                         PITCH = L / 10
                     Else
                         PITCH = L
                     End If
                 End If
                 If comReadParam(eTNT_ID.ID_wRollOffset, "Error reading Roll Offset", L) Then
-                    If pubUnits.AnglesX10 And pubUnits.Radix = 1 Then
+                    If pubUnits.AnglesX10 And pubUnits.Radix = RADIX_DECIMAL Then
                         ROLL = L / 10
                     Else
                         ROLL = L
@@ -225,7 +225,7 @@ Partial Public Class frmSettings
                 End If
         End Select
         If Me.chkPitch.Checked Then
-            If pubUnits.Angles = 0 Then
+            If pubUnits.Angles = ANGLES_DEGREES Then
                 ' Degrees are shown to one decimal place with no digit grouping, so 1234.5 is
                 ' shown rather than 1,234.5.
                 Me.txtPitch.Text = FormatNumber(Math.Round(PITCH, 1), 1, , , TriState.False)
@@ -236,7 +236,7 @@ Partial Public Class frmSettings
             Me.txtPitch.ForeColor = Color.Black
         End If
         If Me.chkRoll.Checked Then
-            If pubUnits.Angles = 0 Then
+            If pubUnits.Angles = ANGLES_DEGREES Then
                 Me.txtRoll.Text = FormatNumber(Math.Round(ROLL, 1), 1, , , TriState.False)
             Else
                 Me.txtRoll.Text = ROLL
@@ -280,7 +280,7 @@ Partial Public Class frmSettings
     Private Sub AutoZeroAxis(ByVal txt As TextBox, ByVal Name As String, ByVal ID As eTNT_ID, ByVal Mean As Single, ByRef NewE As Boolean)
         Dim PrevL, NewT As String
         PrevL = CStr(txt.Tag)
-        If pubUnits.Angles = 0 Then
+        If pubUnits.Angles = ANGLES_DEGREES Then
             txt.Text = FormatNumber(Math.Round(utilCSng(PrevL) - Mean, 1), 1, , , TriState.False)
         Else
             txt.Text = Math.Round(utilCSng(PrevL) - Mean, 0)

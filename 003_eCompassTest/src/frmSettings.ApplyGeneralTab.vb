@@ -458,7 +458,7 @@ Partial Public Class frmSettings
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
                     opt16Bit.Tag = opt16Bit.Checked
-                    pubUnits.Angles = 0
+                    pubUnits.Angles = ANGLES_DEGREES
                     AnglesChanged = True
                 Else
                     pubSettingsLog.LogIt("Angles in", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
@@ -509,7 +509,7 @@ Partial Public Class frmSettings
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
                     opt16Bit.Tag = opt16Bit.Checked
-                    pubUnits.Angles = 2
+                    pubUnits.Angles = ANGLES_MILS
                     AnglesChanged = True
                 Else
                     pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
@@ -556,7 +556,7 @@ Partial Public Class frmSettings
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
                     opt16Bit.Tag = opt16Bit.Checked
-                    pubUnits.Angles = 1
+                    pubUnits.Angles = ANGLES_MILLIRAD
                     AnglesChanged = True
                 Else
                     pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
@@ -638,7 +638,7 @@ Partial Public Class frmSettings
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
                     opt16Bit.Tag = opt16Bit.Checked
-                    pubUnits.Angles = 3
+                    pubUnits.Angles = ANGLES_16BIT
                     AnglesChanged = True
                 End If
             End If

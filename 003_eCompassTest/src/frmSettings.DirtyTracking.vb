@@ -130,7 +130,7 @@ Partial Public Class frmSettings
         ToggleEntry(txtDeviation, btnApply, 0)
         ' One decimal in this mode, so 12.34 shows as "12.3", otherwise "12". Digit grouping is
         ' off, so 1234 stays "1234".
-        If pubUnits.AnglesX10 And pubUnits.Angles = 0 Then
+        If pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES Then
             txtDeviation.Text = FormatNumber(Math.Round(utilCSng(txtDeviation.Text), 1), 1, , , TriState.False)
         Else
             txtDeviation.Text = FormatNumber(Math.Round(utilCSng(txtDeviation.Text), 0), 0, , , TriState.False)
