@@ -512,17 +512,17 @@ Partial Public Class frmSettings
                 Case Windows.Forms.DialogResult.Yes
                     ' Yes writes only the tabs that DirtyTab reports, unlike btnApply, which
                     ' writes all four.
-                    If DirtyTab(0) Then Call ApplyGeneralTab()
-                    If DirtyTab(1) Then Call ApplyTiltTab()
-                    If DirtyTab(2) Then Call ApplyMagneticTab()
-                    If DirtyTab(3) Then Call ApplySerialTab()
+                    If DirtyTab(SETTINGS_GENERALTAB) Then Call ApplyGeneralTab()
+                    If DirtyTab(SETTINGS_TILTTAB) Then Call ApplyTiltTab()
+                    If DirtyTab(SETTINGS_MAGNETICTAB) Then Call ApplyMagneticTab()
+                    If DirtyTab(SETTINGS_SERIALTAB) Then Call ApplySerialTab()
                 Case Windows.Forms.DialogResult.No
                     ' No reloads just the dirty tabs with mode 2. It then recomputes Apply,
                     ' because the discarded edits were what enabled it.
-                    If DirtyTab(0) Then Call propRefreshGeneralTab(0, 2)
-                    If DirtyTab(1) Then Call propRefreshTiltTab(1, 2)
-                    If DirtyTab(2) Then Call propRefreshMagneticTab(2, 2)
-                    If DirtyTab(3) Then Call propRefreshSerialTab(3, 2)
+                    If DirtyTab(SETTINGS_GENERALTAB) Then Call propRefreshGeneralTab(0, 2)
+                    If DirtyTab(SETTINGS_TILTTAB) Then Call propRefreshTiltTab(1, 2)
+                    If DirtyTab(SETTINGS_MAGNETICTAB) Then Call propRefreshMagneticTab(2, 2)
+                    If DirtyTab(SETTINGS_SERIALTAB) Then Call propRefreshSerialTab(3, 2)
                     Me.btnApply.Enabled = DirtyAll()
                 Case Windows.Forms.DialogResult.Cancel
                     e.Cancel = True

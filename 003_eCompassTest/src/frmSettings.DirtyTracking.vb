@@ -127,7 +127,7 @@ Partial Public Class frmSettings
         'Very similiar the PromptString, but this works when
         'DefaultEnter is enabled.
 
-        ToggleEntry(txtDeviation, btnApply, 0)
+        ToggleEntry(txtDeviation, btnApply, SETTINGS_GENERALTAB)
         ' One decimal in this mode, so 12.34 shows as "12.3", otherwise "12". Digit grouping is
         ' off, so 1234 stays "1234".
         If pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES Then
@@ -141,7 +141,7 @@ Partial Public Class frmSettings
     Private Sub txtDeviation_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDeviation.TextChanged
 
         If pubSkipClick Then Exit Sub
-        ToggleEntry(txtDeviation, btnApply, 0)
+        ToggleEntry(txtDeviation, btnApply, SETTINGS_GENERALTAB)
 
     End Sub
 
@@ -196,13 +196,13 @@ Partial Public Class frmSettings
         ReturnValue = False
 
         ' Tabs are checked in order and the first dirty tab decides. Later tabs are not checked.
-        If DirtyTab(0) = True Then
+        If DirtyTab(SETTINGS_GENERALTAB) = True Then
             ReturnValue = True
-        ElseIf DirtyTab(1) = True Then
+        ElseIf DirtyTab(SETTINGS_TILTTAB) = True Then
             ReturnValue = True
-        ElseIf DirtyTab(2) = True Then
+        ElseIf DirtyTab(SETTINGS_MAGNETICTAB) = True Then
             ReturnValue = True
-        ElseIf DirtyTab(3) = True Then
+        ElseIf DirtyTab(SETTINGS_SERIALTAB) = True Then
             ReturnValue = True
         End If
 

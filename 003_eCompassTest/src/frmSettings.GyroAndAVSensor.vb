@@ -94,7 +94,7 @@ Partial Public Class frmSettings
     ''' </summary>
     Private Sub txtGyroPTC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGyroPTC.TextChanged
         If pubSkipClick Then Exit Sub
-        ToggleEntry(txtGyroPTC, btnApply, 1)
+        ToggleEntry(txtGyroPTC, btnApply, SETTINGS_TILTTAB)
     End Sub
 
     Private Sub txtGyroRTC_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtGyroRTC.KeyPress
@@ -142,7 +142,7 @@ Partial Public Class frmSettings
     End Sub
     Private Sub txtGyroRTC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGyroRTC.TextChanged
         If pubSkipClick Then Exit Sub
-        ToggleEntry(txtGyroRTC, btnApply, 1)
+        ToggleEntry(txtGyroRTC, btnApply, SETTINGS_TILTTAB)
     End Sub
     ''' <summary>
     ''' The check box Tag holds the last applied state as text that converts to Boolean.
@@ -396,7 +396,7 @@ Partial Public Class frmSettings
     End Sub
     Private Sub txtGyroHTC_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtGyroHTC.TextChanged
         If pubSkipClick Then Exit Sub
-        ToggleEntry(txtGyroHTC, btnApply, 0)
+        ToggleEntry(txtGyroHTC, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
     Private Sub lblGyroHTCMin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGyroHTCMin.Click
@@ -426,7 +426,7 @@ Partial Public Class frmSettings
                 ' The slider is in tenths, so 37 becomes "3.7".
                 txtGyroHTC.Text = FormatNumber(Math.Round(trkGyroHTC.Value / 10, 1), 1, , , TriState.False)
                 ' Sets the highlight from the copied value so Apply sees the right changed state.
-                ToggleEntry(txtGyroHTC, btnApply, 0)
+                ToggleEntry(txtGyroHTC, btnApply, SETTINGS_GENERALTAB)
                 btnApply.PerformClick()
                 SendKeys.Send("{TAB}")
             Case ESCAPE_KEY
@@ -447,7 +447,7 @@ Partial Public Class frmSettings
     ''' </summary>
     Private Sub trkGyroHTC_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles trkGyroHTC.MouseUp
         txtGyroHTC.Text = FormatNumber(Math.Round(trkGyroHTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtGyroHTC, btnApply, 0)
+        ToggleEntry(txtGyroHTC, btnApply, SETTINGS_GENERALTAB)
     End Sub
     Private Sub trkGyroHTC_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkGyroHTC.Scroll
         mdiMain.SetMessage(False, "")

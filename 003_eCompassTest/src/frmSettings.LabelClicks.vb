@@ -746,7 +746,7 @@ Partial Public Class frmSettings
                 txtGyroPTC.Text = FormatNumber(System.Math.Round(trkGyroPTC.Value / 10, 1), 1, , , TriState.False)
                 ' The slider position is copied to the text box before Apply is clicked, so Apply
                 ' sees the new value.
-                ToggleEntry(txtGyroPTC, btnApply, 1)
+                ToggleEntry(txtGyroPTC, btnApply, SETTINGS_TILTTAB)
                 btnApply.PerformClick()
                 System.Windows.Forms.SendKeys.Send("{TAB}")
             Case System.Windows.Forms.Keys.Escape
@@ -775,7 +775,7 @@ Partial Public Class frmSettings
                 txtGyroRTC.Text = FormatNumber(System.Math.Round(trkGyroRTC.Value / 10, 1), 1, , , TriState.False)
                 ' The slider position is copied to the text box before Apply is clicked, so Apply
                 ' sees the new value.
-                ToggleEntry(txtGyroRTC, btnApply, 0)
+                ToggleEntry(txtGyroRTC, btnApply, SETTINGS_GENERALTAB)
                 btnApply.PerformClick()
                 System.Windows.Forms.SendKeys.Send("{TAB}")
             Case System.Windows.Forms.Keys.Escape
@@ -797,7 +797,7 @@ Partial Public Class frmSettings
         ' Value 125 gives "12.5". The text box is then passed to ToggleEntry together with the
         ' Apply button.
         txtGyroRTC.Text = FormatNumber(System.Math.Round(utilCSng(CStr(trkGyroRTC.Value / 10)), 1), 1, , , TriState.False)
-        ToggleEntry(txtGyroRTC, btnApply, 1)
+        ToggleEntry(txtGyroRTC, btnApply, SETTINGS_TILTTAB)
     End Sub
 
     Private Sub trkGyroRTC_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles trkGyroRTC.Scroll
@@ -810,7 +810,7 @@ Partial Public Class frmSettings
         ' Value 125 gives "12.5". The text box is then passed to ToggleEntry together with the
         ' Apply button.
         txtGyroPTC.Text = FormatNumber(System.Math.Round(trkGyroPTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtGyroPTC, btnApply, 1)
+        ToggleEntry(txtGyroPTC, btnApply, SETTINGS_TILTTAB)
     End Sub
 #End Region
 

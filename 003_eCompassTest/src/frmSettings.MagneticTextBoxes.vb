@@ -47,7 +47,7 @@ Partial Public Class frmSettings
     ''' TextChanged, which runs ToggleEntry again.
     ''' </summary>
     Private Sub txtXzGain_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtXzGain.LostFocus
-        Call ToggleEntry(txtXzGain, btnApply, 2)
+        Call ToggleEntry(txtXzGain, btnApply, SETTINGS_MAGNETICTAB)
         ' ToggleEntry runs before the rounding, so it sees the text exactly as the user typed it.
         txtXzGain.Text = FormatNumber(Math.Round(utilCSng(txtXzGain.Text), 4), 4, , , TriState.False)
     End Sub
@@ -57,7 +57,7 @@ Partial Public Class frmSettings
         If pubSkipClick Then Exit Sub
 
         ' While pubSkipClick is set, text written by code does not run ToggleEntry.
-        Call ToggleEntry(txtXzGain, btnApply, 2)
+        Call ToggleEntry(txtXzGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     ''' <summary>
@@ -113,7 +113,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtYxGain, btnApply, 2)
+        Call ToggleEntry(txtYxGain, btnApply, SETTINGS_MAGNETICTAB)
         txtYxGain.Text = FormatNumber(Math.Round(utilCSng(txtYxGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -123,7 +123,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtYxGain, btnApply, 2)
+        Call ToggleEntry(txtYxGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -169,7 +169,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtYGain, btnApply, 2)
+        Call ToggleEntry(txtYGain, btnApply, SETTINGS_MAGNETICTAB)
         txtYGain.Text = FormatNumber(Math.Round(utilCSng(txtYGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -179,7 +179,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtYGain, btnApply, 2)
+        Call ToggleEntry(txtYGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -225,7 +225,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtYzGain, btnApply, 2)
+        Call ToggleEntry(txtYzGain, btnApply, SETTINGS_MAGNETICTAB)
         txtYzGain.Text = FormatNumber(Math.Round(utilCSng(txtYzGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -235,7 +235,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtYzGain, btnApply, 2)
+        Call ToggleEntry(txtYzGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -281,7 +281,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtZxGain, btnApply, 2)
+        Call ToggleEntry(txtZxGain, btnApply, SETTINGS_MAGNETICTAB)
         txtZxGain.Text = FormatNumber(Math.Round(utilCSng(txtZxGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -291,7 +291,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtZxGain, btnApply, 2)
+        Call ToggleEntry(txtZxGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -337,7 +337,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtZyGain, btnApply, 2)
+        Call ToggleEntry(txtZyGain, btnApply, SETTINGS_MAGNETICTAB)
         txtZyGain.Text = FormatNumber(Math.Round(utilCSng(txtZyGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -347,7 +347,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtZyGain, btnApply, 2)
+        Call ToggleEntry(txtZyGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -393,7 +393,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtZGain, btnApply, 2)
+        Call ToggleEntry(txtZGain, btnApply, SETTINGS_MAGNETICTAB)
         txtZGain.Text = FormatNumber(Math.Round(utilCSng(txtZGain.Text), 4), 4, , , TriState.False)
     End Sub
 
@@ -403,7 +403,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtZGain, btnApply, 2)
+        Call ToggleEntry(txtZGain, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -439,7 +439,7 @@ Partial Public Class frmSettings
         '
         ' validate and reformat the entry
         '
-        Call ToggleEntry(txtVRef, btnApply, 2)
+        Call ToggleEntry(txtVRef, btnApply, SETTINGS_MAGNETICTAB)
         ' The "- - - " text is left alone instead of being converted. Anything else becomes a
         ' whole number. Math.Round rounds halves to the even neighbour, so 2500.5 shows as 2500
         ' and 2501.5 as 2502.
@@ -452,7 +452,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtVRef, btnApply, 2)
+        Call ToggleEntry(txtVRef, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 
@@ -518,7 +518,7 @@ Partial Public Class frmSettings
         '
         ' validate the entry
         '
-        Call ToggleEntry(txtMagTC, btnApply, 2)
+        Call ToggleEntry(txtMagTC, btnApply, SETTINGS_MAGNETICTAB)
         '
         'issue the user a notice when the limit is exceeded!
         '
@@ -550,7 +550,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtMagTC, btnApply, 2)
+        Call ToggleEntry(txtMagTC, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     Private Sub txtAlarmTC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlarmTC.Click
@@ -609,7 +609,7 @@ Partial Public Class frmSettings
         '
         ' validate the entry
         '
-        Call ToggleEntry(txtAlarmTC, btnApply, 2)
+        Call ToggleEntry(txtAlarmTC, btnApply, SETTINGS_MAGNETICTAB)
         '
         'issue the user a notice when the limit is exceeded!
         '
@@ -637,7 +637,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtAlarmTC, btnApply, 2)
+        Call ToggleEntry(txtAlarmTC, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     Private Sub txtAcquireTime_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAcquireTime.Click
@@ -695,7 +695,7 @@ Partial Public Class frmSettings
         '
         ' validate the entry
         '
-        Call ToggleEntry(txtAcquireTime, btnApply, 2)
+        Call ToggleEntry(txtAcquireTime, btnApply, SETTINGS_MAGNETICTAB)
         '
         'issue the user a notice when the limit is exceeded!
         '
@@ -723,7 +723,7 @@ Partial Public Class frmSettings
         '
         If pubSkipClick Then Exit Sub
 
-        Call ToggleEntry(txtAcquireTime, btnApply, 2)
+        Call ToggleEntry(txtAcquireTime, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
 

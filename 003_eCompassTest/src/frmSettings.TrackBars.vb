@@ -61,7 +61,7 @@ Partial Public Class frmSettings
     Private Sub txtAlarmLimit_LostFocus(ByVal sender As Object, ByVal eventArgs As System.EventArgs) Handles txtAlarmLimit.LostFocus
         ' ToggleEntry sees the text as typed, before rounding. The rounded text is checked
         ' again through TextChanged, unless pubSkipClick is True.
-        ToggleEntry(txtAlarmLimit, btnApply, 2)
+        ToggleEntry(txtAlarmLimit, btnApply, SETTINGS_MAGNETICTAB)
 
         ' Rounds to a whole number with midpoints going to the even neighbour, then formats
         ' with no digit grouping. So "1234.5" becomes "1234", "1235.5" becomes "1236", and
@@ -82,7 +82,7 @@ Partial Public Class frmSettings
         If pubSkipClick = True Then
             Exit Sub
         End If
-        ToggleEntry(txtAlarmLimit, btnApply, 2)
+        ToggleEntry(txtAlarmLimit, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -293,7 +293,7 @@ Partial Public Class frmSettings
             eventArgs.Handled = True
             ' The slider stores tenths: Value 25 gives 25 / 10 = 2.5, shown as "2.5".
             txtSample.Text = FormatNumber(Math.Round(trkSample.Value / 10, 1), 1, , , TriState.False)
-            ToggleEntry(txtSample, btnApply, 0)
+            ToggleEntry(txtSample, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -318,7 +318,7 @@ Partial Public Class frmSettings
 
     Private Sub trkSample_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkSample.MouseUp
         txtSample.Text = FormatNumber(Math.Round(trkSample.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtSample, btnApply, 0)
+        ToggleEntry(txtSample, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -343,7 +343,7 @@ Partial Public Class frmSettings
             ' The slider holds 10000 steps per unit, shown with four decimals: Value 125 gives
             ' 0.0125.
             txtDiffGain.Text = FormatNumber(Math.Round(trkDiffGain.Value / 10000, 4), 4, , , TriState.False)
-            ToggleEntry(txtDiffGain, btnApply, 0)
+            ToggleEntry(txtDiffGain, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -380,7 +380,7 @@ Partial Public Class frmSettings
     Private Sub trkDiffGain_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkDiffGain.MouseUp
 
         txtDiffGain.Text = FormatNumber(Math.Round(trkDiffGain.Value / 10000, 4), 4, , , TriState.False)
-        ToggleEntry(txtDiffGain, btnApply, 0)
+        ToggleEntry(txtDiffGain, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -403,7 +403,7 @@ Partial Public Class frmSettings
         If KeyAscii = 13 Then
             eventArgs.Handled = True
             txtTiltTC.Text = FormatNumber(Math.Round(trkTiltTC.Value / 10, 1), 1, , , TriState.False)
-            ToggleEntry(txtTiltTC, btnApply, 0)
+            ToggleEntry(txtTiltTC, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -422,7 +422,7 @@ Partial Public Class frmSettings
 
     Private Sub trkTiltTC_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkTiltTC.MouseUp
         txtTiltTC.Text = FormatNumber(Math.Round(trkTiltTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtTiltTC, btnApply, 1)
+        ToggleEntry(txtTiltTC, btnApply, SETTINGS_TILTTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -445,7 +445,7 @@ Partial Public Class frmSettings
         If KeyAscii = 13 Then
             eventArgs.Handled = True
             txtGyroTC.Text = FormatNumber(Math.Round(trkGyroTC.Value / 10, 1), 1, , , TriState.False)
-            ToggleEntry(txtGyroTC, btnApply, 0)
+            ToggleEntry(txtGyroTC, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -464,7 +464,7 @@ Partial Public Class frmSettings
 
     Private Sub trkGyroTC_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkGyroTC.MouseUp
         txtGyroTC.Text = FormatNumber(Math.Round(trkGyroTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtGyroTC, btnApply, 1)
+        ToggleEntry(txtGyroTC, btnApply, SETTINGS_TILTTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -492,7 +492,7 @@ Partial Public Class frmSettings
             ' Writing the slider back from the text round-trips the value. 1.05 * 100 comes
             ' out just above 105 in floating point, and CInt rounds it to exactly 105.
             trkScaleAdjust.Value = CInt(CDbl(txtScaleAdjust.Text) * 100)
-            ToggleEntry(txtScaleAdjust, btnApply, 0)
+            ToggleEntry(txtScaleAdjust, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -534,7 +534,7 @@ Partial Public Class frmSettings
         If KeyAscii = 13 Then
             eventArgs.Handled = True
             txtMagTC.Text = FormatNumber(Math.Round(trkMagTC.Value / 10, 1), 1, , , TriState.False)
-            ToggleEntry(txtMagTC, btnApply, 0)
+            ToggleEntry(txtMagTC, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -553,7 +553,7 @@ Partial Public Class frmSettings
 
     Private Sub trkMagTC_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkMagTC.MouseUp
         txtMagTC.Text = FormatNumber(Math.Round(trkMagTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtMagTC, btnApply, 2)
+        ToggleEntry(txtMagTC, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -576,7 +576,7 @@ Partial Public Class frmSettings
         If KeyAscii = 13 Then
             eventArgs.Handled = True
             txtAlarmTC.Text = FormatNumber(Math.Round(trkAlarmTC.Value / 10, 1), 1, , , TriState.False)
-            ToggleEntry(txtAlarmTC, btnApply, 0)
+            ToggleEntry(txtAlarmTC, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 
@@ -595,7 +595,7 @@ Partial Public Class frmSettings
 
     Private Sub trkAlarmTC_MouseUp(ByVal sender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles trkAlarmTC.MouseUp
         txtAlarmTC.Text = FormatNumber(Math.Round(trkAlarmTC.Value / 10, 1), 1, , , TriState.False)
-        ToggleEntry(txtAlarmTC, btnApply, 2)
+        ToggleEntry(txtAlarmTC, btnApply, SETTINGS_MAGNETICTAB)
     End Sub
 
     '--------------------------------------------------------------------------------
@@ -620,7 +620,7 @@ Partial Public Class frmSettings
             txtAcquireTime.Text = FormatNumber(Math.Round(trkAcquireTime.Value / 10, 1), 1, , , TriState.False)
             ' Same round trip in tenths: Value 37 gives "3.7", and "3.7" * 10 gives 37 again.
             trkAcquireTime.Value = CInt(CDbl(txtAcquireTime.Text) * 10)
-            ToggleEntry(txtAcquireTime, btnApply, 0)
+            ToggleEntry(txtAcquireTime, btnApply, SETTINGS_GENERALTAB)
             ' we're stopping processing here.  We need to tell MS Windows to ignore this keystroke.
             btnApply.PerformClick()
 

@@ -284,7 +284,7 @@ Partial Public Class frmSettings
     ''' parses back.
     ''' </summary>
     Private Sub txtVariation_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtVariation.LostFocus
-        ToggleEntry(txtVariation, btnApply, 0)
+        ToggleEntry(txtVariation, btnApply, SETTINGS_GENERALTAB)
         If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtVariation.Text = FormatNumber(Math.Round(utilCSng(txtVariation.Text), 1), 1, , , vbFalse)
         Else
@@ -297,7 +297,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtVariation, btnApply, 0)
+        ToggleEntry(txtVariation, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
 #End Region
@@ -352,7 +352,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtSample, btnApply, 0)
+        ToggleEntry(txtSample, btnApply, SETTINGS_GENERALTAB)
 
         ' The limits come from the trackbar, scaled by 10. An out-of-range entry is reported and
         ' replaced by Tag before reformatting.
@@ -376,7 +376,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtSample, btnApply, 0)
+        ToggleEntry(txtSample, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
     Private Sub txtResetLevel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResetLevel.Click
@@ -429,7 +429,7 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub txtResetLevel_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtResetLevel.LostFocus
-        ToggleEntry(txtResetLevel, btnApply, 0)
+        ToggleEntry(txtResetLevel, btnApply, SETTINGS_GENERALTAB)
         If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtResetLevel.Text = FormatNumber(Math.Round(utilCSng(txtResetLevel.Text), 1), 1, , , vbFalse)
         Else
@@ -454,7 +454,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtResetLevel, btnApply, 0)
+        ToggleEntry(txtResetLevel, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
     Private Sub txtDiffGain_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiffGain.Click
@@ -511,7 +511,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtDiffGain, btnApply, 0)
+        ToggleEntry(txtDiffGain, btnApply, SETTINGS_GENERALTAB)
 
         ' The trackbar holds ten-thousandths, e.g. 0.5 is 5000. The error message prints the
         ' limits with one decimal only.
@@ -542,7 +542,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtDiffGain, btnApply, 0)
+        ToggleEntry(txtDiffGain, btnApply, SETTINGS_GENERALTAB)
     End Sub
 
 #End Region
@@ -589,7 +589,7 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub txtKnee_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtKnee.LostFocus
-        ToggleEntry(txtKnee, btnApply, 0)
+        ToggleEntry(txtKnee, btnApply, SETTINGS_GENERALTAB)
         If (pubUnits.AnglesX10 And pubUnits.Angles = ANGLES_DEGREES) Then
             txtKnee.Text = FormatNumber(Math.Round(utilCSng(txtKnee.Text), 1), 1, , , vbFalse)
         Else
@@ -602,7 +602,7 @@ Partial Public Class frmSettings
             Exit Sub
         End If
 
-        ToggleEntry(txtKnee, btnApply, 0)
+        ToggleEntry(txtKnee, btnApply, SETTINGS_GENERALTAB)
 
         ' Knee changes restyle ResetLevel and DiffGain while typing. A field showing blue keeps
         ' its colour, and only its tooltip changes.
