@@ -359,7 +359,7 @@ Partial Public Class frmExternal
         InitGraph(grph3DMagZ)
         ' An upper bound of 6 gives seven counters per axis, one for each bar InitGraph draws at X
         ' = 0..6. ReDim without Preserve resets every count to zero.
-        ReDim pubExtMagXCount(6), pubExtMagYCount(6), pubExtMagZCount(6)
+        ReDim pubExtMagXCount(HIDIVISIONS - 1), pubExtMagYCount(HIDIVISIONS - 1), pubExtMagZCount(HIDIVISIONS - 1)
         pubExtSampleIndex = 0
 
     End Sub

@@ -308,9 +308,9 @@ Partial Public Class frmExternal
                             ' 56, 170, 284 and 398, spanning roughly -M to +M in 7 bins. A
                             ' magnitude of 0 makes every edge 0.
                             lMagnitude = (CDbl(Format(lMagnitude / (10 ^ i), "0")) * 10 ^ i)
-                            lTemp = Fix(lMagnitude * 2 / 7)
+                            lTemp = Fix(lMagnitude * 2 / HIDIVISIONS)
                             insertItem = -lMagnitude
-                            For i = 0 To 6
+                            For i = 0 To HIDIVISIONS - 1
                                 insertItem = insertItem + lTemp
                                 pubExtDivisions(i) = CInt(insertItem)
                             Next
@@ -332,7 +332,7 @@ Partial Public Class frmExternal
                         ' The bin is the first edge at or above the value. Values below the first
                         ' edge fall in bin 0.
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagX <= pubExtDivisions(i) Then
                                 Exit For
                             End If
@@ -340,13 +340,13 @@ Partial Public Class frmExternal
                         Next
                         ' Values above the last edge leave the pointer at 7, so they are counted
                         ' in the top bin.
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagXCount(iCurvePtr) = pubExtMagXCount(iCurvePtr) + 1
                         ' The bar curve is removed and rebuilt on each sample, so each pane always
                         ' shows a single bar series.
                         grph3DMagX.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             ' Each bar is that bin's share of all saved vectors, so the bars add
                             ' up to about 1 once every vector is binned. Floating-point division
                             ' by a zero NumVectors gives NaN, not an error.
@@ -358,17 +358,17 @@ Partial Public Class frmExternal
                         grph3DMagX.Refresh()
 
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagY <= pubExtDivisions(i) Then
                                 Exit For
                             End If
                             iCurvePtr = iCurvePtr + 1
                         Next
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagYCount(iCurvePtr) = pubExtMagYCount(iCurvePtr) + 1
                         grph3DMagY.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             list.Add(i, pubExtMagYCount(i) / CDbl(pubMagCal.NumVectors))
                         Next
                         bar1 = grph3DMagY.GraphPane.AddBar("", list, System.Drawing.Color.Blue)
@@ -377,17 +377,17 @@ Partial Public Class frmExternal
                         grph3DMagY.Refresh()
 
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagZ <= pubExtDivisions(i) Then
                                 Exit For
                             End If
                             iCurvePtr = iCurvePtr + 1
                         Next
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagZCount(iCurvePtr) = pubExtMagZCount(iCurvePtr) + 1
                         grph3DMagZ.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             list.Add(i, pubExtMagZCount(i) / CDbl(pubMagCal.NumVectors))
                         Next
                         bar1 = grph3DMagZ.GraphPane.AddBar("", list, System.Drawing.Color.Blue)
@@ -443,17 +443,17 @@ Partial Public Class frmExternal
                         End If
                     Else
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagX <= pubExtDivisions(i) Then
                                 Exit For
                             End If
                             iCurvePtr = iCurvePtr + 1
                         Next
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagXCount(iCurvePtr) = pubExtMagXCount(iCurvePtr) + 1
                         grph3DMagX.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             list.Add(i, pubExtMagXCount(i) / CDbl(pubMagCal.NumVectors))
                         Next
                         ' Binning here uses the edges fixed by the first saved vector, with the
@@ -464,17 +464,17 @@ Partial Public Class frmExternal
                         grph3DMagX.Refresh()
 
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagY <= pubExtDivisions(i) Then
                                 Exit For
                             End If
                             iCurvePtr = iCurvePtr + 1
                         Next
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagYCount(iCurvePtr) = pubExtMagYCount(iCurvePtr) + 1
                         grph3DMagY.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             list.Add(i, pubExtMagYCount(i) / CDbl(pubMagCal.NumVectors))
                         Next
                         bar1 = grph3DMagY.GraphPane.AddBar("", list, System.Drawing.Color.Blue)
@@ -483,17 +483,17 @@ Partial Public Class frmExternal
                         grph3DMagY.Refresh()
 
                         iCurvePtr = 0
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             If pubMagCal.NotifyMagZ <= pubExtDivisions(i) Then
                                 Exit For
                             End If
                             iCurvePtr = iCurvePtr + 1
                         Next
-                        If iCurvePtr >= 7 Then iCurvePtr = 6
+                        If iCurvePtr >= HIDIVISIONS Then iCurvePtr = HIDIVISIONS - 1
                         pubExtMagZCount(iCurvePtr) = pubExtMagZCount(iCurvePtr) + 1
                         grph3DMagZ.GraphPane.CurveList.Clear()
                         list.Clear()
-                        For i = 0 To 6
+                        For i = 0 To HIDIVISIONS - 1
                             list.Add(i, pubExtMagZCount(i) / CDbl(pubMagCal.NumVectors))
                         Next
                         bar1 = grph3DMagZ.GraphPane.AddBar("", list, System.Drawing.Color.Blue)

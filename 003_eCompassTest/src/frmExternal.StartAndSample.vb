@@ -78,15 +78,15 @@ Partial Public Class frmExternal
                         idx = idx + 1
                     End If
                     intReq = intReq + 1
-                Loop While intReq <= 6
-                If idx >= 7 Then idx = 6
+                Loop While intReq <= HIDIVISIONS - 1
+                If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                 ' Only this sample's bin is decremented; the other counts stay as they are.
                 pubExtMagXCount(idx) = pubExtMagXCount(idx) - 1
 
                 Me.grph3DMagX.GraphPane.CurveList.Clear()
                 pointPairList1.Clear()
 
-                For tmp = 0 To 6
+                For tmp = 0 To HIDIVISIONS - 1
                     ' Bars show the fraction of samples in each bin, e.g. 3 of 12 samples gives
                     ' 0.25.
                     pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagXCount(tmp)) / CDbl(pubExtSampleIndex), Double))
@@ -106,13 +106,13 @@ Partial Public Class frmExternal
                         idx = idx + 1
                     End If
                     intReq = intReq + 1
-                Loop While intReq <= 6
-                If idx >= 7 Then idx = 6
+                Loop While intReq <= HIDIVISIONS - 1
+                If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                 pubExtMagYCount(idx) = pubExtMagYCount(idx) - 1
 
                 Me.grph3DMagY.GraphPane.CurveList.Clear()
                 pointPairList1.Clear()
-                For tmp = 0 To 6
+                For tmp = 0 To HIDIVISIONS - 1
                     pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagYCount(tmp)) / CDbl(pubExtSampleIndex), Double))
                 Next
                 c = Me.grph3DMagY.GraphPane.AddBar("", pointPairList1, Color.Blue)
@@ -130,13 +130,13 @@ Partial Public Class frmExternal
                         idx = idx + 1
                     End If
                     intReq = intReq + 1
-                Loop While intReq <= 6
-                If idx >= 7 Then idx = 6
+                Loop While intReq <= HIDIVISIONS - 1
+                If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                 pubExtMagZCount(idx) = pubExtMagZCount(idx) - 1
 
                 Me.grph3DMagZ.GraphPane.CurveList.Clear()
                 pointPairList1.Clear()
-                For tmp = 0 To 6
+                For tmp = 0 To HIDIVISIONS - 1
                     pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagZCount(tmp)) / CDbl(pubExtSampleIndex), Double))
                 Next
                 c = Me.grph3DMagZ.GraphPane.AddBar("", pointPairList1, Color.Blue)
@@ -368,9 +368,9 @@ skip:
                         ' Several samples may go at once, so the bins are rebuilt from zero over
                         ' all remaining samples instead of being decremented. ReDim gives seven
                         ' zeroed counts.
-                        ReDim pubExtMagXCount(6)
-                        ReDim pubExtMagYCount(6)
-                        ReDim pubExtMagZCount(6)
+                        ReDim pubExtMagXCount(HIDIVISIONS - 1)
+                        ReDim pubExtMagYCount(HIDIVISIONS - 1)
+                        ReDim pubExtMagZCount(HIDIVISIONS - 1)
 
                         For tmp1 = 0 To pubExtSampleIndex - 1
                             '3D X graph
@@ -383,8 +383,8 @@ skip:
                                     idx = idx + 1
                                 End If
                                 intReq = intReq + 1
-                            Loop While intReq <= 6
-                            If idx >= 7 Then idx = 6
+                            Loop While intReq <= HIDIVISIONS - 1
+                            If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                             pubExtMagXCount(idx) = pubExtMagXCount(idx) + 1
 
                             '3D Y graph
@@ -397,8 +397,8 @@ skip:
                                     idx = idx + 1
                                 End If
                                 intReq = intReq + 1
-                            Loop While intReq <= 6
-                            If idx >= 7 Then idx = 6
+                            Loop While intReq <= HIDIVISIONS - 1
+                            If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                             pubExtMagYCount(idx) = pubExtMagYCount(idx) + 1
 
                             '3D Z graph
@@ -411,8 +411,8 @@ skip:
                                     idx = idx + 1
                                 End If
                                 intReq = intReq + 1
-                            Loop While intReq <= 6
-                            If idx >= 7 Then idx = 6
+                            Loop While intReq <= HIDIVISIONS - 1
+                            If idx >= HIDIVISIONS Then idx = HIDIVISIONS - 1
                             pubExtMagZCount(idx) = pubExtMagZCount(idx) + 1
                         Next tmp1
 
@@ -426,7 +426,7 @@ skip:
                         Me.grph3DMagX.GraphPane.CurveList.Clear()
                         pointPairList1.Clear()
 
-                        For tmp = 0 To 6
+                        For tmp = 0 To HIDIVISIONS - 1
                             pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagXCount(tmp)) / CDbl(pubExtSampleIndex), Double))
                         Next
                         c = Me.grph3DMagX.GraphPane.AddBar("", pointPairList1, Color.Blue)
@@ -436,7 +436,7 @@ skip:
 
                         Me.grph3DMagY.GraphPane.CurveList.Clear()
                         pointPairList1.Clear()
-                        For tmp = 0 To 6
+                        For tmp = 0 To HIDIVISIONS - 1
                             pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagYCount(tmp)) / CDbl(pubExtSampleIndex), Double))
                         Next
                         c = Me.grph3DMagY.GraphPane.AddBar("", pointPairList1, Color.Blue)
@@ -446,7 +446,7 @@ skip:
 
                         Me.grph3DMagZ.GraphPane.CurveList.Clear()
                         pointPairList1.Clear()
-                        For tmp = 0 To 6
+                        For tmp = 0 To HIDIVISIONS - 1
                             pointPairList1.Add(CType(tmp, Double), CType(CDbl(pubExtMagZCount(tmp)) / CDbl(pubExtSampleIndex), Double))
                         Next
                         c = Me.grph3DMagZ.GraphPane.AddBar("", pointPairList1, Color.Blue)
