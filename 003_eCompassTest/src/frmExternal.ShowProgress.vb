@@ -134,9 +134,9 @@ Partial Public Class frmExternal
                         If pubExternal2D Then
                             ' Finish needs at least 6 samples in 2D or 10 in 3D. Remove needs at
                             ' least one sample to take away.
-                            btnFinish.Enabled = pubExtSampleIndex >= 6
+                            btnFinish.Enabled = pubExtSampleIndex >= MIN2DSAMPLECOUNT
                         Else
-                            btnFinish.Enabled = pubExtSampleIndex >= 10
+                            btnFinish.Enabled = pubExtSampleIndex >= MIN3DSAMPLECOUNT
                         End If
                         btnRemove.Enabled = pubExtSampleIndex > 0
                         btnSample.Focus() 'Make sure it doesn't get stuck on the remove button
@@ -153,9 +153,9 @@ Partial Public Class frmExternal
                     If pubExternalMode = CALEXTERNAL_STEP Then
                         btnSample.Enabled = True
                         If pubExternal2D Then
-                            btnFinish.Enabled = pubExtSampleIndex >= 6
+                            btnFinish.Enabled = pubExtSampleIndex >= MIN2DSAMPLECOUNT
                         Else
-                            btnFinish.Enabled = pubExtSampleIndex >= 10
+                            btnFinish.Enabled = pubExtSampleIndex >= MIN3DSAMPLECOUNT
                         End If
                         btnRemove.Enabled = pubExtSampleIndex > 0
                         btnSample.Focus() 'Make sure it doesn't get stuck on the remove button
@@ -237,9 +237,9 @@ Partial Public Class frmExternal
                     End If
 
                     If pubExternal2D Then
-                        btnFinish.Enabled = pubMagCal.NumVectors >= 6
+                        btnFinish.Enabled = pubMagCal.NumVectors >= MIN2DSAMPLECOUNT
                     Else
-                        btnFinish.Enabled = pubMagCal.NumVectors >= 10
+                        btnFinish.Enabled = pubMagCal.NumVectors >= MIN3DSAMPLECOUNT
                     End If
 
                     If pubExternal2D Then

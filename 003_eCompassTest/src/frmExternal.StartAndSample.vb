@@ -155,10 +155,10 @@ skip:
             If pubExternal2D Then
                 ' Here Finish is enabled at 6 or more samples in 2D and 10 or more in 3D. The same
                 ' limits are applied after a pause.
-                Me.btnFinish.Enabled = (pubExtSampleIndex >= 6)
+                Me.btnFinish.Enabled = (pubExtSampleIndex >= MIN2DSAMPLECOUNT)
 
             Else
-                Me.btnFinish.Enabled = (pubExtSampleIndex >= 10)
+                Me.btnFinish.Enabled = (pubExtSampleIndex >= MIN3DSAMPLECOUNT)
             End If
 
         Else
@@ -457,9 +457,9 @@ skip:
 
 skip:
                     If pubExternal2D Then
-                        Me.btnFinish.Enabled = (pubExtSampleIndex >= 6)
+                        Me.btnFinish.Enabled = (pubExtSampleIndex >= MIN2DSAMPLECOUNT)
                     Else
-                        Me.btnFinish.Enabled = (pubExtSampleIndex >= 10)
+                        Me.btnFinish.Enabled = (pubExtSampleIndex >= MIN3DSAMPLECOUNT)
                     End If
                 End If
 
