@@ -334,7 +334,7 @@ skip:
                     If pubExternal2D Then
                         ' Slots from the new index up to the old index minus one are the dropped
                         ' samples.
-                        For intReq = pubExtSampleIndex To CInt(pubExtSampleIndex + count) - 1
+                        For intReq = pubExtSampleIndex To pubExtSampleIndex + count - 1
                             pubExt2DSamplePoints(intReq).X = 0
                             pubExt2DSamplePoints(intReq).Y = 0
                         Next

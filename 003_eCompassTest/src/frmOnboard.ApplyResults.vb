@@ -194,7 +194,7 @@ Partial Public Class frmOnboard
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error writing OnBoardIs3D", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "", pubUnits.SerialNum, NewGuTime)
                 panGeo.Tag = "3"
-                frmOnBoardIs3D = CBool(MyVal = 1)
+                frmOnBoardIs3D = (MyVal = 1)
             Else
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
             End If
@@ -244,7 +244,7 @@ Partial Public Class frmOnboard
                 Else
                     panGeo.Tag = "2"
                 End If
-                frmOnBoardUseVRef = CBool(MyVal = 1)
+                frmOnBoardUseVRef = (MyVal = 1)
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error clearing OnBoardIs3D", 0)
             Else
                 pubSettingsLog.LogIt("Onboard Geometry", OldValue, "2D", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
@@ -290,7 +290,7 @@ Partial Public Class frmOnboard
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error writing OnBoardIsMultiStep", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Collection", OldValue, "MultiStep", Now, "", pubUnits.SerialNum, NewGuTime)
                 panCol.Tag = "M"
-                frmOnBoardIsMultiStep = CBool(MyVal = 1)
+                frmOnBoardIsMultiStep = (MyVal = 1)
                 ' In MultiStep, txtNumReadings counts readings to average. In the continuous modes
                 ' it counts readings to skip, and the tooltip is switched to match.
                 ToolTip.SetToolTip(txtNumReadings, "Number of readings to average per sample")
@@ -341,7 +341,7 @@ Partial Public Class frmOnboard
                 Else
                     panCol.Tag = "R"
                 End If
-                frmOnBoardIsTimed = CBool(MyVal = 1)
+                frmOnBoardIsTimed = (MyVal = 1)
                 btnSample.Enabled = False
                 btnFinish.Enabled = False
                 ToolTip.SetToolTip(txtNumReadings, "Number of readings to skip between captures")
@@ -416,7 +416,7 @@ Partial Public Class frmOnboard
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardNoCALmsg, "Error writing OnBoardNoCALMsg", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "", pubUnits.SerialNum, NewGuTime)
                 chkProgSampleCompletion.Tag = chkProgSampleCompletion.Checked
-                frmOnBoardNoCALMsg = CBool(MyVal = 1)
+                frmOnBoardNoCALMsg = (MyVal = 1)
                 ' A successful change of the progress setting resets the saved count and hides
                 ' both out-of-range labels, the same as writing offsets does.
                 lblSaved.Text = "0"
@@ -459,7 +459,7 @@ Partial Public Class frmOnboard
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardAutoApply, "Error writing OnBoard AutoApply", MyVal) Then
                 pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "", pubUnits.SerialNum, NewGuTime)
                 chkCompAuto.Tag = chkCompAuto.Checked
-                frmOnBoardAutoApply = CBool(MyVal = 1)
+                frmOnBoardAutoApply = (MyVal = 1)
             Else
                 pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
                 pubSkipClick = True

@@ -168,11 +168,8 @@ Partial Public Class frmOnboard
                     pubSendTiltRef = True
                 End If
                 'stop OnBoard calibration
-                Dim OnBoardArgs As Long
                 ' Writing 0 to PARAM_ID_CAL_GO stops the calibration.
-                OnBoardArgs = 0
-
-                If comWriteParam(eTNT_ID.ID_fGyroCalibrateMode, "Error starting OnBoard calibration", OnBoardArgs) Then
+                If comWriteParam(eTNT_ID.ID_fGyroCalibrateMode, "Error starting OnBoard calibration", 0) Then
                     pubSettingsLog.LogIt("Gyro Calibrate Mode", "Onboard Cal", "Normal", Now, "STOPPED", pubUnits.SerialNum, True)
                     frmOnBoardGyroCalibrateMode = False
                     'set dialog

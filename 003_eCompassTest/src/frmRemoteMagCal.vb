@@ -72,7 +72,7 @@ Public Class frmRemoteMagCal
     ''' </summary>
     Public Sub LocalResultsHandler(ByVal iPort As Short)
 
-        Call ShowResults(CShort(iPort))
+        Call ShowResults(iPort)
 
     End Sub
 
@@ -944,7 +944,7 @@ Public Class frmRemoteMagCal
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", i)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -965,7 +965,7 @@ Public Class frmRemoteMagCal
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", i)
             If pubRes = False Then
                 pubSettingsLog.LogIt("3D Soft Iron", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -1165,7 +1165,7 @@ Finished:
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fDoSoftIron, "Error writing Do Soft Iron", i)
             If pubRes = False Then
                 pubSettingsLog.LogIt("Use Soft Iron Gains", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished
@@ -1182,7 +1182,7 @@ Finished:
             Else
                 OldString = "0"
             End If
-            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", CInt(i))
+            pubRes = comWriteParam(eTNT_ID.ID_fApplySoftIronToCCD, "Error writing 3D Soft Iron", i)
             If pubRes = False Then
                 pubSettingsLog.LogIt("3D Soft Iron", OldString, Trim(CStr(i)), Now(), "FAILED", pubUnits.SerialNum, False)
                 GoTo Finished

@@ -163,7 +163,7 @@ Partial Public Class frmSettings
                 ' Tag becomes the new baseline only on a nonzero result, so after a zero result
                 ' the field still differs from Tag.
                 If pubLongRes <> 0 Then
-                    TheTextBox.Tag = CStr(TheTextBox.Text)
+                    TheTextBox.Tag = TheTextBox.Text
                 Else
                     If SendVal = 15 Then pubLongRes = 15
                 End If
