@@ -252,7 +252,7 @@ Partial Public Class frmSettings
         Const SAMPLES As Integer = 10
         Dim i, n As Integer
         Dim PITCH, ROLL As Single
-        Dim NewE As Boolean = True
+        Dim IsFirst As Boolean = True
         Call mdiMain.SetMessage(False, "")
         Call Focus()
         Me.lblAutoZeroWait.Visible = True
@@ -271,29 +271,29 @@ Partial Public Class frmSettings
             Call mainReportError("Error reading the tilt of the unit", "", REPORT_ERROR)
             Exit Sub
         End If
-        If Me.chkPitch.Checked Then AutoZeroAxis(Me.txtPitch, "Pitch", eTNT_ID.ID_wPitchOffset, PITCH / n, NewE)
-        If Me.chkRoll.Checked Then AutoZeroAxis(Me.txtRoll, "Roll", eTNT_ID.ID_wRollOffset, ROLL / n, NewE)
+        If Me.chkPitch.Checked Then AutoZeroAxis(Me.txtPitch, "Pitch", eTNT_ID.ID_wPitchOffset, PITCH / n, IsFirst)
+        If Me.chkRoll.Checked Then AutoZeroAxis(Me.txtRoll, "Roll", eTNT_ID.ID_wRollOffset, ROLL / n, IsFirst)
         Me.btnApply.Enabled = DirtyAll()
     End Sub
     ' Auto Zero of one axis: the offset moves by the mean tilt measured, is written and goes to the settings log.
-    ' NewE starts a new log entry and is cleared once a line is logged.
-    Private Sub AutoZeroAxis(ByVal txt As TextBox, ByVal Name As String, ByVal ID As eTNT_ID, ByVal Mean As Single, ByRef NewE As Boolean)
-        Dim PrevL, NewT As String
-        PrevL = CStr(txt.Tag)
+    ' IsFirst starts a new log entry and is cleared once a line is logged.
+    Private Sub AutoZeroAxis(ByVal txt As TextBox, ByVal Name As String, ByVal ID As eTNT_ID, ByVal Mean As Single, ByRef IsFirst As Boolean)
+        Dim OldValue, NewValue As String
+        OldValue = CStr(txt.Tag)
         If pubUnits.Angles = ANGLES_DEGREES Then
-            txt.Text = FormatNumber(Math.Round(utilCSng(PrevL) - Mean, 1), 1, , , TriState.False)
+            txt.Text = FormatNumber(Math.Round(utilCSng(OldValue) - Mean, 1), 1, , , TriState.False)
         Else
-            txt.Text = Math.Round(utilCSng(PrevL) - Mean, 0)
+            txt.Text = Math.Round(utilCSng(OldValue) - Mean, 0)
         End If
-        NewT = txt.Text
-        If NewT <> PrevL Then
+        NewValue = txt.Text
+        If NewValue <> OldValue Then
             If ValidateTextBox(txt, Name, -90, 90, ID, "Error writing " & Name & " Offset", 1) = -1 Then
-                pubSettingsLog.LogIt(Name, PrevL, NewT, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt(Name, OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
             Else
-                pubSettingsLog.LogIt(Name, PrevL, NewT, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
-                txt.Text = PrevL
+                pubSettingsLog.LogIt(Name, OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
+                txt.Text = OldValue
             End If
-            NewE = False
+            IsFirst = False
         End If
         txt.ForeColor = Color.Black
     End Sub

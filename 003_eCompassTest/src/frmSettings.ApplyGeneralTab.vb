@@ -14,16 +14,16 @@ Partial Public Class frmSettings
 	''' </summary>
 	Sub ApplyGeneralTab()
 		
-		Dim LastValue As String
-		Dim Reason As String
+		Dim NewValue As String
+		Dim OldValue As String
 		Dim res As Compass.eReqStatus
 		Dim res1 As Compass.eReqStatus
 		Dim res2 As Compass.eReqStatus
-		Dim TempSingle As Boolean
-		Dim TempBool As Boolean
-		Dim TempLong As Boolean
+		Dim OldMillirad As Boolean
+		Dim OldDegrees As Boolean
+		Dim OldMils As Boolean
 		Dim TimeNow As String
-		Dim Changed As Boolean
+		Dim IsFirstEntry As Boolean
 		Dim FirstWrite As Boolean
 		Dim AnglesChanged As Boolean
 		Dim PriorChecked As Boolean
@@ -41,23 +41,22 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            ' Reason carries the old (Tag) value and LastValue the new text. LogIt receives them
-            ' in that order.
-            Reason = txtDeviation.Tag
-            LastValue = txtDeviation.Text
+            ' LogIt receives the old (Tag) value before the new text.
+            OldValue = txtDeviation.Tag
+            NewValue = txtDeviation.Text
             pubLongRes = ValidateTextBox(txtDeviation, "Deviation", -179.9, 179.9, eTNT_ID.ID_wDeviation, "Error writing Deviation", 1)
             ' For ValidateTextBox and comWriteParam, -1 is the success result here. Only then does
             ' Tag take the new value, and any other result restores the text.
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Deviation", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Deviation", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtDeviation.Tag = txtDeviation.Text
             Else
-                pubSettingsLog.LogIt("Deviation", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Deviation", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtDeviation.Text = txtDeviation.Tag
             End If
             txtDeviation.ForeColor = System.Drawing.Color.Black
@@ -71,19 +70,19 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = txtVariation.Tag
-            LastValue = txtVariation.Text
+            OldValue = txtVariation.Tag
+            NewValue = txtVariation.Text
             pubLongRes = ValidateTextBox(txtVariation, "Variation", -179.9, 179.9, eTNT_ID.ID_wVariation, "Error writing Variation", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Variation", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Variation", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtVariation.Tag = txtVariation.Text
             Else
-                pubSettingsLog.LogIt("Variation", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Variation", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtVariation.Text = txtVariation.Tag
             End If
             txtVariation.ForeColor = System.Drawing.Color.Black
@@ -101,22 +100,22 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = chkEnableLED.Tag
-            LastValue = chkEnableLED.Checked
+            OldValue = chkEnableLED.Tag
+            NewValue = chkEnableLED.Checked
             pubLongRes = comWriteParam(eTNT_ID.ID_fLEDEnable, "Error writing Enable LED", ParamValue)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Enable LED", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Enable LED", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 chkEnableLED.Tag = chkEnableLED.Checked
             Else
                 ' pubSkipClick is held True only while Checked is reset in code, and is cleared
                 ' right after the restore.
                 pubSkipClick = True
-                pubSettingsLog.LogIt("Enable LED", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Enable LED", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 ' A blank Tag means no value has been applied yet, so the box falls back to
                 ' unchecked.
                 If chkEnableLED.Tag <> "" Then
@@ -143,20 +142,20 @@ Partial Public Class frmSettings
                 If FirstWrite Then
                     TimeNow = VB.Now
                     FirstWrite = False
-                    Changed = True
+                    IsFirstEntry = True
                 Else
                     TimeNow = ""
-                    Changed = False
+                    IsFirstEntry = False
                 End If
-                Reason = chkVerticalMount.Tag
-                LastValue = chkVerticalMount.Checked
+                OldValue = chkVerticalMount.Tag
+                NewValue = chkVerticalMount.Checked
                 pubLongRes = comWriteParam(eTNT_ID.ID_fVerticalMount, "Error writing Mounted Vertically", ParamValue)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Mounted Vertically", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Mounted Vertically", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     chkVerticalMount.Tag = chkVerticalMount.Checked
                 Else
                     pubSkipClick = True
-                    pubSettingsLog.LogIt("Mounted Vertically", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Mounted Vertically", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     If chkVerticalMount.Tag <> "" Then
                         chkVerticalMount.Checked = chkVerticalMount.Tag
                     Else
@@ -178,20 +177,20 @@ Partial Public Class frmSettings
                 If FirstWrite Then
                     TimeNow = VB.Now
                     FirstWrite = False
-                    Changed = True
+                    IsFirstEntry = True
                 Else
                     TimeNow = ""
-                    Changed = False
+                    IsFirstEntry = False
                 End If
-                Reason = chkHGyroEnabled.Tag
-                LastValue = chkHGyroEnabled.Checked
+                OldValue = chkHGyroEnabled.Tag
+                NewValue = chkHGyroEnabled.Checked
                 pubLongRes = comWriteParam(eTNT_ID.ID_fEnableZ_Gyro, "Error writing Enable Heading Complementary Filter", ParamValue)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Enable H Comp Filter", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Enable H Comp Filter", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     chkHGyroEnabled.Tag = chkHGyroEnabled.Checked
                 Else
                     pubSkipClick = True
-                    pubSettingsLog.LogIt("Enable H Comp Filter", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Enable H Comp Filter", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     If chkHGyroEnabled.Tag <> "" Then
                         chkHGyroEnabled.Checked = chkHGyroEnabled.Tag
                     Else
@@ -207,19 +206,19 @@ Partial Public Class frmSettings
                 If FirstWrite Then
                     TimeNow = VB.Now
                     FirstWrite = False
-                    Changed = True
+                    IsFirstEntry = True
                 Else
                     TimeNow = ""
-                    Changed = False
+                    IsFirstEntry = False
                 End If
-                Reason = txtGyroHTC.Tag
-                LastValue = txtGyroHTC.Text
+                OldValue = txtGyroHTC.Tag
+                NewValue = txtGyroHTC.Text
                 pubLongRes = ValidateTextBox(txtGyroHTC, "Heading Crossover TC", 0, 255, eTNT_ID.ID_cGyroH_TC, "Error writing GyroH Time Constant", 2)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("H Crossover TC", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("H Crossover TC", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     txtGyroHTC.Tag = txtGyroHTC.Text
                 Else
-                    pubSettingsLog.LogIt("H Crossover TC", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("H Crossover TC", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     txtGyroHTC.Text = txtGyroHTC.Tag
                 End If
                 ' The trackbar is set after the success or restore branch, so it matches the text
@@ -236,19 +235,19 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = txtSample.Tag
-            LastValue = txtSample.Text
+            OldValue = txtSample.Tag
+            NewValue = txtSample.Text
             pubLongRes = ValidateTextBox(txtSample, "Sample", 0, 255, eTNT_ID.ID_cStrobeModeCount, "Error writing Sample", 2)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Sample", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Sample", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtSample.Tag = txtSample.Text
             Else
-                pubSettingsLog.LogIt("Sample", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Sample", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtSample.Text = txtSample.Tag
             End If
             ' Same ten-to-one scale as the crossover trackbar: 12 in the box gives 120.
@@ -267,20 +266,20 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = chkSendHTMonWakeup.Tag
-            LastValue = chkSendHTMonWakeup.Checked
+            OldValue = chkSendHTMonWakeup.Tag
+            NewValue = chkSendHTMonWakeup.Checked
             pubLongRes = comWriteParam(eTNT_ID.ID_fSendHTMonWakeUp, "Error writing Send HTM on Wakeup", ParamValue)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Send HTM on Wakeup", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Send HTM on Wakeup", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 chkSendHTMonWakeup.Tag = chkSendHTMonWakeup.Checked
             Else
                 pubSkipClick = True
-                pubSettingsLog.LogIt("Send HTM on Wakeup", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Send HTM on Wakeup", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 ' Unlike the other check boxes, a blank Tag restores this one as checked.
                 If chkSendHTMonWakeup.Tag <> "" Then
                     chkSendHTMonWakeup.Checked = chkSendHTMonWakeup.Tag
@@ -298,19 +297,19 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = txtKnee.Tag
-            LastValue = txtKnee.Text
+            OldValue = txtKnee.Tag
+            NewValue = txtKnee.Text
             pubLongRes = ValidateTextBox(txtKnee, "Knee", 0, 65535, eTNT_ID.ID_wL, "Error writing Difference Knee", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Knee", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Knee", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtKnee.Tag = txtKnee.Text
             Else
-                pubSettingsLog.LogIt("Knee", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Knee", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtKnee.Text = txtKnee.Tag
             End If
             txtKnee.ForeColor = System.Drawing.Color.Black
@@ -336,19 +335,19 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = txtResetLevel.Tag
-            LastValue = txtResetLevel.Text
+            OldValue = txtResetLevel.Tag
+            NewValue = txtResetLevel.Text
             pubLongRes = ValidateTextBox(txtResetLevel, "Reset Level", 0, 65535, eTNT_ID.ID_wSLResetDiff, "Error writing Reset Level", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Reset Level", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Reset Level", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtResetLevel.Tag = txtResetLevel.Text
             Else
-                pubSettingsLog.LogIt("Reset Level", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Reset Level", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtResetLevel.Text = txtResetLevel.Tag
             End If
             ' Knee may have changed earlier in this same call, so greying is decided from the
@@ -368,20 +367,20 @@ Partial Public Class frmSettings
             If FirstWrite Then
                 TimeNow = VB.Now
                 FirstWrite = False
-                Changed = True
+                IsFirstEntry = True
             Else
                 TimeNow = ""
-                Changed = False
+                IsFirstEntry = False
             End If
-            Reason = txtDiffGain.Tag
-            LastValue = txtDiffGain.Text
+            OldValue = txtDiffGain.Tag
+            NewValue = txtDiffGain.Text
             ' Difference Gain accepts up to five decimals. The trackbar below keeps only four.
             pubLongRes = ValidateTextBox(txtDiffGain, "Difference Gain", 0, 655360, eTNT_ID.ID_wS, "Error writing Difference Gain", 5)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Difference Gain", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Difference Gain", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtDiffGain.Tag = txtDiffGain.Text
             Else
-                pubSettingsLog.LogIt("Difference Gain", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                pubSettingsLog.LogIt("Difference Gain", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 ' The restored text is rounded to four decimals, for example a Tag of 0.5 shows as
                 ' 0.5000.
                 txtDiffGain.Text = VB.FormatNumber(Math.Round(utilCSng(txtDiffGain.Tag), 4), 4, , , TriState.False)
@@ -400,19 +399,19 @@ Partial Public Class frmSettings
 
         'now do angles...
         If Trim(optDegrees.Tag) = "" Then
-            TempBool = Not optDegrees.Checked
+            OldDegrees = Not optDegrees.Checked
         Else
-            TempBool = optDegrees.Tag
+            OldDegrees = optDegrees.Tag
         End If
         If Trim(optMils.Tag) = "" Then
-            TempLong = Not optMils.Checked
+            OldMils = Not optMils.Checked
         Else
-            TempLong = optMils.Tag
+            OldMils = optMils.Tag
         End If
         If Trim(optMillirad.Tag) = "" Then
-            TempSingle = Not optMillirad.Checked
+            OldMillirad = Not optMillirad.Checked
         Else
-            TempSingle = optMillirad.Tag
+            OldMillirad = optMillirad.Tag
         End If
         If Trim(opt16Bit.Tag) = "" Then
             PriorChecked = Not opt16Bit.Checked
@@ -427,21 +426,21 @@ Partial Public Class frmSettings
         If FirstWrite Then
             TimeNow = VB.Now
             FirstWrite = False
-            Changed = True
+            IsFirstEntry = True
         Else
             TimeNow = ""
-            Changed = False
+            IsFirstEntry = False
         End If
-        ' Reason is the unit string for the unit the compass is currently recorded as using. Each
+        ' OldValue is the unit string for the unit the compass is currently recorded as using. Each
         ' branch below writes only if the chosen unit's string differs from it, or on a first
         ' apply.
-        Reason = comGetAnglesString(pubUnits.Angles)
+        OldValue = comGetAnglesString(pubUnits.Angles)
         AnglesChanged = False
         ' The unit codes used here are 0 for degrees, 1 for milliradians, 2 for mils and 3 for
         ' 16-bit.
-        If optDegrees.Checked And optDegrees.Checked <> TempBool Then
-            LastValue = comGetAnglesString(0)
-            If (Reason <> LastValue) Or anglesValue Then
+        If optDegrees.Checked And optDegrees.Checked <> OldDegrees Then
+            NewValue = comGetAnglesString(0)
+            If (OldValue <> NewValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
                 res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInMils, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
@@ -451,7 +450,7 @@ Partial Public Class frmSettings
                 ParamValue = 1
                 ' Any non-zero result from comWriteParam counts as success here, not only -1.
                 If comWriteParam(eTNT_ID.ID_fAnglesInDegrees, "Error writing Angles In Degrees value", ParamValue) Then
-                    pubSettingsLog.LogIt("Angles in", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     ' The options form one group, so all four Tags are snapshotted together on
                     ' success and restored together on failure.
                     optDegrees.Tag = optDegrees.Checked
@@ -461,7 +460,7 @@ Partial Public Class frmSettings
                     pubUnits.Angles = ANGLES_DEGREES
                     AnglesChanged = True
                 Else
-                    pubSettingsLog.LogIt("Angles in", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     pubSkipClick = True
                     ' A blank Tag restores that option as unchecked. If every Tag is blank, no
                     ' unit stays selected.
@@ -493,9 +492,9 @@ Partial Public Class frmSettings
                 If ParamValue = 15 Then GoTo exitApply
             End If
         End If
-        If optMils.Checked And optMils.Checked <> TempLong Then
-            LastValue = comGetAnglesString(2)
-            If (Reason <> LastValue) Or anglesValue Then
+        If optMils.Checked And optMils.Checked <> OldMils Then
+            NewValue = comGetAnglesString(2)
+            If (OldValue <> NewValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
                 res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
@@ -504,7 +503,7 @@ Partial Public Class frmSettings
                 '**************Check Angles in Mils********************************************************
                 ParamValue = 1
                 If comWriteParam(eTNT_ID.ID_fAnglesInMils, "Error writing Angles In Mils value", ParamValue) Then
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     optDegrees.Tag = optDegrees.Checked
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
@@ -512,7 +511,7 @@ Partial Public Class frmSettings
                     pubUnits.Angles = ANGLES_MILS
                     AnglesChanged = True
                 Else
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     pubSkipClick = True
                     If optDegrees.Tag <> "" Then
                         optDegrees.Checked = optDegrees.Tag
@@ -540,9 +539,9 @@ Partial Public Class frmSettings
                 If ParamValue = 15 Then GoTo exitApply
             End If
         End If
-        If optMillirad.Checked And optMillirad.Checked <> TempSingle Then
-            LastValue = comGetAnglesString(1)
-            If (Reason <> LastValue) Or anglesValue Then
+        If optMillirad.Checked And optMillirad.Checked <> OldMillirad Then
+            NewValue = comGetAnglesString(1)
+            If (OldValue <> NewValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
                 res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
@@ -551,7 +550,7 @@ Partial Public Class frmSettings
                 '**************Check Angles in Millirad********************************************************
                 ParamValue = 1
                 If comWriteParam(eTNT_ID.ID_fAnglesInMilliRad, "Error writing Angles In Millirad value", ParamValue) Then
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     optDegrees.Tag = optDegrees.Checked
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked
@@ -559,7 +558,7 @@ Partial Public Class frmSettings
                     pubUnits.Angles = ANGLES_MILLIRAD
                     AnglesChanged = True
                 Else
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     pubSkipClick = True
                     If optDegrees.Tag <> "" Then
                         optDegrees.Checked = optDegrees.Tag
@@ -590,8 +589,8 @@ Partial Public Class frmSettings
         ' 16-bit has no flag of its own. It is selected by writing 0 to all three unit flags:
         ' degrees and mils directly, and milliradians through comWriteParam.
         If opt16Bit.Checked And opt16Bit.Checked <> PriorChecked Then
-            LastValue = comGetAnglesString(3)
-            If (Reason <> LastValue) Or anglesValue Then
+            NewValue = comGetAnglesString(3)
+            If (OldValue <> NewValue) Or anglesValue Then
                 'must turn off the other angle units before setting the new angle
                 res = pubCompass.PutCompassParameter(eTNT_ID.ID_fAnglesInDegrees, 0)
                 frmLog.comGetLog(True) 'will update the row and column headings
@@ -608,7 +607,7 @@ Partial Public Class frmSettings
                 ' REQ_IN_PROCESS. Any other combination is logged as success and the new unit is
                 ' kept.
                 If res = eReqStatus.TUNE_WRITE And res1 = eReqStatus.TUNE_WRITE And res2 = eReqStatus.TUNE_WRITE Then
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "FAILED", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     pubSkipClick = True
                     If optDegrees.Tag <> "" Then
                         optDegrees.Checked = optDegrees.Tag
@@ -633,7 +632,7 @@ Partial Public Class frmSettings
                     lblAngles.ForeColor = System.Drawing.Color.Navy
                     pubSkipClick = False
                 Else
-                    pubSettingsLog.LogIt("Angles in ", Reason, LastValue, VB.Now, "", pubUnits.SerialNum, Changed)
+                    pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "", pubUnits.SerialNum, IsFirstEntry)
                     optDegrees.Tag = optDegrees.Checked
                     optMils.Tag = optMils.Checked
                     optMillirad.Tag = optMillirad.Checked

@@ -11,10 +11,10 @@ Partial Public Class frmSettings
 
         'on entry, focus is lost so field data applied
         Dim Index As Integer
-        Dim NewE As Boolean
+        Dim IsFirst As Boolean
         Dim NewX As Long
-        Dim PrevL As String = "", PrevR As String = ""
-        Dim NewL As String
+        Dim OldValue As String = "", NewValue As String = ""
+        Dim SettingName As String
         Dim FirstChange As Boolean
 
         Dim NewUseAccelForTilt As Boolean
@@ -26,30 +26,30 @@ Partial Public Class frmSettings
         mdiMain.SetMessage(False, "")
         Me.Focus()
         FirstChange = True 'only used when logging more than 1 setting (in case of failure and unable to log multiple settings)
-        ' NewE is True only for the first change applied in this call and False for every later
+        ' IsFirst is True only for the first change applied in this call and False for every later
         ' one. The first field that differs, whichever it is, marks the start of a new log entry.
         If txtPitch.Text <> txtPitch.Tag Then
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            ' PrevL and PrevR carry the old and new text into the log entry. They are taken before
-            ' validation, so a failed write still logs the value that was attempted.
-            PrevL = CStr(txtPitch.Tag)
-            PrevR = txtPitch.Text
+            ' OldValue and NewValue are taken before validation, so a failed write still logs the
+            ' value that was attempted.
+            OldValue = CStr(txtPitch.Tag)
+            NewValue = txtPitch.Text
             ' Pitch and roll offsets are accepted only between -90 and 90.
             pubLongRes = ValidateTextBox(txtPitch, "Pitch", -90, 90, Compass.eTNT_ID.ID_wPitchOffset, "Error writing Pitch Offset", 1)
             ' -1 is taken as success. Any other result reverts the text to the Tag and logs
             ' "FAILED".
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Pitch", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Pitch", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtPitch.Tag = txtPitch.Text
             Else
-                pubSettingsLog.LogIt("Pitch", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Pitch", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 txtPitch.Text = CStr(txtPitch.Tag)
             End If
             txtPitch.ForeColor = Color.Black
@@ -64,19 +64,19 @@ Partial Public Class frmSettings
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            PrevL = CStr(txtRoll.Tag)
-            PrevR = txtRoll.Text
+            OldValue = CStr(txtRoll.Tag)
+            NewValue = txtRoll.Text
             pubLongRes = ValidateTextBox(txtRoll, "Roll", -90, 90, Compass.eTNT_ID.ID_wRollOffset, "Error writing Roll Offset", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Roll", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Roll", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtRoll.Tag = txtRoll.Text
             Else
-                pubSettingsLog.LogIt("Roll", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Roll", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 txtRoll.Text = CStr(txtRoll.Tag)
             End If
             txtRoll.ForeColor = Color.Black
@@ -100,35 +100,35 @@ Partial Public Class frmSettings
                     If FirstChange Then
                         Temp = CStr(Now())
                         FirstChange = False
-                        NewE = True
+                        IsFirst = True
                     Else
                         Temp = ""
-                        NewE = False
+                        IsFirst = False
                     End If
                     ' The old choice is logged as "True" for accel, "False" for eTilt, and an
                     ' empty string when neither Tag was set.
                     If NewUseAccelForTilt Then
-                        PrevL = "True"
+                        OldValue = "True"
                     ElseIf NewUseETiltForTilt Then
-                        PrevL = "False"
+                        OldValue = "False"
                     Else
-                        PrevL = ""
+                        OldValue = ""
                     End If
                     ' Before 7.25 a single parameter holds the choice: 0 when eTilt is picked and
                     ' 1 otherwise.
                     If optAVeTilt.Checked Then
                         NewX = 0
-                        PrevR = CStr(False)
+                        NewValue = CStr(False)
                     Else
                         NewX = 1
-                        PrevR = CStr(True)
+                        NewValue = CStr(True)
                     End If
                     If comWriteParam(Compass.eTNT_ID.ID_fUseAccelForTilt, "Error setting " & "UseAccelForTilt", NewX) Then
-                        pubSettingsLog.LogIt("Accel for Tilt", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, True)
+                        pubSettingsLog.LogIt("Accel for Tilt", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, True)
                         optAVAccel.Tag = optAVAccel.Checked
                         optAVeTilt.Tag = optAVeTilt.Checked
                     Else
-                        pubSettingsLog.LogIt("Accel for Tilt", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
+                        pubSettingsLog.LogIt("Accel for Tilt", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
                         ' pubSkipClick is held True only while Checked is reset from the Tags, and
                         ' it is cleared straight after. An empty Tag resets the box to unchecked.
                         pubSkipClick = True
@@ -157,28 +157,28 @@ Partial Public Class frmSettings
                     If FirstChange Then
                         Temp = CStr(Now())
                         FirstChange = False
-                        NewE = True
+                        IsFirst = True
                     Else
                         Temp = ""
-                        NewE = False
+                        IsFirst = False
                     End If
                     ' Here the old and new choices are logged by sensor name. An empty Tag on all
                     ' three boxes logs an empty old value.
                     If NewUseAccelForTilt Then
-                        PrevL = "Accel"
+                        OldValue = "Accel"
                     ElseIf NewUseETiltForTilt Then
-                        PrevL = "eTilt"
+                        OldValue = "eTilt"
                     ElseIf NewTiltSensor Then
-                        PrevL = "Both"
+                        OldValue = "Both"
                     Else
-                        PrevL = ""
+                        OldValue = ""
                     End If
                     If optAVAccel.Checked Then
-                        PrevR = "Accel"
+                        NewValue = "Accel"
                     ElseIf optAVeTilt.Checked Then
-                        PrevR = "eTilt"
+                        NewValue = "eTilt"
                     ElseIf optAVBoth.Checked Then
-                        PrevR = "Both"
+                        NewValue = "Both"
                     End If
                     ' From 7.25 the sensor choice is split over two parameters. Here eTilt gets 1
                     ' when eTilt or Both is picked; the write below gives accel 1 when Accel or
@@ -192,12 +192,12 @@ Partial Public Class frmSettings
                     ' A failed write logs "FAILED" and restores all three boxes from their Tags
                     ' before the second parameter is written.
                     If comWriteParam(Compass.eTNT_ID.ID_fUseBubbleForTilt, "Error setting " & "UseeTiltForTilt", NewX) Then
-                        pubSettingsLog.LogIt("Tilt Sensor", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, True)
+                        pubSettingsLog.LogIt("Tilt Sensor", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, True)
                         optAVAccel.Tag = optAVAccel.Checked
                         optAVeTilt.Tag = optAVeTilt.Checked
                         optAVBoth.Tag = optAVBoth.Checked
                     Else
-                        pubSettingsLog.LogIt("Tilt Sensor", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
+                        pubSettingsLog.LogIt("Tilt Sensor", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
                         pubSkipClick = True
                         If optAVAccel.Tag <> "" Then optAVAccel.Checked = optAVAccel.Tag Else optAVAccel.Checked = False
                         If optAVeTilt.Tag <> "" Then optAVeTilt.Checked = optAVeTilt.Tag Else optAVeTilt.Checked = False
@@ -218,7 +218,7 @@ Partial Public Class frmSettings
                         optAVeTilt.Tag = optAVeTilt.Checked
                         optAVBoth.Tag = optAVBoth.Checked
                     Else
-                        pubSettingsLog.LogIt("TiltSensor", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
+                        pubSettingsLog.LogIt("TiltSensor", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, True)
                         pubSkipClick = True
                         If optAVAccel.Tag <> "" Then optAVAccel.Checked = optAVAccel.Tag Else optAVAccel.Checked = False
                         If optAVeTilt.Tag <> "" Then optAVeTilt.Checked = optAVeTilt.Tag Else optAVeTilt.Checked = False
@@ -245,13 +245,13 @@ Partial Public Class frmSettings
                         If FirstChange Then
                             Temp = CStr(Now())
                             FirstChange = False
-                            NewE = True
+                            IsFirst = True
                         Else
                             Temp = ""
-                            NewE = False
+                            IsFirst = False
                         End If
-                        PrevL = CStr(chkEnableTiltAlarms.Tag)
-                        PrevR = CStr(chkEnableTiltAlarms.Checked)
+                        OldValue = CStr(chkEnableTiltAlarms.Tag)
+                        NewValue = CStr(chkEnableTiltAlarms.Checked)
                         ' SendTiltRef is forced to 1 only around the alarm enable write. It is put
                         ' back to frmOriginalSendTiltRef below whether or not that write
                         ' succeeded. When the original is already 1, neither write is sent.
@@ -260,11 +260,11 @@ Partial Public Class frmSettings
                         End If
                         pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableTiltAlarms, "Error writing " & "Enable Tilt Alarms", NewX)
                         If pubLongRes = -1 Then
-                            pubSettingsLog.LogIt("Enable Tilt Alarms", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                            pubSettingsLog.LogIt("Enable Tilt Alarms", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                             chkEnableTiltAlarms.Tag = chkEnableTiltAlarms.Checked
                         Else
                             pubSkipClick = True
-                            pubSettingsLog.LogIt("Enable Tilt Alarms", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                            pubSettingsLog.LogIt("Enable Tilt Alarms", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                             If chkEnableTiltAlarms.Tag <> "" Then chkEnableTiltAlarms.Checked = chkEnableTiltAlarms.Tag Else chkEnableTiltAlarms.Checked = False
                             pubSkipClick = False
                         End If
@@ -291,20 +291,20 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(chkPRGyrosEnabled.Tag)
-                PrevR = CStr(chkPRGyrosEnabled.Checked)
+                OldValue = CStr(chkPRGyrosEnabled.Tag)
+                NewValue = CStr(chkPRGyrosEnabled.Checked)
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnablePR_Gyros, "Error writing " & "Enable Pitch & Roll Complementary Filters", NewX)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Enable P&R Comp Filters", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable P&R Comp Filters", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     chkPRGyrosEnabled.Tag = chkPRGyrosEnabled.Checked
                 Else
                     pubSkipClick = True
-                    pubSettingsLog.LogIt("Enable P&R Comp Filters", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable P&R Comp Filters", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     If chkPRGyrosEnabled.Tag <> "" Then chkPRGyrosEnabled.Checked = chkPRGyrosEnabled.Tag Else chkPRGyrosEnabled.Checked = False
                     pubSkipClick = False
                 End If
@@ -318,24 +318,24 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(txtGyroTC.Tag)
-                PrevR = txtGyroTC.Text
+                OldValue = CStr(txtGyroTC.Tag)
+                NewValue = txtGyroTC.Text
                 ' The label text minus its last character names the setting in both the prompt and
                 ' the log. An empty label gives a length of -1, and Strings.Left throws on that.
-                NewL = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
+                SettingName = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
                 ' On AV units this box writes CPO_tntGyroYTimeConst. On gyro units the same box
                 ' writes CPO_tntGyroTC.
-                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.ID_cGyro_TC, "Error writing " & NewL, 2)
+                pubLongRes = ValidateTextBox(txtGyroTC, SettingName, 0, 255, Compass.eTNT_ID.ID_cGyro_TC, "Error writing " & SettingName, 2)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt(SettingName, OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     txtGyroTC.Tag = txtGyroTC.Text
                 Else
-                    pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt(SettingName, OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     txtGyroTC.Text = CStr(txtGyroTC.Tag)
                 End If
                 ' The trackbar holds ten times the entered value, so 2.5 shows as 25. The text
@@ -353,19 +353,19 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(txtGyroPTC.Tag)
-                PrevR = txtGyroPTC.Text
+                OldValue = CStr(txtGyroPTC.Tag)
+                NewValue = txtGyroPTC.Text
                 pubLongRes = ValidateTextBox(txtGyroPTC, "Pitch Crossover TC", 0, 255, Compass.eTNT_ID.ID_cGyroP_TC, "Error writing GyroP Time Constant", 2)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Pitch Crossover TC", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Pitch Crossover TC", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     txtGyroPTC.Tag = txtGyroPTC.Text
                 Else
-                    pubSettingsLog.LogIt("Pitch Crossover TC", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Pitch Crossover TC", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     txtGyroPTC.Text = CStr(txtGyroPTC.Tag)
                 End If
                 trkGyroPTC.Value = CDbl(txtGyroPTC.Text) * 10
@@ -379,19 +379,19 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(txtGyroRTC.Tag)
-                PrevR = txtGyroRTC.Text
+                OldValue = CStr(txtGyroRTC.Tag)
+                NewValue = txtGyroRTC.Text
                 pubLongRes = ValidateTextBox(txtGyroRTC, "Roll Crossover TC", 0, 255, Compass.eTNT_ID.ID_cGyroR_TC, "Error writing GyroR Time Constant", 2)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Roll Crossover TC", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Roll Crossover TC", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     txtGyroRTC.Tag = txtGyroRTC.Text
                 Else
-                    pubSettingsLog.LogIt("Roll Crossover TC", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Roll Crossover TC", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     txtGyroRTC.Text = CStr(txtGyroRTC.Tag)
                 End If
                 trkGyroRTC.Value = CDbl(txtGyroRTC.Text) * 10
@@ -412,19 +412,19 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(chkEnableGyros.Tag)
-                PrevR = CStr(chkEnableGyros.Checked)
+                OldValue = CStr(chkEnableGyros.Tag)
+                NewValue = CStr(chkEnableGyros.Checked)
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fEnableGyros, "Error writing Enable Gyros", NewX)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Enable Gyros", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable Gyros", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     chkEnableGyros.Tag = chkEnableGyros.Checked
                 Else
-                    pubSettingsLog.LogIt("Enable Gyros", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable Gyros", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     pubSkipClick = True
                     If chkEnableGyros.Tag <> "" Then chkEnableGyros.Checked = chkEnableGyros.Tag Else chkEnableGyros.Checked = False
                     pubSkipClick = False
@@ -439,20 +439,20 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(txtGyroTC.Tag)
-                PrevR = txtGyroTC.Text
-                NewL = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
-                pubLongRes = ValidateTextBox(txtGyroTC, NewL, 0, 255, Compass.eTNT_ID.ID_cGyroTC, "Error writing " & NewL, 2)
+                OldValue = CStr(txtGyroTC.Tag)
+                NewValue = txtGyroTC.Text
+                SettingName = Strings.Left(lblGyroTC.Text, lblGyroTC.Text.Length - 1)
+                pubLongRes = ValidateTextBox(txtGyroTC, SettingName, 0, 255, Compass.eTNT_ID.ID_cGyroTC, "Error writing " & SettingName, 2)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt(SettingName, OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     txtGyroTC.Tag = txtGyroTC.Text
                 Else
-                    pubSettingsLog.LogIt(NewL, PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt(SettingName, OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     txtGyroTC.Text = CStr(txtGyroTC.Tag)
                 End If
                 trkGyroTC.Value = CDbl(txtGyroTC.Text) * 10
@@ -473,19 +473,19 @@ Partial Public Class frmSettings
                 If FirstChange Then
                     Temp = CStr(Now())
                     FirstChange = False
-                    NewE = True
+                    IsFirst = True
                 Else
                     Temp = ""
-                    NewE = False
+                    IsFirst = False
                 End If
-                PrevL = CStr(chkRateLimiting.Tag)
-                PrevR = CStr(chkRateLimiting.Checked)
+                OldValue = CStr(chkRateLimiting.Tag)
+                NewValue = CStr(chkRateLimiting.Checked)
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fRateLimitTilt, "Error writing Enable Rate Limiting", NewX)
                 If pubLongRes = -1 Then
-                    pubSettingsLog.LogIt("Enable Rate Limiting", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable Rate Limiting", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                     chkRateLimiting.Tag = chkRateLimiting.Checked
                 Else
-                    pubSettingsLog.LogIt("Enable Rate Limiting", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                    pubSettingsLog.LogIt("Enable Rate Limiting", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                     pubSkipClick = True
                     If chkRateLimiting.Tag <> "" Then chkRateLimiting.Checked = chkRateLimiting.Tag Else chkRateLimiting.Checked = False
                     pubSkipClick = False
@@ -501,20 +501,20 @@ Partial Public Class frmSettings
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            PrevL = CStr(txtTiltTC.Tag)
-            PrevR = txtTiltTC.Text
+            OldValue = CStr(txtTiltTC.Tag)
+            NewValue = txtTiltTC.Text
             ' The time constants are accepted between 0 and 255.
             pubLongRes = ValidateTextBox(txtTiltTC, "Tilt Time Constant", 0, 255, Compass.eTNT_ID.ID_cTiltTC, "Error writing Tilt Time Constant", 2)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Tilt Time Constant", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Tilt Time Constant", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtTiltTC.Tag = txtTiltTC.Text
             Else
-                pubSettingsLog.LogIt("Tilt Time Constant", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Tilt Time Constant", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 txtTiltTC.Text = CStr(txtTiltTC.Tag)
             End If
             trkTiltTC.Value = utilCSng(txtTiltTC.Text) * 10
@@ -528,21 +528,21 @@ Partial Public Class frmSettings
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            PrevL = CStr(txtAlarm.Tag)
-            PrevR = txtAlarm.Text
+            OldValue = CStr(txtAlarm.Tag)
+            NewValue = txtAlarm.Text
             ' The alarm and warning thresholds are each checked only against 0 to 179.9, not
             ' against each other.
             pubLongRes = ValidateTextBox(txtAlarm, "Alarm", 0, 179.9, Compass.eTNT_ID.ID_wTiltMax, "Error writing Tilt Alarm", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Alarm", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Alarm", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtAlarm.Tag = txtAlarm.Text
             Else
-                pubSettingsLog.LogIt("Alarm", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Alarm", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 txtAlarm.Text = CStr(txtAlarm.Tag)
             End If
             txtAlarm.ForeColor = Color.Black
@@ -555,19 +555,19 @@ Partial Public Class frmSettings
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            PrevL = CStr(txtWarn.Tag)
-            PrevR = txtWarn.Text
+            OldValue = CStr(txtWarn.Tag)
+            NewValue = txtWarn.Text
             pubLongRes = ValidateTextBox(txtWarn, "Warn", 0, 179.9, Compass.eTNT_ID.ID_wTiltHigh, "Error writing Tilt Warning", 1)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Warn", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Warn", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtWarn.Tag = txtWarn.Text
             Else
-                pubSettingsLog.LogIt("Warn", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Warn", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 txtWarn.Text = CStr(txtWarn.Tag)
             End If
             txtWarn.ForeColor = Color.Black
@@ -580,20 +580,20 @@ Partial Public Class frmSettings
             If FirstChange Then
                 Temp = CStr(Now())
                 FirstChange = False
-                NewE = True
+                IsFirst = True
             Else
                 Temp = ""
-                NewE = False
+                IsFirst = False
             End If
-            PrevL = CStr(txtScaleAdjust.Tag)
-            PrevR = txtScaleAdjust.Text
+            OldValue = CStr(txtScaleAdjust.Tag)
+            NewValue = txtScaleAdjust.Text
             ' Scale Adjust is accepted only between 15073 and 17695.
             pubLongRes = ValidateTextBox(txtScaleAdjust, "Scale Adjust", 15073, 17695, Compass.eTNT_ID.ID_wShakeMult, "Error writing Scale Adjust", 3)
             If pubLongRes = -1 Then
-                pubSettingsLog.LogIt("Scale Adjust", PrevL, PrevR, CStr(Now()), "", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Scale Adjust", OldValue, NewValue, CStr(Now()), "", pubUnits.SerialNum, IsFirst)
                 txtScaleAdjust.Tag = txtScaleAdjust.Text
             Else
-                pubSettingsLog.LogIt("Scale Adjust", PrevL, PrevR, CStr(Now()), "FAILED", pubUnits.SerialNum, NewE)
+                pubSettingsLog.LogIt("Scale Adjust", OldValue, NewValue, CStr(Now()), "FAILED", pubUnits.SerialNum, IsFirst)
                 ' After a failed write the old value is shown rounded to three decimals with no
                 ' digit grouping. A Tag of 16000.5 becomes "16000.500".
                 txtScaleAdjust.Text = FormatNumber(Math.Round(utilCSng(CStr(txtScaleAdjust.Tag)), 3), 3, , , False)

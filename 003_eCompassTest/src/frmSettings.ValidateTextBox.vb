@@ -180,23 +180,23 @@ Partial Public Class frmSettings
     ''' </summary>
     Public Sub GetCombos()
         Dim i As Integer
-        Dim ScanLimit As Integer
-        Dim Scan2 As Integer
+        Dim HeldBackCount As Integer
+        Dim LastBaudIndex As Integer
 
-        ScanLimit = 0
-        Scan2 = UBound(pubBaudRates)
+        HeldBackCount = 0
+        LastBaudIndex = UBound(pubBaudRates)
 
-        ' When the last baud entry is 115200 it is held back. Example: with 6 entries, Scan2 = 5
-        ' and ScanLimit = 1, so the loop covers 0..3, index 4 is added only below, and index 5 is
-        ' never listed.
-        If Scan2 >= 0 Then
-            If pubBaudRates(Scan2).Rate = 115200 Then
-                ScanLimit = 1
+        ' When the last baud entry is 115200 it is held back. Example: with 6 entries,
+        ' LastBaudIndex = 5 and HeldBackCount = 1, so the loop covers 0..3, index 4 is added only
+        ' below, and index 5 is never listed.
+        If LastBaudIndex >= 0 Then
+            If pubBaudRates(LastBaudIndex).Rate = 115200 Then
+                HeldBackCount = 1
             End If
         End If
 
         ' The loop always stops before the top usable entry, which is handled separately below.
-        For i = 0 To Scan2 - 1 - ScanLimit
+        For i = 0 To LastBaudIndex - 1 - HeldBackCount
             If pubUnits.Rev >= pubBaudRates(i).MinRev Then
                 cboBaudRJ12.Items.Add(pubBaudRates(i).Rate)
                 cboBaudJ2.Items.Add(pubBaudRates(i).Rate)
@@ -205,8 +205,8 @@ Partial Public Class frmSettings
 
         ' The top usable rate appears only for gyro or AV units, and its MinRev is not checked.
         If pubUnits.IsGyro Or pubUnits.IsAV Then
-            cboBaudRJ12.Items.Add(pubBaudRates(Scan2 - ScanLimit).Rate)
-            cboBaudJ2.Items.Add(pubBaudRates(Scan2 - ScanLimit).Rate)
+            cboBaudRJ12.Items.Add(pubBaudRates(LastBaudIndex - HeldBackCount).Rate)
+            cboBaudJ2.Items.Add(pubBaudRates(LastBaudIndex - HeldBackCount).Rate)
         End If
 
         For i = 0 To UBound(pubUpdateRates)
