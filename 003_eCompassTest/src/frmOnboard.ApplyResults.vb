@@ -154,24 +154,24 @@ Partial Public Class frmOnboard
         Dim MyVal As Long
         mdiMain.SetMessage(False, "")
         Me.Focus()
-        Dim DoCrLf As Boolean
-        Dim NewGuTime As Boolean
+        Dim IsFirst As Boolean
+        Dim IsFirstEntry As Boolean
         Dim NewValue As String
         Dim OldValue As String
         Dim ThisGuTime As String
 
-        ' DoCrLf lets only the first section that writes pass NewGuTime = True to LogIt. Later
+        ' IsFirst lets only the first section that writes pass IsFirstEntry = True to LogIt. Later
         ' sections in the same Apply pass False, so one Apply's changes are logged together.
-        DoCrLf = True
+        IsFirst = True
 
         If (optGeo3D.Checked And panGeo.Tag <> "3") Then
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
             'OnBoard GeoID True Settings
             OldValue = ""
@@ -192,11 +192,11 @@ Partial Public Class frmOnboard
             End If
             ' For 3D, only OnBoardIs3D is written; OnBoardUseVRef is left as it is.
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error writing OnBoardIs3D", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "", pubUnits.SerialNum, IsFirstEntry)
                 panGeo.Tag = "3"
                 frmOnBoardIs3D = (MyVal = 1)
             Else
-                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "3D", Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
             End If
             optGeo3D.ForeColor = System.Drawing.Color.Navy
             If MyVal = 15 Then
@@ -207,13 +207,13 @@ Partial Public Class frmOnboard
         End If
 
         If (optGeo2D.Checked And panGeo.Tag <> "2") Or (optGeo2DVRef.Checked And panGeo.Tag <> "2V") Then
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
 
             'OnBoard GeoID False Settings
@@ -237,7 +237,7 @@ Partial Public Class frmOnboard
             ' OnBoardUseVRef is written first (1 for 2D VRef, 0 for 2D). OnBoardIs3D is cleared
             ' only after that write succeeds.
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardUseVref, "Error writing OnBoardUseVRef", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Geometry", OldValue, NewValue, Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Geometry", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsFirstEntry)
                 ' MyVal is 0 or 1, so any nonzero value selects "2V".
                 If MyVal Then
                     panGeo.Tag = "2V"
@@ -247,7 +247,7 @@ Partial Public Class frmOnboard
                 frmOnBoardUseVRef = (MyVal = 1)
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fOnBoardIs3D, "Error clearing OnBoardIs3D", 0)
             Else
-                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "2D", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Geometry", OldValue, "2D", Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
             End If
             optGeo2DVRef.ForeColor = System.Drawing.Color.Navy
             optGeo2D.ForeColor = System.Drawing.Color.Navy
@@ -263,13 +263,13 @@ Partial Public Class frmOnboard
         ' or "R").
         If optColMultiStep.Checked And panCol.Tag <> "M" Then
             ''OnBoard mode True Settings
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
 
             OldValue = ""
@@ -288,14 +288,14 @@ Partial Public Class frmOnboard
             End If
 
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error writing OnBoardIsMultiStep", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Collection", OldValue, "MultiStep", Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Collection", OldValue, "MultiStep", Now, "", pubUnits.SerialNum, IsFirstEntry)
                 panCol.Tag = "M"
                 frmOnBoardIsMultiStep = (MyVal = 1)
                 ' In MultiStep, txtNumReadings counts readings to average. In the continuous modes
                 ' it counts readings to skip, and the tooltip is switched to match.
                 ToolTip.SetToolTip(txtNumReadings, "Number of readings to average per sample")
             Else
-                pubSettingsLog.LogIt("Onboard Collection", "MultiStep", OldValue, Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Collection", "MultiStep", OldValue, Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
             End If
             optColMultiStep.ForeColor = System.Drawing.Color.Navy
             If MyVal = 15 Then
@@ -307,13 +307,13 @@ Partial Public Class frmOnboard
 
         If (optColContinuousTime.Checked And panCol.Tag <> "T") Or (optColContinuousAngle.Checked And panCol.Tag <> "R") Then
             ''OnBoard mode False Settings
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
             OldValue = ""
             Select Case panCol.Tag
@@ -335,7 +335,7 @@ Partial Public Class frmOnboard
             ' OnBoardIsT takes 1 for Time and 0 for Angle. OnBoardIsMS is cleared only after this
             ' write succeeds.
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsTimed, "Error writing OnBoardIsTimed", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Collection", OldValue, NewValue, Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Collection", OldValue, NewValue, Now, "", pubUnits.SerialNum, IsFirstEntry)
                 If MyVal Then
                     panCol.Tag = "T"
                 Else
@@ -347,7 +347,7 @@ Partial Public Class frmOnboard
                 ToolTip.SetToolTip(txtNumReadings, "Number of readings to skip between captures")
                 pubLongRes = comWriteParam(Compass.eTNT_ID.ID_fOnBoardIsMultiStep, "Error clearing OnBoardIsMultiStep", 0)
             Else
-                pubSettingsLog.LogIt("Onboard Collection", NewValue, OldValue, Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Collection", NewValue, OldValue, Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
             End If
             optColContinuousTime.ForeColor = System.Drawing.Color.Navy
             optColContinuousAngle.ForeColor = System.Drawing.Color.Navy
@@ -362,13 +362,13 @@ Partial Public Class frmOnboard
         ' The sample count is written only while the box is enabled and differs from its Tag.
         ' Allowed range is 0 to 255.
         If txtNumReadings.Enabled And txtNumReadings.Text <> txtNumReadings.Tag Then ' Number of Readings for Averaging or Skipping
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
 
             OldValue = txtNumReadings.Tag
@@ -379,11 +379,11 @@ Partial Public Class frmOnboard
             If pubLongRes = -1 Then
                 ' frmOnBoardSampleCount still holds the previous count here, so the log gets the
                 ' old value. It is updated only after logging.
-                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtNumReadings.Tag = txtNumReadings.Text
                 frmOnBoardSampleCount = CInt(txtNumReadings.Text)
             Else
-                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtNumReadings.Text = txtNumReadings.Tag
             End If
             txtNumReadings.ForeColor = System.Drawing.Color.Black
@@ -403,18 +403,18 @@ Partial Public Class frmOnboard
             Else
                 MyVal = 1
             End If
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
             OldValue = chkProgSampleCompletion.Tag
             NewValue = chkProgSampleCompletion.Checked
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardNoCALmsg, "Error writing OnBoardNoCALMsg", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "", pubUnits.SerialNum, IsFirstEntry)
                 chkProgSampleCompletion.Tag = chkProgSampleCompletion.Checked
                 frmOnBoardNoCALMsg = (MyVal = 1)
                 ' A successful change of the progress setting resets the saved count and hides
@@ -423,7 +423,7 @@ Partial Public Class frmOnboard
                 lblMagOutOfRange.Visible = False
                 lblTiltOutOfRange.Visible = False
             Else
-                pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Progress", OldValue, "Sample & Completion", Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 ' pubSkipClick is held True only while the box is reset to its last written state,
                 ' or to unchecked when no state was recorded.
                 pubSkipClick = True
@@ -446,22 +446,22 @@ Partial Public Class frmOnboard
             Else
                 MyVal = 0
             End If
-            If DoCrLf Then
+            If IsFirst Then
                 ThisGuTime = Now
-                DoCrLf = False
-                NewGuTime = True
+                IsFirst = False
+                IsFirstEntry = True
             Else
                 ThisGuTime = ""
-                NewGuTime = False
+                IsFirstEntry = False
             End If
             OldValue = chkCompAuto.Tag
             NewValue = chkCompAuto.Checked
             If comWriteParam(Compass.eTNT_ID.ID_fOnBoardAutoApply, "Error writing OnBoard AutoApply", MyVal) Then
-                pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "", pubUnits.SerialNum, IsFirstEntry)
                 chkCompAuto.Tag = chkCompAuto.Checked
                 frmOnBoardAutoApply = (MyVal = 1)
             Else
-                pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "FAILED", pubUnits.SerialNum, NewGuTime)
+                pubSettingsLog.LogIt("Onboard Auto Apply", OldValue, "True", Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 pubSkipClick = True
                 If chkCompAuto.Tag <> "" Then
                     chkCompAuto.Checked = chkCompAuto.Tag
