@@ -604,8 +604,8 @@ Partial Public Class frmSettings
                 ' res2 is whatever ParamValue holds after the write, read as an eReqStatus.
                 res2 = CType(ParamValue, eReqStatus)
                 ' The 16-bit choice counts as failed only when all three results are
-                ' REQ_IN_PROCESS. Any other combination is logged as success and the new unit is
-                ' kept.
+                ' eReqStatus.TUNE_WRITE. Any other combination is logged as success and the new
+                ' unit is kept.
                 If res = eReqStatus.TUNE_WRITE And res1 = eReqStatus.TUNE_WRITE And res2 = eReqStatus.TUNE_WRITE Then
                     pubSettingsLog.LogIt("Angles in ", OldValue, NewValue, VB.Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                     pubSkipClick = True

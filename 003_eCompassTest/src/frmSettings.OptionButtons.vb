@@ -738,7 +738,7 @@ Partial Public Class frmSettings
 	End Sub
 	
 	''' <summary>
-	''' Does nothing unless formSettings is set in pubForms, so it is safe to call while this form
+	''' Does nothing unless FORM_SETTINGS is set in pubForms, so it is safe to call while this form
 	''' is closed.
 	''' </summary>
 	Public Sub EnableDisableRecordEntries()

@@ -74,12 +74,12 @@ Partial Public Class frmSettings
                     Case VALIDATE_SECONDS
                         ' For this code and the ones below, the limits are compared unscaled, so
                         ' callers pass them in device units. Example: 1.0 here gives 13.75, and
-                        ' for VAL_AMPS 1.0 gives 27.5.
+                        ' for VALIDATE_SECONDSFASTCOMPASS 1.0 gives 27.5.
                         SendVal = utilCSng(TheTextBox.Text / 0.07272727272727272)
                     Case VALIDATE_SECONDSFASTCOMPASS
                         SendVal = utilCSng(TheTextBox.Text / 0.03636363636363636)
                     Case VALIDATE_SCALEADJUST
-                        ' Example: 1.5 gives 24576, and for VAL_CELSIUS 25 gives 16383.75.
+                        ' Example: 1.5 gives 24576, and for VALIDATE_ALARMLIMIT 25 gives 16383.75.
                         SendVal = utilCSng(TheTextBox.Text * 16384.0)
                     Case VALIDATE_ALARMLIMIT
                         SendVal = utilCSng(TheTextBox.Text * 655.35)
@@ -157,7 +157,8 @@ Partial Public Class frmSettings
             ' -1 means the value passed the check but was not written.
             pubLongRes = -1
 
-            ' Only IDs at or above FIRST_CMD with a non-empty ErrorStr are written to the device.
+            ' Only IDs at or above eTNT_ID.ID_fDoSoftIron with a non-empty ErrorStr are written to
+            ' the device.
             If TntID >= eTNT_ID.ID_fDoSoftIron AndAlso ErrorStr <> "" Then
                 pubLongRes = CLng(comWriteParam(TntID, ErrorStr, CLng(SendVal)))
                 ' Tag becomes the new baseline only on a nonzero result, so after a zero result
