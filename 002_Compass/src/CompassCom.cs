@@ -1825,9 +1825,10 @@ namespace Compass
             }
             else
             {
-                // With a calibration already running, the state is read through NmeaObj.CalObj, or
-                // through CalibObj when no port object exists (file modes).
-                cs = (NmeaObj != null) ? NmeaObj.CalObj.CalibrateState : CalibObj.CalibrateState;
+                // With a calibration already running, its state is read from CalibObj, which is also the
+                // object NmeaObj.CalObj points at while live data reaches it. File modes never attach,
+                // and may run with no port object at all.
+                cs = CalibObj.CalibrateState;
             }
             return cs;
         }
