@@ -60,14 +60,14 @@ Public Class clsDataFile
         If Not Valid Or Trim(Message) = "" Then Exit Sub
 
         If Right(Message, 1) = vbLf Then
-            If Mid(Message, Len(Message) - 1) = vbCr Then ' Line feed pairs with a carriage return.
-                ShortMessage = Left(Message, Len(Message) - 3)
-            Else
+            If Right(Message, 2) = vbCrLf Then ' Line feed pairs with a carriage return.
                 ShortMessage = Left(Message, Len(Message) - 2)
+            Else
+                ShortMessage = Left(Message, Len(Message) - 1)
             End If
         Else
             If Right(Message, 1) = vbCr Then
-                ShortMessage = Left(Message, Len(Message) - 2)
+                ShortMessage = Left(Message, Len(Message) - 1)
             Else
                 ShortMessage = Message
             End If
