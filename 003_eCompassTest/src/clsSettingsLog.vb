@@ -119,33 +119,37 @@ Public Class clsSettingsLog
             mainReportError("Error reading Settings Log file:  " & FileName, "Error:  " & ex.Message, REPORT_ERROR)
             Exit Sub
         End Try
-        MyGraphics = frmSettingsLog.lstLog.CreateGraphics()
-        frmSettingsLog.lstLog.BeginUpdate()
-        Do While LogFile.Peek <> -1
-            strBuff = LogFile.ReadLine.Trim
+        Try
+            MyGraphics = frmSettingsLog.lstLog.CreateGraphics()
+            frmSettingsLog.lstLog.BeginUpdate()
+            Do While LogFile.Peek <> -1
+                strBuff = LogFile.ReadLine.Trim
 
-            If (Trim(strBuff) <> "") AndAlso (Len(strBuff) > 0) Then
-                frmSettingsLog.lstLog.Items.Add(strBuff)
+                If (Trim(strBuff) <> "") AndAlso (Len(strBuff) > 0) Then
+                    frmSettingsLog.lstLog.Items.Add(strBuff)
+                End If
+            Loop
+            frmSettingsLog.lstLog.EndUpdate()
+
+            ' Width is measured from the first row, the header. It becomes the baseline that later
+            ' rows are compared against, plus a 200 pixel margin.
+            longestStringLength = CInt(MyGraphics.MeasureString(frmSettingsLog.lstLog.Items.Item(0).ToString, frmSettingsLog.lstLog.Font).Width)
+            longestStringLength = longestStringLength + 200
+            frmSettingsLog.lstLog.HorizontalExtent = longestStringLength
+            frmSettingsLog.frmLongestLine = frmSettingsLog.lstLog.Items.Item(0).ToString
+
+            'Make the last row of the events log the top visible item
+            pubSkipClick = True
+            frmSettingsLog.lstLog.ClearSelected()
+            If frmSettingsLog.lstLog.Items.Count > 0 Then
+                frmSettingsLog.lstLog.SelectedIndex = frmSettingsLog.lstLog.Items.Count - 1
+                frmSettingsLog.lstLog.TopIndex = frmSettingsLog.lstLog.SelectedIndex
             End If
-        Loop
-        frmSettingsLog.lstLog.EndUpdate()
-
-        ' Width is measured from the first row, the header. It becomes the baseline that later
-        ' rows are compared against, plus a 200 pixel margin.
-        longestStringLength = CInt(MyGraphics.MeasureString(frmSettingsLog.lstLog.Items.Item(0).ToString, frmSettingsLog.lstLog.Font).Width)
-        longestStringLength = longestStringLength + 200
-        frmSettingsLog.lstLog.HorizontalExtent = longestStringLength
-        frmSettingsLog.frmLongestLine = frmSettingsLog.lstLog.Items.Item(0).ToString
-
-        'Make the last row of the events log the top visible item
-        pubSkipClick = True
-        frmSettingsLog.lstLog.ClearSelected()
-        If frmSettingsLog.lstLog.Items.Count > 0 Then
-            frmSettingsLog.lstLog.SelectedIndex = frmSettingsLog.lstLog.Items.Count - 1
-            frmSettingsLog.lstLog.TopIndex = frmSettingsLog.lstLog.SelectedIndex
-        End If
-        pubSkipClick = False
-        LogFile.Close()
+            pubSkipClick = False
+        Finally
+            LogFile.Close()
+            If MyGraphics IsNot Nothing Then MyGraphics.Dispose()
+        End Try
         Cursor.Current = Cursors.Default
     End Sub
     ''' <summary>
@@ -265,6 +269,7 @@ Public Class clsSettingsLog
                         frmSettingsLog.frmLongestLine = TempStr
                     End If
                     longestStringLength = CInt(MyGraphics.MeasureString(frmSettingsLog.frmLongestLine, frmSettingsLog.lstLog.Font).Width)
+                    MyGraphics.Dispose()
                     longestStringLength = longestStringLength + 200
                     If longestStringLength > frmSettingsLog.lstLog.HorizontalExtent Then
                         frmSettingsLog.lstLog.HorizontalExtent = longestStringLength
