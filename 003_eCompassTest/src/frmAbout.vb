@@ -21,9 +21,9 @@ Public Class frmAbout
 		Me.lblVersion.Text = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.Major.ToString & "." & _
               Format(System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.Minor, "00")
         Dim myFVI As FileVersionInfo
-        Dim sFileName As String = "CompassLib.dll"
-        ' A bare file name is resolved against the current working directory, not the executable's
-        ' folder, and a missing file throws FileNotFoundException here.
+        Dim sFileName As String = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "CompassLib.dll")
+        ' The file name is resolved against the executable's folder, and a missing file throws
+        ' FileNotFoundException here.
         myFVI = System.Diagnostics.FileVersionInfo.GetVersionInfo(sFileName)
         Me.lblDLLVersion.Text = CStr(myFVI.FileMajorPart) & "." & _
               Format(myFVI.FileMinorPart, "00")
