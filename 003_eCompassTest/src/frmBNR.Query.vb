@@ -235,9 +235,14 @@ Partial Public Class frmBNR
     End If
     ' VB converts numeric text to Long with rounding, so an entry with a fraction becomes a whole
     ' number rather than being rejected.
-    pubLongRes = CType(txtQueryCount.Text, Long)
-    ' Negative counts are rejected and the previous text is restored. Zero is accepted.
-    If pubLongRes < 0 Then
+    Try
+      pubLongRes = CType(txtQueryCount.Text, Long)
+    Catch ex As OverflowException
+      pubLongRes = -1
+    End Try
+    ' Negative counts and counts too large for an Integer are rejected and the previous text is
+    ' restored. Zero is accepted.
+    If pubLongRes < 0 OrElse pubLongRes > Integer.MaxValue Then
       Call Beep()
       Call MessageBox.Show("Invalid Number of Queries", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
       txtQueryCount.Text = CType(txtQueryCount.Tag, String)
