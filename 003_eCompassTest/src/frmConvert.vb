@@ -279,10 +279,14 @@ Public Class frmConvert
             If n >= 0 Then
                 intNewLines = n + 1
                 ReDim Preserve strLines(intNewLines - 1)
+            Else
+                intNewLines = 0
             End If
 
             'Close the file
             fileReadFileClose(sr)
+        Else
+            GoTo ClearInput
         End If
 
         'Initialize the progress bar
@@ -442,9 +446,9 @@ ClearInput:
             'Reference: http://msdn.microsoft.com/en-us/library/microsoft.win32.openfiledialog.aspx
             .Title = lblSourceFile.Text
             Dim DefaultExt As String
-            Dim Path As String = System.IO.Path.GetDirectoryName(lblSourceFile.Text)
-            Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(lblSourceFile.Text)
-            Dim Ext As String = System.IO.Path.GetExtension(lblSourceFile.Text)
+            Dim Path As String = System.IO.Path.GetDirectoryName(txtSourceFile.Text)
+            Dim FileName As String = System.IO.Path.GetFileNameWithoutExtension(txtSourceFile.Text)
+            Dim Ext As String = System.IO.Path.GetExtension(txtSourceFile.Text)
             If Path <> "" Then
                 .InitialDirectory = Path
             Else
@@ -462,7 +466,7 @@ ClearInput:
                 DefaultExt = ".bin"
             End If
             .FilterIndex = 1
-            .FileName = System.IO.Path.GetFileName(lblSourceFile.Text)
+            .FileName = System.IO.Path.GetFileName(txtSourceFile.Text)
             .ShowReadOnly = False
             ' Don't allow the user to create a new file because cancel logic would get thorny.
             .CheckPathExists = True
@@ -480,7 +484,7 @@ ClearInput:
                     strFile = APPDATA_PATH & System.IO.Path.GetFileName(strFile)
                 End If
             End If
-            txtSourceFile.Text = strFile
+            txtSourceFile.Text = .FileName
             ' Target keeps the source folder and base name with the other extension. For example,
             ' C:\Data\cfg.bin becomes C:\Data\cfg.txt when decoding.
             lblTargetFile.Text = System.IO.Path.GetDirectoryName(strFile) & pubAppPathDelimiter & System.IO.Path.GetFileNameWithoutExtension(strFile) & DefaultExt

@@ -199,6 +199,11 @@ Public Class LogsAndFilesTests
         Assert.DoesNotContain("@WDA", File.ReadAllText(folder & "Convert.bin"))
         Assert.True(P.OnUi(Function() P.Win.frmConvert.DoConvertSettingsFile(folder & "Convert.bin", folder & "Back.txt", False)))
         Assert.Equal(text, File.ReadAllLines(folder & "Back.txt"))
+        ' A file of header lines only gives the header and no blank lines.
+        File.WriteAllLines(folder & "Convert.txt", text.Take(3))
+        File.Delete(folder & "Convert.bin")
+        Assert.True(P.OnUi(Function() P.Win.frmConvert.DoConvertSettingsFile(folder & "Convert.txt", folder & "Convert.bin", True)))
+        Assert.Equal(text.Take(3), File.ReadAllLines(folder & "Convert.bin"))
     End Sub
 
     <Fact>
