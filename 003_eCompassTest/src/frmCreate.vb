@@ -162,6 +162,11 @@ Public Class frmCreate
         cboStdMessage.Items.Add("Raw Compass Data (RCD)")
         cboStdMessage.Items.Add("Conditioned Compass Data (CCD)")
         cboStdMessage.Items.Add("Normalized Compass Data (NCD)")
+        If (pubUnits.IsGyro) Then
+            cboStdMessage.Items.Add("Binary Message (BIN)")
+        ElseIf (pubUnits.IsAV) Then
+            cboStdMessage.Items.Add("Binary Message (BNR)")
+        End If
         ' Setting index 0 raises SelectedIndexChanged, so the HDG preview is filled in as soon as
         ' the form loads.
         cboStdMessage.SelectedIndex = 0

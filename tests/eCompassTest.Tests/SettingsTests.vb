@@ -165,6 +165,8 @@ Public Class SettingsTests
                        f.SendButton()
                    End Sub)
             Assert.StartsWith("Reply:  $PTNTHTM,", P.OnUi(Function() f.lblStatus.Text))
+            P.OnUi(Sub() f.cboStdMessage.SelectedIndex = 7)
+            Assert.Equal(comCreateQuery("BIN"), P.OnUi(Function() f.lblStdPreview.Text))
             P.OnUi(Sub()
                        f.TabCreate.SelectedTab = f.tabInteractive
                        f.cboIntType.SelectedItem = "W"
