@@ -108,10 +108,11 @@ Public Class frmCustom
         pubCustomSettingsFileCount = 0
         Dim di As New DirectoryInfo(APPDATA_PATH)
         Dim i As Integer = -1
-        ' Holds up to 51 paths, indices 0 to 50.
+        ' Starts with room for 51 paths, indices 0 to 50, and grows when there are more.
         ReDim pubCustomSettingsFiles(50)
         For Each fi As FileInfo In di.GetFiles("*.cus")
             i += 1
+            If i > pubCustomSettingsFiles.GetUpperBound(0) Then ReDim Preserve pubCustomSettingsFiles(i)
             pubCustomSettingsFiles(i) = fi.FullName
         Next fi
         pubCustomSettingsFileCount = i + 1

@@ -168,6 +168,11 @@ Public Class LogsAndFilesTests
         Dim deviation As Long = P.Param(eTNT_ID.ID_wDeviation)
         Dim cus As String = P.OnUi(Function() APPDATA_PATH) & "Test.cus"
         File.WriteAllText(cus, "; test" & vbCrLf & "Mag Time Constant|17|7" & vbCrLf & "Deviation|48|2.5|X10" & vbCrLf)
+        ' More files than the list first has room for; they sort after Test.cus.
+        Dim others = Enumerable.Range(1, 51).Select(Function(i) cus.Replace("Test.cus", "zz" & i & ".cus")).ToArray()
+        For Each other In others
+            File.WriteAllText(other, "; other")
+        Next
         Try
             P.OnUi(Sub()
                        pubSpecial = True
@@ -178,6 +183,7 @@ Public Class LogsAndFilesTests
             Assert.Equal(25, P.Param(eTNT_ID.ID_wDeviation))
         Finally
             File.Delete(cus)
+            Array.ForEach(others, AddressOf File.Delete)
             P.OnUi(Sub()
                        pubSpecial = False
                        comWriteParam(eTNT_ID.ID_cMagTC, "", magTC)
