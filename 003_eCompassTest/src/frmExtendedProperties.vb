@@ -451,10 +451,10 @@ Public Class frmExtendedProperties
                                 frmNMEA.lblRCDMagCsr.Text = ""
                                 frmNMEA.lblRCDMagC.Text = ""
                             End If
-
-                            'ALL AV SENSORS
-                            frmNMEA.lblLabelRCDTiltBm.Text = "Accel Temp:"
                         End If
+
+                        'ALL AV SENSORS
+                        frmNMEA.lblLabelRCDTiltBm.Text = "Accel Temp:"
                     Else
                         'IS TILT, DIP, MDT UNITS
                         If Not frmNMEA.lblLabelRCDTiltAp.Text = "Tilt Ap:" Then
