@@ -429,7 +429,7 @@ Partial Public Class frmExternal
 
                     ' Readings at these exact values are logged as overflow and are neither
                     ' plotted nor binned.
-                    If pubMagCal.NotifyMagY = -32768 Or pubMagCal.NotifyMagX = 32768 Then
+                    If pubMagCal.NotifyMagY = -32768 Or pubMagCal.NotifyMagX = -32768 Then
                         frmLog.LogIt(Format(Date.Now, "HH:mm:ss.fff") & " Overflow:  MagX = " & CStr(pubMagCal.NotifyMagX) & ", MagY = " & CStr(pubMagCal.NotifyMagY))
                     ElseIf pubExternal2D Then
                         If pubExternalMode = CALEXTERNAL_STEP Then
