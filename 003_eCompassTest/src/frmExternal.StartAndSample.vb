@@ -325,6 +325,7 @@ skip:
                         Me.lblStatus.ForeColor = System.Drawing.Color.Red
                         Me.lblStatus.Text = "Sample not ignored.  Error Code = " & CStr(reqStatus)
                         frmLog.LogIt(Format(System.DateTime.Now, "HH:mm:ss.fff") & " " & Me.lblStatus.Text)
+                        count = 0
                     End If
                     lblDiscarded.Text = CStr(Val(lblDiscarded.Text) + count)
                     lblSaved.Text = CStr(Val(lblSaved.Text) - count)
