@@ -74,7 +74,7 @@ Partial Public Class frmExternal
             temp = frmOldUsrMagXGain * 2 ^ 14
             pubRes = comWriteParam(Compass.eTNT_ID.ID_wUsrXgain, "Error writing X Gain", temp)
             If Not pubRes Then
-                pubSettingsLog.LogIt("X", frmCurrentUsrMagXGain, Format(frmOldUsrMagXGain / 2 ^ 14, "0.0000"), Now(), "FAILED", pubUnits.SerialNum, True)
+                pubSettingsLog.LogIt("X", frmCurrentUsrMagXGain, frmOldUsrMagXGain, Now(), "FAILED", pubUnits.SerialNum, True)
                 GoTo BadExit
             Else
                 pubSettingsLog.LogIt("X", frmCurrentUsrMagXGain, frmOldUsrMagXGain, Now(), "", pubUnits.SerialNum, True)
