@@ -364,7 +364,7 @@ Partial Public Class frmExternal
                 ' neighbour. The XML keeps the typed value, but the form and the library get the
                 ' rounded one: 12.7 is saved as "12.7" and applied as 13, and 2.5 is saved as
                 ' "2.5" and applied as 2.
-                pubExtAngleDegrees = CInt(asNumericDegrees) 'Value will be horizontal angle between 0 and 50 
+                pubExtAngleDegrees = Max(1, CInt(asNumericDegrees)) 'Value will be horizontal angle between 1 and 50 
                 pubCompass.CaptureAngle = pubExtAngleDegrees
             End If 'Valid value for NumDegreesBetweenCaptures not entered.
         Else ' Nonnumeric value entered, replace with old value.

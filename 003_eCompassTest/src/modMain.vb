@@ -2338,8 +2338,8 @@ Module modMain
         pubExtAngleDegrees = 2
         s = pubXmlCalMagNode("NumDegreesBetweenCaptures").InnerText
         ' The range check is done on the decimal value 0.1..50, but the result is stored in an
-        ' Integer. So 2.5 becomes 2 and 0.3 becomes 0.
-        If IsNumeric(s) AndAlso (Val(s) >= 0.1) And (Val(s) <= 50) Then pubExtAngleDegrees = Val(s)
+        ' Integer of at least 1. So 2.5 becomes 2 and 0.3 becomes 1.
+        If IsNumeric(s) AndAlso (Val(s) >= 0.1) And (Val(s) <= 50) Then pubExtAngleDegrees = Math.Max(1, Val(s))
         pubXmlCalMagNode("NumDegreesBetweenCaptures").InnerText = pubExtAngleDegrees
         pubXmlFile.Save(pubXmlFileName)
 
