@@ -91,12 +91,12 @@ Partial Public Class frmOnboard
                         btnApply.PerformClick()
                     Case Windows.Forms.DialogResult.No
                         ' "No" restores every option from its Tag, which holds the last applied
-                        ' value. panCol.Tag holds a letter code: T, A or M.
+                        ' value. panCol.Tag holds a letter code: T, R or M.
                         optGeo3D.Checked = CBool(optGeo3D.Tag)
                         optGeo2D.Checked = CBool(optGeo2D.Tag)
                         optGeo2DVRef.Checked = CBool(optGeo2DVRef.Tag)
                         optColContinuousTime.Checked = (panCol.Tag = "T")
-                        optColContinuousAngle.Checked = (panCol.Tag = "A")
+                        optColContinuousAngle.Checked = (panCol.Tag = "R")
                         optColMultiStep.Checked = (panCol.Tag = "M")
                         ' Setting Text raises TextChanged, which reruns ToggleEntry and recolours
                         ' the box unless pubSkipClick is set.
