@@ -183,6 +183,10 @@ Public Class frmOptions
                             Case DialogResult.Yes
                                 ' Save.
                                 OKButton(False, OldPaths, NewPaths, NumPathsChanged)
+                                ' A failed check leaves Apply enabled, so keep the form open with the edits.
+                                If Me.btnApply.Enabled Then
+                                    e.Cancel = True
+                                End If
                                 If NumPathsChanged > 0 Then
                                     Dim TheMessage As String
 
@@ -310,6 +314,7 @@ Public Class frmOptions
             btnBrowse.Item(counter).Enabled = Not pubRecord.Status
         Next counter
         lblDisabled.Visible = pubRecord.Status
+        frmDirty = IsDirty()
         ' Can only apply changes if not recording
         btnOK.Enabled = (Not pubRecord.Status) And frmDirty
         btnApply.Enabled = (Not pubRecord.Status) And frmDirty
@@ -462,7 +467,7 @@ Public Class frmOptions
             ' stored, so the row does not stay marked as changed.
             txtFileName.Item(counter).Text = TmpFile
             ' CreateDirectory also creates any missing parent folders.
-            If Not My.Computer.FileSystem.DirectoryExists(IO.Path.GetDirectoryName(TmpFile)) Then
+            If IO.Path.GetDirectoryName(TmpFile) <> "" AndAlso Not My.Computer.FileSystem.DirectoryExists(IO.Path.GetDirectoryName(TmpFile)) Then
                 My.Computer.FileSystem.CreateDirectory(IO.Path.GetDirectoryName(TmpFile))
             End If
 
