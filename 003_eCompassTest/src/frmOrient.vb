@@ -188,6 +188,7 @@ Public Class frmOrient
             Case Compass.MountingOrientation.eCompassSides.BOTTOM
                 optBottom.Checked = True
         End Select
+        ShowCompass(pubOrientation.MeasSideDown)
         pubSkipClick = False ' resume option click setting to FrmDirty
 
         'set rate flags
