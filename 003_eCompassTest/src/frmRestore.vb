@@ -691,7 +691,7 @@ ExitRestore:
         ReadSettingsToFiles = 1
 
         'name of the revert file
-        frmRevertFileSpec = APPDATA_PATH & pubUnits.SerialNum & " " & Format(Now, "yyyy-MM-dd hh-mm-ss") & ".tmp"
+        frmRevertFileSpec = APPDATA_PATH & pubUnits.SerialNum & " " & Format(Now, "yyyy-MM-dd HH-mm-ss") & ".tmp"
 
         TempLine = "Preparing to restore settings for unit " & pubUnits.SerialNum
         lblStatus.Text = TempLine & "..."

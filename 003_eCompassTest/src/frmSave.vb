@@ -417,7 +417,7 @@ GetOut:
         If My.Computer.FileSystem.FileExists(pubSaveFileSpec) Then
             ' The backup is named after the current file's last write time, so it keeps its
             ' content under a distinct name.
-            TempStr = Strings.Format(File.GetLastWriteTime(pubSaveFileSpec), "yyyy-MM-dd hh-mm-ss")
+            TempStr = Strings.Format(File.GetLastWriteTime(pubSaveFileSpec), "yyyy-MM-dd HH-mm-ss")
             TempStr = System.IO.Path.GetDirectoryName(pubSaveFileSpec) & pubAppPathDelimiter & _
                     System.IO.Path.GetFileNameWithoutExtension(pubSaveFileSpec) & _
                     " backup from " & TempStr & System.IO.Path.GetExtension(pubSaveFileSpec)
