@@ -258,6 +258,7 @@ Partial Public Class frmSettings
     Select Case KeyASCII
       Case System.Windows.Forms.Keys.Enter
         e.Handled = True
+        txtAlarm_LostFocus(sender, e)
         btnApply.PerformClick()
         System.Windows.Forms.SendKeys.Send("{TAB}")
       Case System.Windows.Forms.Keys.Escape
@@ -313,6 +314,7 @@ Partial Public Class frmSettings
     Select Case KeyASCII
       Case System.Windows.Forms.Keys.Enter
         e.Handled = True
+        txtWarn_LostFocus(sender, e)
         btnApply.PerformClick()
         System.Windows.Forms.SendKeys.Send("{TAB}")
       Case System.Windows.Forms.Keys.Escape
