@@ -274,7 +274,7 @@ Private Sub chkAutoDataRJ12_KeyPress(ByVal eventSender As System.Object, ByVal e
         chkAutoDataRJ12.Checked = CBool(chkAutoDataRJ12.Tag)
         chkAutoDataJ2.Checked = CBool(chkAutoDataJ2.Tag)
 
-        If (lblAutoData.ForeColor <> Color.Navy And chkAutoDataJ2.Checked <> chkAutoDataJ2.Tag) Then lblAutoData.ForeColor = Color.Navy
+        If (lblAutoData.ForeColor <> Color.Navy And CStr(chkAutoDataJ2.Checked) = chkAutoDataJ2.Tag) Then lblAutoData.ForeColor = Color.Navy
         btnApply.Enabled = DirtyAll()
     End If
 End Sub
@@ -290,7 +290,7 @@ Private Sub chkAutoDataJ2_KeyPress(ByVal eventSender As System.Object, ByVal eve
         chkAutoDataJ2.Checked = CBool(chkAutoDataJ2.Tag)
         chkAutoDataRJ12.Checked = CBool(chkAutoDataRJ12.Tag)
 
-        If (lblAutoData.ForeColor <> Color.Navy And chkAutoDataRJ12.Checked <> chkAutoDataRJ12.Tag) Then lblAutoData.ForeColor = Color.Navy
+        If (lblAutoData.ForeColor <> Color.Navy And CStr(chkAutoDataRJ12.Checked) = chkAutoDataRJ12.Tag) Then lblAutoData.ForeColor = Color.Navy
         btnApply.Enabled = DirtyAll()
     End If
 End Sub
