@@ -206,9 +206,9 @@ Partial Public Class frmSettings
 		
 		' all changes must accumulate in saved sentence type to work!!
 		pubRecord.SavedSentenceType = pubRecord.SentenceType
-		' The INI value is one comma list in this order: 1, Readings, NewOrAppend, SeriesAmount,
+		' The INI value is one comma list in this order: 1 or 0 (checked state), Readings, NewOrAppend, SeriesAmount,
 		' SeriesNext, BaseFileName. Whatever reads the "Record" section depends on this order.
-		pubLongRes = fileSetIniEntry("Record", pubRecord.Sentence(TypeIndex).Abbreviation, CStr(1) & "," & pubRecord.Sentence(TypeIndex).Readings & "," & pubRecord.Sentence(TypeIndex).NewOrAppend & "," & pubRecord.Sentence(TypeIndex).SeriesAmount & "," & pubRecord.Sentence(TypeIndex).SeriesNext & "," & pubRecord.Sentence(TypeIndex).BaseFileName)
+		pubLongRes = fileSetIniEntry("Record", pubRecord.Sentence(TypeIndex).Abbreviation, If(optRecBINYes.Checked, "1", "0") & "," & pubRecord.Sentence(TypeIndex).Readings & "," & pubRecord.Sentence(TypeIndex).NewOrAppend & "," & pubRecord.Sentence(TypeIndex).SeriesAmount & "," & pubRecord.Sentence(TypeIndex).SeriesNext & "," & pubRecord.Sentence(TypeIndex).BaseFileName)
         pubXmlRecordNode(pubRecord.Sentence(TypeIndex).Abbreviation & "RecordValue").InnerText = "1"
         pubXmlFile.Save(pubXmlFileName)
 	End Sub
