@@ -478,7 +478,7 @@ Partial Public Class frmSettings
         If (pubForms And FORM_BIN) = FORM_BIN Then frmBIN.HandleCheckboxes(Not pubRecord.Status)
         ' pubForms is tested one bit per form, and each form is touched only when its bit is set,
         ' so forms that are not open are left alone.
-        If pubForms And FORM_BNR = FORM_BNR Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
+        If (pubForms And FORM_BNR) = FORM_BNR Then frmBNR.HandleCheckboxes(Not pubRecord.Status)
         If (pubForms And FORM_MAIN) = FORM_MAIN Then
             ' Any handler that tests pubSkipClick exits early while the menu check mark is set
             ' here.
