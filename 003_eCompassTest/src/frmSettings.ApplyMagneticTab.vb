@@ -282,7 +282,7 @@ Partial Public Class frmSettings
                 txtYzGain.Tag = txtYzGain.Text
             Else
                 pubSettingsLog.LogIt("Yz", strFrom, strTo, Now(), "FAILED", pubUnits.SerialNum, blnIsFirst)
-                txtYzGain.Text = FormatNumber(System.Math.Round(utilCSng(txtYzGain.Tag), 4), 4)
+                txtYzGain.Text = FormatNumber(System.Math.Round(utilCSng(txtYzGain.Tag), 4), 4, , , TriState.False)
             End If
 
             txtYzGain.ForeColor = Drawing.Color.Black
@@ -424,9 +424,8 @@ Partial Public Class frmSettings
                     strTo = "On"
                 End If
                 If comWriteParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error enabling OnBoard calibration", lngNewValue) Then ' writes to TNT_COMP_MODE rather than page 155 element 34 to be compatible with newer firmware - see TNT_COMP_EX_EN for more details
-                    ' This entry always logs with the first flag True, whatever its position in
-                    ' the pass.
-                    pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "", pubUnits.SerialNum, True)
+
+                    pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                     optCalOnboard.Tag = optCalOnboard.Checked
                     optCalExternal.Tag = optCalExternal.Checked
 
@@ -435,7 +434,7 @@ Partial Public Class frmSettings
                     pubUnits.OnboardCalibration = optCalOnboard.Checked
                     mainEnableDisableForUnit()
                 Else
-                    pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "FAILED", pubUnits.SerialNum, True)
+                    pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "FAILED", pubUnits.SerialNum, blnIsFirst)
                     ' pubSkipClick is set around the programmatic restore of both radio buttons
                     ' and cleared afterwards, so handlers that test it can tell these changes from
                     ' user clicks. Keep it wrapped around every Checked assignment here.
@@ -505,7 +504,7 @@ Partial Public Class frmSettings
             ' Checkboxes and radio buttons go back to Navy rather than Black once applied.
             chkDoSoftIron.ForeColor = Drawing.Color.Navy
 
-            If lngNewValue = 15 Then GoTo LeaveApplyMagnetic
+            If pubLongRes = 15 Then GoTo LeaveApplyMagnetic
         End If
 
         If Val(chk3DSoftIron.Checked) <> Val(chk3DSoftIron.Tag) Then
