@@ -138,8 +138,8 @@ Partial Public Class frmSettings
                     High = CLng(High / 655.4)
                     Low = CLng(Low / 655.4)
                 Case VALIDATE_DIFFGAIN
-                    Low = Math.Abs(CLng(Low / 655360))
-                    High = Math.Abs(CLng(High / 655360))
+                    Low = Math.Abs(CLng(Low / 65536))
+                    High = Math.Abs(CLng(High / 65536))
             End Select
 
             If Trim$(TheName) = "" Then
