@@ -42,6 +42,7 @@ Public Class frmLog
             ' MeasureString returns a Single, which is converted to Integer pixels for
             ' HorizontalExtent.
             Dim hExt As Integer = g.MeasureString(frmLongestLine, lstLog.Font).Width
+            g.Dispose()
             ' The extent is only widened here. SetHorizontalExtent is the place that can shrink it
             ' after a font change.
             If hExt > lstLog.HorizontalExtent Then lstLog.HorizontalExtent = hExt
@@ -105,6 +106,7 @@ Public Class frmLog
         If lstLog.Items.Count <= 0 Then Exit Sub
         Dim g As Graphics = lstLog.CreateGraphics()
         Dim hExt As Integer = g.MeasureString(frmLongestLine, lstLog.Font).Width
+        g.Dispose()
         lstLog.HorizontalExtent = hExt
     End Sub
 

@@ -210,6 +210,7 @@ Public Class frmSettingsLog
         ' not right at the right edge of the list box.
         lstSize = lstSize + 200
         lstLog.HorizontalExtent = lstSize
+        gr.Dispose()
     End Sub
 #End Region
 
