@@ -102,7 +102,7 @@ Public Class frmZip
         Dim sFile As String
         ' The name is built once at load, so the timestamp is the time the window opened, not the
         ' time of saving.
-        sFile = Application.ProductName & " " & pubUnits.SerialNum & " " & Format(Now, "yyyy-MM-dd hh-mm-ss") & ".zip"
+        sFile = Application.ProductName & " " & pubUnits.SerialNum & " " & Format(Now, "yyyy-MM-dd HH-mm-ss") & ".zip"
         frmZipFileName = APPDATA_PATH & "ZipFiles\" & sFile
 
         Me.lblFiles.Text = frmZipFileName
@@ -135,6 +135,8 @@ Public Class frmZip
             ResetState()
             Exit Sub
         End If
+
+        If frmBackgroundWorker IsNot Nothing AndAlso frmBackgroundWorker.IsBusy Then Exit Sub
 
         If Not Me.chkCommLogs.Checked And Not Me.chkSettingsLogs.Checked _
                  And Not Me.chkCalLogs.Checked And Not Me.chkRecordedData.Checked And Not Me.chkOther.Checked Then
@@ -178,8 +180,12 @@ Public Class frmZip
 
         For iFileOD = 0 To iFileCnt - 1
             ' An empty archive path puts every file at the zip root, so folder structure is not
-            ' kept.
-            az.AddFile(aFilesToZip(iFileOD), "")
+            ' kept. A file whose name is already at the root goes into a folder named by its index.
+            If az(IO.Path.GetFileName(aFilesToZip(iFileOD))) Is Nothing Then
+                az.AddFile(aFilesToZip(iFileOD), "")
+            Else
+                az.AddFile(aFilesToZip(iFileOD), CStr(iFileOD))
+            End If
             Application.DoEvents()
         Next
 
@@ -220,7 +226,7 @@ Public Class frmZip
             MessageBox.Show(String.Format("Exception while zipping: {0}", exc1.Message))
             ' The button still reads "Cancel &Zip" at this point, so this call takes the cancel
             ' branch: it sets the cancel flag and resets the button and progress bar.
-            btnOK_Click(Nothing, Nothing)
+            Me.Invoke(New EventHandler(AddressOf btnOK_Click), New Object() {Nothing, Nothing})
         End Try
 
     End Sub
