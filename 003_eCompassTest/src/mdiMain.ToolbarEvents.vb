@@ -200,12 +200,12 @@ Partial Public Class mdiMain
                     For Each utilProc In Process.GetProcessesByName(ProgramPath)
                         ' Modules(0).FileName is the full path of the executable, so this matches
                         ' only copies started from the same file, not just the same process name.
-                        If utilProc.Modules(0).FileName = Process.GetCurrentProcess.Modules(0).FileName Then
+                        If utilProc.Id <> Process.GetCurrentProcess.Id AndAlso utilProc.Modules(0).FileName = Process.GetCurrentProcess.Modules(0).FileName Then
                             AppActivate(utilProc.Id)
                             SetForegroundWindow(utilProc.MainWindowHandle)
-                            ShowWindow(CInt(utilProc.Handle), SW_RESTORE)
+                            ShowWindow(CInt(utilProc.MainWindowHandle), SW_RESTORE)
                             Application.DoEvents()
-                            ShowWindow(CInt(utilProc.Handle), SW_RESTORE)
+                            ShowWindow(CInt(utilProc.MainWindowHandle), SW_RESTORE)
                             SetForegroundWindow(utilProc.MainWindowHandle)
                             End
                         End If
