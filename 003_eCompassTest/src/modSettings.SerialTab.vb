@@ -278,10 +278,9 @@ Partial Module modSettings
 					Next 
 					pubSkipClick = False
 				Else
-					' A failed CCD read colours lblCCDRate rather than the combo, unlike the other
-					' rate blocks.
-					If frmSettings.lblCCDRate.ForeColor <> System.Drawing.Color.Red Then
-						frmSettings.lblCCDRate.ForeColor = System.Drawing.Color.Red
+					' A failed CCD read colours the combo, like the other rate blocks.
+					If frmSettings.cboCCDRate.ForeColor <> System.Drawing.Color.Red Then
+						frmSettings.cboCCDRate.ForeColor = System.Drawing.Color.Red
 					End If
 				End If
 			Case SETTINGS_CLEAR
@@ -342,8 +341,8 @@ Partial Module modSettings
 						frmSettings.cboHDTRate.ForeColor = System.Drawing.Color.Black
 					End If
 					pubSkipClick = True
-					' Tag is not cleared before this loop. If no entry matches, the previous index
-					' remains for mode 2.
+					' Tag is cleared before this loop. If no entry matches, Tag stays empty.
+					frmSettings.cboHDTRate.Tag = ""
 					For I = 0 To frmSettings.cboHDTRate.Items.Count - 1
 						If frmSettings.cboHDTRate.Items.Item(I) = pubUnits.HDTRate Then
 							frmSettings.cboHDTRate.Tag = I.ToString
