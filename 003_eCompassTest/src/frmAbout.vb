@@ -1,7 +1,7 @@
 Public Class frmAbout
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Reuse frmHidden's help file so F1 on this form opens the same help.
-        HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace  'PSDTracking PB13016
+        HelpProvider.HelpNamespace = frmHidden.HelpProvider.HelpNamespace
 
         Dim strTitle As String
 
@@ -27,11 +27,11 @@ Public Class frmAbout
         myFVI = System.Diagnostics.FileVersionInfo.GetVersionInfo(sFileName)
         Me.lblDLLVersion.Text = CStr(myFVI.FileMajorPart) & "." & _
               Format(myFVI.FileMinorPart, "00")
-        If pubUnits.Valid Then  'PSDTracking PB13653
+        If pubUnits.Valid Then
             Me.lblCompassID.Text = pubUnits.IDString
         Else
-            Me.lblCompassID.Text = "" 'PSDTracking PB13653
-        End If  'PSDTracking PB13653
+            Me.lblCompassID.Text = ""
+        End If
 
 		System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
