@@ -167,8 +167,6 @@ Public Class frmOrient
         'get the compass orientation and show it - cno bother with dots
         pubOrientation = New Compass.MountingOrientation(pubCompass)
         frmLog.comGetLog(True)
-        'Initilaize labels and display the pccs
-        ShowCompass(pubOrientation.MeasSideDown)
         ' pubSkipClick is raised while the stored front side is pre-selected, so the initial
         ' selection is not counted as a user change.
         pubSkipClick = True ' skip option click setting to FrmDirty
@@ -188,6 +186,7 @@ Public Class frmOrient
             Case Compass.MountingOrientation.eCompassSides.BOTTOM
                 optBottom.Checked = True
         End Select
+        'Initilaize labels and display the pccs
         ShowCompass(pubOrientation.MeasSideDown)
         pubSkipClick = False ' resume option click setting to FrmDirty
 
