@@ -424,7 +424,6 @@ Partial Public Class frmSettings
                     strTo = "On"
                 End If
                 If comWriteParam(Compass.eTNT_ID.ID_fOnBoardMagCal, "Error enabling OnBoard calibration", lngNewValue) Then ' writes to TNT_COMP_MODE rather than page 155 element 34 to be compatible with newer firmware - see TNT_COMP_EX_EN for more details
-
                     pubSettingsLog.LogIt("Onboard calibration", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                     optCalOnboard.Tag = optCalOnboard.Checked
                     optCalExternal.Tag = optCalExternal.Checked
