@@ -803,9 +803,9 @@ namespace Compass
 						    Hi[NumVectors].magY = sumMagY/CCDcount;
 						    Hi[NumVectors].magZ = sumMagZ/CCDcount;
 					  	    CalibrateState = eCalibrateStates.CAL_COLLECT_SAVE_SAMPLE;
-						    // NumVectors stops at MAX_VECTORS, and the next Collect then writes
-						    // Hi[MAX_VECTORS], one past the array's last slot.
-						    if (NumVectors < MAX_VECTORS)
+						    // NumVectors stops at MAX_VECTORS - 1, so the slot the next Collect
+						    // writes, Hi[NumVectors], stays inside the array.
+						    if (NumVectors < MAX_VECTORS - 1)
 							    NumVectors++;
 						    else
 							    CalibrateState = eCalibrateStates.CAL_COLLECT_OVERFLOW;
@@ -837,7 +837,7 @@ namespace Compass
 			    	if (eCalibrateStates.CAL_COLLECT == CalibrateState)
 				    {
 					    CalibrateState = eCalibrateStates.CAL_COLLECT_SAVE_SAMPLE;
-					    if (NumVectors < MAX_VECTORS)
+					    if (NumVectors < MAX_VECTORS - 1)
 						    NumVectors++;
     					else
 						    CalibrateState = eCalibrateStates.CAL_COLLECT_OVERFLOW;
@@ -877,7 +877,7 @@ namespace Compass
     				{
 	        				CalibrateState = 
 						    eCalibrateStates.CAL_COLLECT_SAVE_SAMPLE;
-		  			    if (NumVectors < MAX_VECTORS)
+		  			    if (NumVectors < MAX_VECTORS - 1)
 			  				NumVectors++;
 				    	else
 					    	CalibrateState = 
