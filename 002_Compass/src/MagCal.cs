@@ -245,7 +245,7 @@ namespace Compass
 					UsrZXgain = UsrZYgain = (short)0;
 
 			countToTimeout = comObj.TimeoutCount;
-			CCDcount = (short)(NumVectors = numNorm = gyrosEnabled = 0);
+			CCDcount = (short)(NumVectors = numNorm = 0);
 			// 32767 marks the minimums as unset and magH as having no smoothed value yet.
 			minMagT = minMagH = (uint)(magH = 32767);
 			// Anything other than a compass cal always uses timed capture, even in angle modes.
