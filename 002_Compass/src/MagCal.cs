@@ -1014,12 +1014,12 @@ namespace Compass
 					// Writes a header in the same tab-separated field order that Test parses: SN,
 					// gyro flag, tan45, angle factor, soft-iron flag, then Zref and offsets.
 					comObj.CalDataWr.Write(
-					String.Format("Revolution Data: {0:D}\t",	// All NvRev
+					String.Format("Revolution Data:\t{0:D}\t",	// All NvRev
 						comObj.CompassSN)); 
 
 					comObj.CalDataWr.Write(
 					String.Format("{0:0}\t{1:G}\t{2:G}\t{3:G}\t",	
-						comObj.IsGyroType, tan45, angleConvertToInt, OldDoSoftIron));	
+						comObj.IsGyroType ? 1 : 0, tan45, angleConvertToInt, OldDoSoftIron));	
 
 					comObj.CalDataWr.Write(
 					String.Format("{0:D}\t{1:D}\t{2:D}\t{3:D}\t{4:D}\r\n",	

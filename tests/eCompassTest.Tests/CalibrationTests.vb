@@ -43,11 +43,11 @@ Public Class CalibrationTests
     End Sub
 
     ' A recorded 2D calibration data file (the CalData format MagCal writes): a level turn of a unit whose
-    ' hard iron is (100, -50).
+    ' hard iron is (100, -50), recorded while its X and Y offsets were 10 and -5.
     Private Function DataFile() As String
         Dim name As String = Path.Combine(P.Folder, "CalData-test.txt")
-        Dim text As New Text.StringBuilder("Revolution Data: 12345" & vbTab & "False" & vbTab & "32768" & vbTab &
-                                            "18.2044444444444" & vbTab & "0" & vbTab & "0" & vbTab & "0" & vbTab & "0" &
+        Dim text As New Text.StringBuilder("Revolution Data:" & vbTab & "12345" & vbTab & "1" & vbTab & "32768" & vbTab &
+                                            "18.2044444444444" & vbTab & "0" & vbTab & "0" & vbTab & "10" & vbTab & "-5" &
                                             vbTab & "0" & vbTab & "0" & vbCrLf)
         For a As Integer = 0 To 355 Step 5
             text.Append("0" & vbTab & "0" & vbTab & CInt(100 + 2500 * Math.Cos(a * Math.PI / 180)) & vbTab &
@@ -104,6 +104,8 @@ Public Class CalibrationTests
             Assert.InRange(x, 165L, 195L)
             Assert.InRange(y, -135L, -105L)
             Assert.True(File.ReadAllLines(data).Length > 150)
+            ' Its header keeps the label, serial number and gyro flag in fields of their own, as Test reads them back.
+            Assert.Contains(File.ReadAllLines(data), Function(l) l.StartsWith("Revolution Data:" & vbTab & "12345" & vbTab & "1" & vbTab))
 
             ' Gains past the threshold are asked about in frmGains before they are written.
             P.OnUi(Sub()
@@ -174,8 +176,9 @@ Public Class CalibrationTests
                    End Sub)
             Dim x As Long = CLng(P.OnUi(Function() f.lblNewOffsetX.Text))
             Dim y As Long = CLng(P.OnUi(Function() f.lblNewOffsetY.Text))
-            Assert.InRange(x, 97L, 103L)
-            Assert.InRange(y, -53L, -47L)
+            ' The new offsets add the hard iron to the offsets the file's header holds.
+            Assert.InRange(x, 107L, 113L)
+            Assert.InRange(y, -58L, -52L)
             P.OnUi(Sub() f.btnUseNew.PerformClick())
             Assert.Equal(x, P.Param(eTNT_ID.ID_wMagXoffset))
             Assert.Equal(y, P.Param(eTNT_ID.ID_wMagYoffset))
@@ -291,7 +294,7 @@ Public Class CalibrationTests
                        f.btnRead.PerformClick()
                    End Sub)
             Dim x As Long = CLng(P.OnUi(Function() f.lblNewOffsetX.Text))
-            Assert.InRange(x, 97L, 103L)
+            Assert.InRange(x, 107L, 113L)
             P.OnUi(Sub() f.btnUseNew.PerformClick())
             Assert.Equal(x, P.Param(eTNT_ID.ID_wMagXoffset))
             P.OnUi(Sub() f.btnUseOld.PerformClick())
