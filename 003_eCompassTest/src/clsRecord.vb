@@ -275,13 +275,13 @@ Public Class clsRecord
 		If Not Valid Or Trim(Message) = "" Then Exit Sub
 
 		If Right(Message, 1) = vbLf Then
-			If Mid(Message, Len(Message) - 1) = vbCr Then
-				sMessage = Left$(Message, Len(Message) - 3)
-			Else
+			If Right(Message, 2) = vbCrLf Then
 				sMessage = Left$(Message, Len(Message) - 2)
+			Else
+				sMessage = Left$(Message, Len(Message) - 1)
 			End If
 		ElseIf Right(Message, 1) = vbCr Then
-			sMessage = Left$(Message, Len(Message) - 2)
+			sMessage = Left$(Message, Len(Message) - 1)
 		Else
 			sMessage = Message
 		End If
