@@ -176,13 +176,13 @@ Partial Public Class frmBNR
                                 End If
 
                                 If CType(chkRawMag.Checked, Integer) = TagState Then
-                                    If Trim(CType(chkNormTilt.Tag, String)) = "" Then
+                                    If Trim(CType(chkRawGyro.Tag, String)) = "" Then
                                         TagState = CheckState.Unchecked
                                     Else
-                                        TagState = CType(chkNormTilt.Tag, CheckState)
+                                        TagState = CType(chkRawGyro.Tag, CheckState)
                                     End If
 
-                                    If CType(chkNormTilt.Checked, Integer) = TagState Then
+                                    If CType(chkRawGyro.Checked, Integer) = TagState Then
                                         IsDirty = False
                                     End If
                                 End If

@@ -98,6 +98,12 @@ Public Class LiveWindowTests
             Raise(f.chkRawMag, "Click")
             P.OnUi(Sub() f.btnApply.PerformClick())
             Assert.Equal(1L, P.Param(eTNT_ID.ID_fBNRhasRawMag))
+            ' A pending raw gyro change keeps Apply on when another box is clicked and clicked back.
+            Raise(f.chkRawGyro, "Click")
+            Raise(f.chkRawMag, "Click")
+            Raise(f.chkRawMag, "Click")
+            Assert.True(P.OnUi(Function() f.btnApply.Enabled))
+            Raise(f.chkRawGyro, "Click")
             P.OnUi(Sub() f.txtQueryCount.Text = "3")
             Raise(f.txtQueryCount, "LostFocus")
             Assert.Equal(3, P.OnUi(Function() pubBNRQueryCount))
