@@ -13,6 +13,8 @@ Partial Public Class frmOnboard
     Public Delegate Sub SetCheckBoxEnabledCallback(ByRef TheCheckBox As System.Windows.Forms.CheckBox, ByVal Enabled As Boolean)
     Public Delegate Sub SetLabelTextCallback(ByRef TheLabel As System.Windows.Forms.Label, ByVal TheText As String)
     Public Delegate Sub SetLabelVisibleCallback(ByRef TheLabel As System.Windows.Forms.Label, ByVal IsVisible As Boolean)
+    Public Delegate Sub SetLabelForeColorCallback(ByRef TheLabel As System.Windows.Forms.Label, ByVal TheColor As System.Drawing.Color)
+    Public Delegate Sub SetLabelFontCallback(ByRef TheLabel As System.Windows.Forms.Label, ByVal TheFont As System.Drawing.Font)
     Public Delegate Sub SetRadioButtonEnabledCallback(ByRef TheButton As System.Windows.Forms.RadioButton, ByVal Enabled As Boolean)
     Public Delegate Sub SetTextBoxEnabledCallback(ByRef TheTextBox As System.Windows.Forms.TextBox, ByVal Enabled As Boolean)
 #End Region

@@ -79,7 +79,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_DONE
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -93,7 +93,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_NEWOFFSETSSAVED
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -124,13 +124,13 @@ Partial Public Class frmOnboard
 
                 ' Only this case sets the fonts, with the old values regular and the new ones
                 ' bold. The other cases leave whatever fonts are current.
-                lblOldOffsetX.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-                lblOldOffsetY.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
-                lblOldOffsetZ.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+                SetLabelFont(lblOldOffsetX, New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte)))
+                SetLabelFont(lblOldOffsetY, New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte)))
+                SetLabelFont(lblOldOffsetZ, New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte)))
 
-                lblNewOffsetX.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
-                lblNewOffsetY.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
-                lblNewOffsetZ.Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte))
+                SetLabelFont(lblNewOffsetX, New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)))
+                SetLabelFont(lblNewOffsetY, New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)))
+                SetLabelFont(lblNewOffsetZ, New Font("Microsoft Sans Serif", 8, FontStyle.Bold, GraphicsUnit.Point, CType(0, Byte)))
 
 
                 SetButtonEnabled(btnUseOld, True)
@@ -143,7 +143,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_USENEWOFFSETS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -179,7 +179,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_KEEPOLDOFFSETS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -216,7 +216,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_TOOFEWPOINTS
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -240,7 +240,7 @@ Partial Public Class frmOnboard
             Case CALSTATUS_LOWMAG
                 SetLabelText(lblSaved, CStr(mCAL.numSaved))
                 SetLabelText(lblStatus, "Onboard Calibration Complete")
-                lblStatus.ForeColor = Color.Black
+                SetLabelForeColor(lblStatus, Color.Black)
 
                 SetButtonText(btnStart, "&Start")
                 SetButtonTooltip(btnStart, "Start calibration")
@@ -351,6 +351,24 @@ Partial Public Class frmOnboard
             Me.BeginInvoke(d, New Object() {TheLabel, IsVisible})
         Else
             TheLabel.Visible = IsVisible
+        End If
+    End Sub
+
+    Public Sub SetLabelForeColor(ByRef TheLabel As Label, ByVal TheColor As Color)
+        If Me.InvokeRequired Then
+            Dim d As New SetLabelForeColorCallback(AddressOf Me.SetLabelForeColor)
+            Me.BeginInvoke(d, New Object() {TheLabel, TheColor})
+        Else
+            TheLabel.ForeColor = TheColor
+        End If
+    End Sub
+
+    Public Sub SetLabelFont(ByRef TheLabel As Label, ByVal TheFont As Font)
+        If Me.InvokeRequired Then
+            Dim d As New SetLabelFontCallback(AddressOf Me.SetLabelFont)
+            Me.BeginInvoke(d, New Object() {TheLabel, TheFont})
+        Else
+            TheLabel.Font = TheFont
         End If
     End Sub
 
