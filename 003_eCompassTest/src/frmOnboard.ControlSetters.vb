@@ -135,7 +135,7 @@ Partial Public Class frmOnboard
 
                 SetButtonEnabled(btnUseOld, True)
                 SetButtonVisible(btnUseOld, True)
-                SetButtonVisible(btnUseNew, True)
+                SetButtonEnabled(btnUseNew, True)
                 SetButtonVisible(btnUseNew, True)
 
                 EnableOptions(True)
