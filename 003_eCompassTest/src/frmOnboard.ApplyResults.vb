@@ -379,11 +379,11 @@ Partial Public Class frmOnboard
             If pubLongRes = -1 Then
                 ' frmOnBoardSampleCount still holds the previous count here, so the log gets the
                 ' old value. It is updated only after logging.
-                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "", pubUnits.SerialNum, IsFirstEntry)
+                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), NewValue, Now, "", pubUnits.SerialNum, IsFirstEntry)
                 txtNumReadings.Tag = txtNumReadings.Text
                 frmOnBoardSampleCount = CInt(txtNumReadings.Text)
             Else
-                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), Str(MyVal), Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
+                pubSettingsLog.LogIt("Onboard Sample Count", Str(frmOnBoardSampleCount), NewValue, Now, "FAILED", pubUnits.SerialNum, IsFirstEntry)
                 txtNumReadings.Text = txtNumReadings.Tag
             End If
             txtNumReadings.ForeColor = System.Drawing.Color.Black

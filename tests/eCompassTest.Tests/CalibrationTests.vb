@@ -193,24 +193,34 @@ Public Class CalibrationTests
         End Try
     End Sub
 
+    ' Onboard multi-step: Sample seven times, each counted by the unit's CAL sentence, then Finish.
+    Private Sub SampleSevenTimesAndFinish(f As frmOnboard)
+        For i As Integer = 1 To 7
+            P.OnUi(Sub() f.btnSample.PerformClick())
+            P.Until(Function() f.lblSaved.Text = CStr(i))
+            Thread.Sleep(200)
+        Next
+        P.OnUi(Sub() f.btnFinish.PerformClick())
+    End Sub
+
     <Fact>
     Public Sub OnboardMultiStepCalibrationIsDrivenByCalSentencesAndUseNewWritesTheOffsets()
         P.Unit("av", "--set ID_fOnBoardMagCal=1", "--turn 60", "--set ID_cCalCCDRate=15")
         Try
             P.OnUi(Sub() P.Main.mnuToolsCalMag.PerformClick())
             Dim f As frmOnboard = P.OnUi(Function() P.Win.frmOnboard)
+            P.Until(Function() pubSettingsLog IsNot Nothing AndAlso pubSettingsLog.Valid)
             P.OnUi(Sub()
                        f.optColMultiStep.PerformClick()
+                       f.txtNumReadings.Text = "7"
                        f.btnApply.PerformClick()
                    End Sub)
             Assert.Equal(1L, P.Param(eTNT_ID.ID_fOnBoardIsMultiStep))
+            ' The settings log gives the entered count as the new sample count.
+            Dim row As String = LogsAndFilesTests.ReadShared(P.OnUi(Function() pubSettingsLog.FileName)).Split({vbCrLf, vbLf}, StringSplitOptions.None).Last(Function(l) l.Contains("Onboard Sample Count"))
+            Assert.Equal("7", row.Split(vbTab(0))(4).Trim())
             P.OnUi(Sub() f.btnStart.PerformClick())
-            For i As Integer = 1 To 7
-                P.OnUi(Sub() f.btnSample.PerformClick())
-                P.Until(Function() f.lblSaved.Text = CStr(i))
-                Thread.Sleep(200)
-            Next
-            P.OnUi(Sub() f.btnFinish.PerformClick())
+            SampleSevenTimesAndFinish(f)
             P.Until(Function() f.lblResults.Text = "Recommend use NEW offsets")
             Assert.Equal("180", P.OnUi(Function() f.lblNewOffsetX.Text))
             Assert.Equal("-120", P.OnUi(Function() f.lblNewOffsetY.Text))
@@ -219,6 +229,15 @@ Public Class CalibrationTests
             P.OnUi(Sub() f.btnUseNew.PerformClick())
             Assert.Equal(180L, P.Param(eTNT_ID.ID_wMagXoffset))
             Assert.Equal(-120L, P.Param(eTNT_ID.ID_wMagYoffset))
+
+            ' With auto apply the unit saves the new offsets itself, and both offset buttons stay on offer.
+            P.OnUi(Sub()
+                       comWriteParam(eTNT_ID.ID_fOnBoardAutoApply, "", 1)
+                       f.btnStart.PerformClick()
+                   End Sub)
+            SampleSevenTimesAndFinish(f)
+            P.Until(Function() f.lblResults.Text = "New Offsets Have Been Saved")
+            Assert.True(P.OnUi(Function() f.btnUseOld.Enabled AndAlso f.btnUseNew.Enabled))
             P.OnUi(Sub() f.Close())
         Finally
             CloseAll()

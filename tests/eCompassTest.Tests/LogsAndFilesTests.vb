@@ -14,7 +14,7 @@ Public Class LogsAndFilesTests
     End Sub
 
     ' A file the program still has open for writing.
-    Private Shared Function ReadShared(name As String) As String
+    Friend Shared Function ReadShared(name As String) As String
         Using r As New StreamReader(New FileStream(name, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return r.ReadToEnd()
         End Using
