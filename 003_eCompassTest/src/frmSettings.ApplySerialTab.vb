@@ -378,6 +378,7 @@ Partial Public Class frmSettings
             ' pubSendTiltRef changes only when the call reports success; otherwise it keeps its
             ' earlier value.
             If pubRes Then pubSendTiltRef = (pubLongRes = 1)
+            pubLongRes = 0
             pubRes = comWriteParam(Compass.eTNT_ID.ID_fSendTiltRef, CStr(0), pubLongRes)
             If pubRes Then pubSendTiltRef = (pubLongRes = 1)
             ' Pending window messages run here while pubSkipResetMsg is still True.

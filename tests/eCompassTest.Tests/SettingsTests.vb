@@ -71,6 +71,25 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub SerialApplyClearsTheTiltReference()
+        P.OnUi(Sub() comWriteParam(eTNT_ID.ID_fSendTiltRef, "", 1))
+        Dim f As frmSettings = OpenSettings(SETTINGS_SERIALTAB)
+        Try
+            P.OnUi(Sub()
+                       f.chkAutoDataJ2.Checked = Not f.chkAutoDataJ2.Checked
+                       f.btnApply.PerformClick()
+                   End Sub)
+            Assert.Equal(0L, P.Param(eTNT_ID.ID_fSendTiltRef))
+            P.OnUi(Sub()
+                       f.chkAutoDataJ2.Checked = Not f.chkAutoDataJ2.Checked
+                       f.btnApply.PerformClick()
+                   End Sub)
+        Finally
+            P.OnUi(Sub() f.Close())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LeavingATabWithEditsAsksToSaveAndYesWritesIt()
         Dim f As frmSettings = OpenSettings(SETTINGS_GENERALTAB)
         P.OnUi(Sub() f.txtVariation.Text = "-3.0")
