@@ -69,13 +69,13 @@ Public Function fileSetIniEntry(ByVal IniSection As String, ByVal IniLine As Str
 	On Error Resume Next
 	
 	If IniLine = "" Then	' If line is "" then delete the section
-		keyName = 0
-		keyValue = 0
+		keyName = Nothing
+		keyValue = Nothing
 		Result = WritePrivateProfileString(IniSection, keyName, keyValue, pubIniFile)
 	Else
 		If IniValue = "" Then
 			keyName = IniLine
-			keyValue = 0
+			keyValue = Nothing
 			Result = WritePrivateProfileString(IniSection, keyName, keyValue, pubIniFile)
 		Else
 			keyName = IniLine
