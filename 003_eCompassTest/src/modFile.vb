@@ -207,7 +207,7 @@ Public Function fileReadFileOpen(ByVal TheFileName As String, ByRef TheFile As S
     Do
         Try
 
-            FileStream = New FileStream(TheFileName, FileMode.Open)
+            FileStream = New FileStream(TheFileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 
         Catch e As Exception
 

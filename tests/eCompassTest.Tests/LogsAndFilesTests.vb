@@ -205,6 +205,24 @@ Public Class LogsAndFilesTests
         Assert.DoesNotContain("@WDA", File.ReadAllText(folder & "Convert.bin"))
         Assert.True(P.OnUi(Function() P.Win.frmConvert.DoConvertSettingsFile(folder & "Convert.bin", folder & "Back.txt", False)))
         Assert.Equal(text, File.ReadAllLines(folder & "Back.txt"))
+        ' A source file another program holds open for writing is read without a Retry/Cancel box.
+        File.Delete(folder & "Back.txt")
+        Using w As New FileStream(folder & "Convert.bin", FileMode.Open, FileAccess.Write, FileShare.Read)
+            Dim box As Boolean = False
+            Dim done As IAsyncResult = P.Main.BeginInvoke(Function() P.Win.frmConvert.DoConvertSettingsFile(folder & "Convert.bin", folder & "Back.txt", False))
+            P.Until(Function()
+                        For Each f As Form In Application.OpenForms
+                            If f.GetType().Name = "MessageBoxForm" Then
+                                box = True
+                                f.DialogResult = DialogResult.Cancel
+                                Return False
+                            End If
+                        Next
+                        Return done.IsCompleted
+                    End Function)
+            Assert.False(box)
+        End Using
+        Assert.Equal(text, File.ReadAllLines(folder & "Back.txt"))
         ' A file of header lines only gives the header and no blank lines.
         File.WriteAllLines(folder & "Convert.txt", text.Take(3))
         File.Delete(folder & "Convert.bin")
