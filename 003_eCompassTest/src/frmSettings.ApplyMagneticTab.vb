@@ -568,6 +568,7 @@ Partial Public Class frmSettings
             If pubLongRes = -1 Then
                 pubSettingsLog.LogIt("Gain", strFrom, strTo, Now(), "", pubUnits.SerialNum, blnIsFirst)
                 lblGain.Tag = lblGain.Text
+                lblGainHidden.Tag = lblGainHidden.Text
             Else
                 pubSettingsLog.LogIt("Gain", strFrom, strTo, Now(), "FAILED", pubUnits.SerialNum, blnIsFirst)
                 lblGain.Text = lblGain.Tag

@@ -709,9 +709,9 @@ Partial Public Class frmSettings
 				System.Windows.Forms.SendKeys.Send("{TAB}")
 			Case System.Windows.Forms.Keys.Escape
 				eventArgs.Handled = True
-				' Escape puts only the visible gain back from Tag and leaves lblGainHidden as it
-				' is.
+				' Escape puts the visible gain and its hidden index back from their Tags.
 				lblGain.Text = CStr(lblGain.Tag)
+				lblGainHidden.Text = CStr(lblGainHidden.Tag)
 				If lblGain.ForeColor <> System.Drawing.Color.Black Then
 					lblGain.ForeColor = System.Drawing.Color.Black
 				End If
@@ -730,6 +730,7 @@ Partial Public Class frmSettings
 			Case System.Windows.Forms.Keys.Escape
 				eventArgs.Handled = True
 				lblGain.Text = CStr(lblGain.Tag)
+				lblGainHidden.Text = CStr(lblGainHidden.Tag)
 				If lblGain.ForeColor <> System.Drawing.Color.Black Then
 					lblGain.ForeColor = System.Drawing.Color.Black
 				End If

@@ -484,6 +484,7 @@ Partial Module modSettings
                     ' The raw register value is kept beside the percentage. Only a successful read
                     ' sets it, and both clear and restore blank it.
                     frmSettings.lblGainHidden.Text = CStr(lValue)
+                    frmSettings.lblGainHidden.Tag = CStr(lValue)
 
                 Else
                     If frmSettings.lblGain.ForeColor <> Color.Red Then frmSettings.lblGain.ForeColor = Color.Red

@@ -90,6 +90,29 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub GainEscapePutsTheShownGainAndItsIndexBack()
+        P.OnUi(Sub() pubSpecial = True)
+        Dim f As frmSettings = OpenSettings(SETTINGS_MAGNETICTAB)
+        Dim escape As Action = Sub() P.OnUi(Sub() GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.btnGainUp, New Object() {New KeyPressEventArgs(ChrW(27))}))
+        Try
+            Dim index As String = P.OnUi(Function() f.lblGainHidden.Text)
+            P.Answer(Sub() f.btnGainUp.PerformClick(), DialogResult.Yes)
+            Dim once As String = P.OnUi(Function() f.lblGain.Text)
+            P.OnUi(Sub() f.btnGainUp.PerformClick())
+            escape()
+            Assert.Equal(index, P.OnUi(Function() f.lblGainHidden.Text))
+            P.OnUi(Sub() f.btnGainUp.PerformClick())
+            Assert.Equal(once, P.OnUi(Function() f.lblGain.Text))
+            escape()
+        Finally
+            P.OnUi(Sub()
+                       f.Close()
+                       pubSpecial = False
+                   End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LeavingATabWithEditsAsksToSaveAndYesWritesIt()
         Dim f As frmSettings = OpenSettings(SETTINGS_GENERALTAB)
         P.OnUi(Sub() f.txtVariation.Text = "-3.0")
